@@ -1,0 +1,44 @@
+Public Class SaveAlert
+
+    Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button2.Click
+        indexchange = 0
+        Me.Close()
+        MainForm.Close()
+    End Sub
+
+    Private Sub Button3_Click(sender As Object, e As EventArgs) Handles Button3.Click
+        ' Gives control back to MainForm before this prompt closes.
+        MainForm.Enabled = True
+        Me.Close()
+    End Sub
+
+    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
+        MainForm.TabControl1.SelectedIndex = 0
+        ' From here on any failing step is skipped, so both forms still close even if the delete
+        ' or save fails.
+        On Error Resume Next
+        If open_file = True Then
+            ' The open file is removed first, then rewritten at the same path.
+            IO.File.Delete(open_file_path)
+            filepath = open_file_path
+            filesave(5)
+        Else
+            SaveFileDialog1.InitialDirectory = "C:\"
+            If dirpath <> "" Then
+                SaveFileDialog1.InitialDirectory = dirpath
+            End If
+            If filename <> "" Then
+                SaveFileDialog1.FileName = filename
+            End If
+            SaveFileDialog1.Filter = "Text Files (*.txt)|*.txt|All Files (*.*)|*.*"
+            If SaveFileDialog1.ShowDialog() = DialogResult.OK Then
+                filepath = SaveFileDialog1.FileName
+                dirpath = IO.Path.GetDirectoryName(filepath)
+                filename = IO.Path.GetFileName(filepath)
+                filesave(5)
+            End If
+        End If
+        Me.Close()
+        MainForm.Close()
+    End Sub
+End Class
