@@ -3,6 +3,62 @@ Imports System.Drawing.Drawing2D
 Partial Public Class MainForm
     Inherits System.Windows.Forms.Form
 
+    'sketch bitmap, its graphics and the drawing coordinates and scaled dimensions
+    Dim endbar As String
+    Dim g As Graphics
+    Dim gadjclineD As Single
+    Dim gadjclineloc As Single
+    Dim gadjcpointD As Single
+    Dim gadjcpointloc As Single
+    Dim gadjcstripD As Single
+    Dim gadjcstriploc As Single
+    Dim gadjcstripW As Single
+    Dim gaxialecc As Single
+    Dim gbackH As Single
+    Dim gbackslope As Single
+    Dim gfootT As Single
+    Dim gfoottrnsspcg As Single
+    Dim gheellongcvr As Single
+    Dim gheelW As Single
+    Dim gkeyD As Single
+    Dim gkeyloc As Single
+    Dim gkeyW As Single
+    Dim glatrlloc1 As Single
+    Dim glatrlloc2 As Single
+    Dim gpassD As Single
+    Dim gpassignrD As Single
+    Dim gstem2longcvr As Single
+    Dim gstemH As Single
+    Dim gstemlongcvr As Single
+    Dim gstemlongspcg As Single
+    Dim gstemT As Single
+    Dim gstemTheel As Single
+    Dim gstemtrnsspcg As Single
+    Dim gstemTtoe As Single
+    Dim gtoelongcvr As Single
+    Dim gtoeW As Single
+    Dim gwaterD As Single
+    Dim LX As Single
+    Dim LX0 As Single
+    Dim LXR As Single
+    Dim LY As Single
+    Dim LY0 As Single
+    Dim LYR As Single
+    Dim pic As Bitmap
+    Dim printtext As String
+    Dim SCALER As Single
+    Dim startbar As String
+    Dim tempXLOC As Single
+    Dim tempXLOC2 As Single
+    Dim tempYLOC As Single
+    Dim tempYLOC2 As Single
+    Dim XL0 As Single
+    Dim XLOC As Single
+    Dim XLOC0 As Single
+    Dim YL0 As Single
+    Dim YLOC As Single
+    Dim YLOC0 As Single
+
     '--------------------------------------------------------------------------
     '----------------LOAD ALL FIGURES IN WALL PICTURE BOX----------------------------
     '--------------------------------------------------------------------------

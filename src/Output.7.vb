@@ -28,7 +28,7 @@ Partial Public Class Output
     ''' to 50 of the stem. XLOC0, YLOC0, SCALERX, SCALERY, the pens, and 51-element V_array and
     ''' V_array_smoothened must be set before the call.
     ''' </summary>
-    Sub draw_shear_graph(ByRef doc, ByRef page, ByVal gfx As XGraphics)
+    Sub draw_shear_graph(ByRef doc As PdfDocument, ByRef page As PdfPage, ByVal gfx As XGraphics)
 
 #Region "Declare pts lists"
         Dim Vpts As New List(Of Point)
@@ -258,7 +258,7 @@ Partial Public Class Output
     ''' Frames the stem results table with rule lines dY apart, each nudged up 1 point per row, a
     ''' light gray band two rows tall, and a divider 143 points from the left margin.
     ''' </summary>
-    Sub draw_stem_table(ByRef doc, ByRef page, ByVal gfx As XGraphics, ByVal y As Single)
+    Sub draw_stem_table(ByRef doc As PdfDocument, ByRef page As PdfPage, ByVal gfx As XGraphics, ByVal y As Single)
 
         Dim rectStyle As Rectangle
 
@@ -283,8 +283,8 @@ Partial Public Class Output
     ''' Sketches the heel at (x, y): a 175 by 35 footing with a 35-wide stem stub. The heel spans
     ''' the 140 points right of the stem face, so nine arrows 17.5 apart cover it.
     ''' </summary>
-    Sub draw_heel(ByRef doc,
-                  ByRef page,
+    Sub draw_heel(ByRef doc As PdfDocument,
+                  ByRef page As PdfPage,
                   ByVal gfx As XGraphics,
                   ByVal x As Single,
                   ByVal y As Single)

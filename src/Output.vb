@@ -175,7 +175,7 @@ Partial Public Class Output
     ''' <summary>
     ''' n is a Single, so fractional steps such as half a line are allowed.
     ''' </summary>
-    Public Sub NewLine(ByRef doc As Object, ByRef page As Object, ByRef gfx As XGraphics, ByVal n As Single)
+    Public Sub NewLine(ByRef doc As Object, ByRef page As Object, ByRef gfx As XGraphics, Optional ByVal n As Single = 1)
         dispXLOC = dispLeftMarg + 0.062 * inch
         ' The line is moved only when it stays above the bottom limit (allowedH plus top margin,
         ' less 15); otherwise a page is added and YLOC is not advanced here.

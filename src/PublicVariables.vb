@@ -379,4 +379,323 @@ Partial Module PublicVariables
     ''' </summary>
     Public slidingtable(0 To 13, 0 To 1) As Single
     Public overturningtable(0 To 13, 0 To 1) As Single
+
+    'values the forms, the input and the calculation modules share
+    Public A_s_min As Single
+    Public adjacent_M(0 To 50) As Single
+    Public adjacent_V(0 To 50) As Single
+    Public adjcline_sigma_max As Single
+    Public adjclineD As Single
+    Public adjclinefordisp(100, 2) As Single
+    Public adjclineloc As Single
+    Public adjclinemag As Single
+    Public adjcpoint_sigma_max As Single
+    Public adjcpointD As Single
+    Public adjcpointfordisp(100, 2) As Single
+    Public adjcpointloc As Single
+    Public adjcpointmag As Single
+    Public adjcstrip_sigma_max As Single
+    Public adjcstripD As Single
+    Public adjcstripfordisp(100, 2) As Single
+    Public adjcstriploc As Single
+    Public adjcstripmag As Single
+    Public adjcstripW As Single
+    Public allwBRpres As Single
+    Public analysis As String
+    Public appldBRpres As Single
+    Public axialDL As Single
+    Public axialDL_M(0 To 50) As Single
+    Public axialecc As Single
+    Public axialLL As Single
+    Public axialLL_M(0 To 50) As Single
+    Public B_foot As Single
+    Public backfill_M(0 To 50) As Single
+    Public backfill_V(0 To 50) As Single
+    Public beam_num As Integer
+    Public beamEI() As Single
+    Public beamH() As Single
+    Public beamK(,,) As Single
+    Public beamL() As Single
+    Public bodybot As Single
+    Public bodyleft As Single
+    Public bodyright As Single
+    Public bodytop As Single
+    Public BRresultpos As String
+    Public c As Single
+    Public c_b As Single
+    Public c_b_neg As Single
+    Public check_butt_id As Integer
+    Public CheckUpdate As Integer
+    Public CMUAnalysis As String
+    Public cmufm As Single
+    Public cmugamma As Single
+    Public code As String
+    Public combineSLresF As Boolean
+    Public comp9 As String
+    Public concfc As Single
+    Public concgamma As Single
+    Public CPUid As String
+    Public default_file As Boolean
+    Public dF_adjacent_H As Single
+    Public dF_adjacent_V As Single
+    Public dF_adjcline_H As Single
+    Public dF_adjcline_V As Single
+    Public dF_adjcpoint_H As Single
+    Public dF_adjcpoint_V As Single
+    Public dF_adjcstrip_H As Single
+    Public dF_adjcstrip_V As Single
+    Public dF_axial_V As Single
+    Public dF_backfill_H As Single
+    Public dF_backfill_V As Single
+    Public dF_lateral_H As Single
+    Public dF_passive_H As Single
+    Public dF_seismic_H As Single
+    Public dF_seismic_V As Single
+    Public dF_water_H As Single
+    Public direct_exit As Boolean
+    Public dirpath As String
+    Public dispallowedH As Single
+    Public dispallowedL As Single
+    Public dispBotMarg As Single
+    Public dispLeftMarg As Single
+    Public disppagenumber As Single
+    Public dispRightMarg As Single
+    Public dispTopMarg As Single
+    Public DOF() As Integer
+    Public DOF_D() As Single
+    Public DOF_FEM() As Single
+    Public DOF_K(,) As Single
+    Public DOF_num As Integer
+    Public DOF_Q() As Single
+    Public draw_mode As Integer
+    Public dW_backfill As Single
+    Public dW_footing As Single
+    Public dW_key As Single
+    Public dW_passive As Single
+    Public dW_passive_1 As Single
+    Public dW_stem As Single
+    Public e_BR As Single
+    Public Edu_Email As String
+    Public effk_active As Single
+    Public email9 As String
+    Public errmess As String
+    Public errmessx As Integer
+    Public errmessy As Integer
+    Public F_adjacent_H As Single
+    Public F_adjacent_V As Single
+    Public F_adjcline_H As Single
+    Public F_adjcline_V As Single
+    Public F_adjcpoint_H As Single
+    Public F_adjcpoint_V As Single
+    Public F_adjcstrip_H As Single
+    Public F_adjcstrip_V As Single
+    Public F_adjustedkeypress_H As Single
+    Public F_axialDL_V As Single
+    Public F_axialLL_V As Single
+    Public F_backfill_H As Single
+    Public F_backfill_V As Single
+    Public F_lateral_H As Single
+    Public F_passive_H As Single
+    Public F_seismic_H As Single
+    Public F_seismic_V As Single
+    Public F_water_H As Single
+    Public factored_M(0 To 50) As Single
+    Public factored_M_Neg(0 To 50) As Single
+    Public factored_V(0 To 50) As Single
+    Public factored_V_Neg(0 To 50) As Single
+    Public filename As String
+    Public filepath As String
+    Public footsoilfric As Single
+    Public foottrns_As As Single
+    Public foottrnssize As String
+    Public foottrnsspcg As Single
+    Public forprint(50, 1) As String
+    Public forprintcounter As Integer
+    Public FS_NoSeis As Single
+    Public FS_Seis As Single
+    Public gamma_temp(2, 10) As Single
+    Public gamma_temp2(2, 10) As Single
+    Public gammaD(2, 10) As Single
+    Public gammaE(2, 10) As Single
+    Public gammaF(2, 10) As Single
+    Public gammaH(2, 10) As Single
+    Public gammaL(2, 10) As Single
+    Public globalFEM() As Single
+    Public globalK(,) As Single
+    Public governing As Integer
+    Public headerbot As Single
+    Public headergap As Single
+    Public headerleft As Single
+    Public headerright As Single
+    Public headertop As Single
+    Public heellong_As As Single
+    Public heellong_db As Single
+    Public heellongcvr As Single
+    Public heellongsize As String
+    Public heellongspcg As Single
+    Public ifadjcline As Boolean
+    Public ifadjcpoint As Boolean
+    Public ifadjcstrip As Boolean
+    Public ifbackV As Boolean
+    Public ifbardevtop As Boolean
+    Public iffoottrns As Boolean
+    Public iflatrl As Boolean
+    Public ifnoBRinheeldsgn As Boolean
+    Public ifnopassintoedsgn As Boolean
+    Public ifnoSL As Boolean
+    Public ifpassonlytokey As Boolean
+    Public ifpinned As Boolean
+    Public ifseis As Boolean
+    Public ifstemtrns As Boolean
+    Public ifsurchV As Boolean
+    Public ifWtasDD As Boolean
+    Public inch As Single
+    Public indexchange As Integer
+    Public individualFEM(,) As Single
+    Public k_passive As Single
+    Public K_tr As Single
+    Public keyloc As Single
+    Public keypos As String
+    Public keypressbot As Single
+    Public keypresstop As Single
+    Public L_d_RC As Single
+    Public L_d_RC_neg As Single
+    Public lambda As Single
+    Public lateral_M(0 To 50) As Single
+    Public lateral_V(0 To 50) As Single
+    Public latrlloc1 As Single
+    Public latrlloc2 As Single
+    Public latrlmag As Single
+    Public latrltype As String
+    Public Ld_factor(0 To 50) As Single
+    Public Ld_neg_factor(0 To 50) As Single
+    Public Ldh_factor(0 To 50) As Single
+    Public Ldh_neg_factor(0 To 50) As Single
+    Public Lic_Type As String
+    Public M_ratio As Single
+    Public M_ratio_d As Single
+    Public M_ratio_i As Integer
+    Public M_ratio_neg As Single
+    Public M_ratio_neg_d As Single
+    Public M_ratio_neg_i As Integer
+    Public Machine_Name As String
+    Public max_M_neg As Single
+    Public max_M_pos As Single
+    Public max_V_neg As Single
+    Public max_V_pos As Single
+    Public notDOF() As Integer
+    Public Offline As Boolean
+    Public Online As Boolean
+    Public open_file As Boolean
+    Public open_file_path As String
+    Public Order_ID As String
+    Public P_BR As Single
+    Public passanalysis As String
+    Public passc As Single
+    Public passD As Single
+    Public passEFPgamma As Single
+    Public passgamma As Single
+    Public passignrD As Single
+    Public passive_M(0 To 50) As Single
+    Public passive_V(0 To 50) As Single
+    Public passphi As Single
+    Public Phi_M As Single
+    Public Phi_V As Single
+    Public phn9 As String
+    Public prep9 As String
+    Public prntpagenumber As Single
+    Public pro9 As String
+    Public Psi_e As Single
+    Public Psi_g As Single
+    Public Psi_s As Single
+    Public Psi_s_neg As Single
+    Public Psi_t As Single
+    Public R_FEM() As Single
+    Public R_K(,) As Single
+    Public R_Q() As Single
+    Public rebarfs As Single
+    Public rebarfy As Single
+    Public req_As(0 To 50) As Single
+    Public req_As_neg(0 To 50) As Single
+    Public restd_num As Integer
+    Public restdH() As Single
+    Public restdR(,) As Single
+    Public restraint_M(50, 9) As Single
+    Public restraint_V(50, 9) As Single
+    Public Rho_h As Single
+    Public Rho_h_min As Single
+    Public run_ok As Boolean
+    Public saturgamma As Single
+    Public saturphi As Single
+    Public Sec_Code As String
+    Public sec_num As Integer
+    Public secEI() As Single
+    Public secH() As Single
+    Public secMat(9) As String
+    Public secT() As Single
+    Public seisKh As Single
+    Public seisKv As Single
+    Public seismic_M(0 To 50) As Single
+    Public seismic_V(0 To 50) As Single
+    Public seisphi As Single
+    Public seisSDS As Single
+    Public sq_offset As Single
+    Public stem2long_As As Single
+    Public stem2long_db As Single
+    Public stem2longcvr As Single
+    Public stem2longsize As String
+    Public stem2longspcg As Single
+    Public stem_M(0 To 50) As Single
+    Public stem_M_neg(0 To 50) As Single
+    Public stem_M_points(5, 3) As Single
+    Public stem_Mh(0 To 50) As Single
+    Public stem_Mh_neg(0 To 50) As Single
+    Public stem_V_points(2, 2) As Single
+    Public Stem_Vn(0 To 50) As Single
+    Public Stem_Vn_neg(0 To 50) As Single
+    Public stemconcfc As Single
+    Public stemembed As String
+    Public stemlong_As As Single
+    Public stemlong_db As Single
+    Public stemlongcvr As Single
+    Public stemlongpos As String
+    Public stemlongsize As String
+    Public stemlongspcg As Single
+    Public stemT As Single
+    Public stemtrns_As As Single
+    Public stemtrns_db As Single
+    Public stemtrnssize As String
+    Public stemtrnsspcg As Single
+    Public thetastem As Single
+    Public toelong_As As Single
+    Public toelong_db As Single
+    Public toelongcvr As Single
+    Public toelongsize As String
+    Public toelongspcg As Single
+    Public toplattype As String
+    Public topmoment As Single
+    Public topmoment_M(0 To 50) As Single
+    Public topshear As Single
+    Public topshear_M(0 To 50) As Single
+    Public topshear_V(0 To 50) As Single
+    Public unisurK As Single
+    Public USBperm As Boolean
+    Public USBtemp As Boolean
+    Public V_ratio As Single
+    Public V_ratio_d As Single
+    Public V_ratio_i As Integer
+    Public V_ratio_neg As Single
+    Public V_ratio_neg_d As Single
+    Public V_ratio_neg_i As Integer
+    Public W_backfill As Single
+    Public W_footing As Single
+    Public W_key As Single
+    Public W_passive As Single
+    Public W_passive_1 As Single
+    Public W_stem As Single
+    Public WallType As String
+    Public water_M(0 To 50) As Single
+    Public water_V(0 To 50) As Single
+    Public waterD As Single
+    Public watergamma As Single
 End Module

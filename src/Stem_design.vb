@@ -15,7 +15,6 @@ Partial Module Stem_design
     Dim n_value As Single 'Modular ratio
     Dim Rho_max As Single 'Maximum percentage of rebar area for the section to CMU strain compatibility criteria according to TMS 402
     Dim M_max_base As Single 'Max stem moment at base for the embedded length calculation
-    Dim A_s_possible As Boolean 'Determine if As is possible to be calculated for the given settings
 
     Private Sub RC_stem()
         'This stem design is consistent with the design approach in the PCA Notes 11.5.2
