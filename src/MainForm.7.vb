@@ -351,13 +351,13 @@ Partial Public Class MainForm
 
         If Online = True Then
             If InternetConnection() = True Then
-                url = "http://www.licensing.example/product/RTWall/deactivate.php?orderid=" +
+                url = My.Settings.LicenceServer & "/product/RTWall/deactivate.php?orderid=" +
                   Order_ID + "&code=" + Sec_Code + "&type=i&hid=" + CPUid
 
 
                 Decision = web.DownloadString(url)
                 If Decision = "o" Then
-                    url = "http://www.licensing.example/product/RTWall/activate.php?orderid=" +
+                    url = My.Settings.LicenceServer & "/product/RTWall/activate.php?orderid=" +
                         Order_ID + "&code=" + Sec_Code + "&type=i&hid=" + CPUid
 
                     Dim stream As Stream = web.OpenRead(url)
@@ -388,12 +388,12 @@ Partial Public Class MainForm
 
         If Online = True Then
             If InternetConnection() = True Then
-                url = "http://www.licensing.example/product/RTWall/deactivate.php?orderid=" +
+                url = My.Settings.LicenceServer & "/product/RTWall/deactivate.php?orderid=" +
                         Order_ID + "&code=" + Sec_Code + "&type=i&hid=" + CPUid
 
                 Decision = web.DownloadString(url)
                 If Decision = "o" Then
-                    url = "http://www.licensing.example/product/RTWall/activate.php?orderid=" +
+                    url = My.Settings.LicenceServer & "/product/RTWall/activate.php?orderid=" +
                         Order_ID + "&code=" + Sec_Code + "&type=i&hid=" + CPUid
 
                     Dim stream As Stream = web.OpenRead(url)

@@ -16,7 +16,7 @@ Partial Public Class MainForm
         End If
 
         Dim Client As New System.Net.WebClient
-        Dim url As String = "https://www.secure.licensing.example/product/RTWall/deactivate.php?orderid=" & Order_ID & _
+        Dim url As String = My.Settings.SecureLicenceServer & "/product/RTWall/deactivate.php?orderid=" & Order_ID & _
         "&code=" & Sec_Code & "&type=i" & "&hid=" & CPUid
         Dim con As String = Client.DownloadString(url)
 
@@ -181,7 +181,7 @@ Partial Public Class MainForm
                 Exit Sub
             End If
 
-            Dim url As String = "https://www.secure.licensing.example/product/RTWall/offline.php?orderid=" & Order_ID & _
+            Dim url As String = My.Settings.SecureLicenceServer & "/product/RTWall/offline.php?orderid=" & Order_ID & _
             "&code=" & Sec_Code & "&type=i" & "&hid=" & CPUid & "&offline=0"
             Dim con As String = Client.DownloadString(url)
 

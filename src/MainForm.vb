@@ -16,7 +16,7 @@ Partial Public Class MainForm
     ''' License.txt, the offline checkout files and DefaultInput.txt are all looked for beside the
     ''' executable.
     ''' </summary>
-    Dim appPath As String = IO.Path.GetDirectoryName(Application.ExecutablePath)
+    Dim appPath As String = Path.GetDirectoryName(Application.ExecutablePath)
     Dim grestdH(5) As Single
     Dim arrowcap As CustomLineCap = New AdjustableArrowCap(3, 3)
     Dim arrowcap2 As CustomLineCap = New AdjustableArrowCap(4, 4)
@@ -53,6 +53,7 @@ Partial Public Class MainForm
     End Sub
 
     Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        If Fonts.GlobalFontSettings.FontResolver Is Nothing Then Fonts.GlobalFontSettings.FontResolver = New FontResolver
         ' The form stays hidden until Main_Image has drawn. Resume Next lets Visible = True run
         ' even if a step above fails.
         Visible = False
@@ -68,6 +69,7 @@ Partial Public Class MainForm
         Lic_Type = ""
         indexchange = 0
         check_butt_id = 1
+        draw_mode = 1
         Main_Image()
         Visible = True
     End Sub
@@ -232,7 +234,7 @@ Partial Public Class MainForm
     Public Function InternetConnection() As Boolean
         Try
             Using client = New WebClient()
-                Using stream = client.OpenRead("http://www.google.com")
+                Using stream = client.OpenRead(My.Settings.InternetCheck)
                     Return True
                 End Using
             End Using

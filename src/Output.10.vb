@@ -378,12 +378,13 @@ Partial Public Class Output
 
     Private Sub HeaderPrint(ByVal headergraph As XGraphics) '****************************************************************PDF Header
 
-        ' The bitmap's resolution is raised before drawing because the image is drawn without an
-        ' explicit size, so its placed size comes from pixels and DPI; a higher DPI draws the logo
-        ' smaller.
+        ' The bitmap's resolution is raised before drawing because the logo's placed size comes
+        ' from pixels and DPI (given explicitly, as the PNG stream loses the DPI); a higher DPI
+        ' draws the logo smaller.
         Dim nbm As New Bitmap(My.Resources.PrintLogo)
         nbm.SetResolution(440, 440)
-        headergraph.DrawImage(nbm, LeftMarg + allowedL + 5 - 90, TopMarg - 104)
+        Dim logo As New System.IO.MemoryStream : nbm.Save(logo, Imaging.ImageFormat.Png)
+        headergraph.DrawImage(XImage.FromStream(logo), LeftMarg + allowedL + 5 - 90, TopMarg - 104, nbm.Width * 72 / nbm.HorizontalResolution, nbm.Height * 72 / nbm.VerticalResolution)
         
         If Lic_Type = "Trial" Then
             headergraph.DrawString("RTWall Trial Version Output", HFFont, blackBrush, LeftMarg, TopMarg - 123)

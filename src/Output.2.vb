@@ -461,9 +461,9 @@ Partial Public Class Output
         Dim stemquad() As Point = New Point() {point1, point2, point3, point4}
         ' Any other WallType draws the footing and key but no stem.
         If WallType = "RC_Cant" Then
-            gfx.DrawPolygon(conc_brush, stemquad, XFillMode.Alternate) 'stem
+            gfx.DrawPolygon(conc_brush, stemquad.Select(Function(p) New XPoint(p.X, p.Y)).ToArray, XFillMode.Alternate) 'stem
         ElseIf WallType = "CMU_Cant" Then
-            gfx.DrawPolygon(masn_brush, stemquad, XFillMode.Alternate) 'stem
+            gfx.DrawPolygon(masn_brush, stemquad.Select(Function(p) New XPoint(p.X, p.Y)).ToArray, XFillMode.Alternate) 'stem
         End If
         If ifkey Then
             ' The key hangs below the footing bottom, keyloc in from the toe edge.

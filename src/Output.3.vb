@@ -21,8 +21,8 @@ Partial Public Class Output
         ' backfill pressures and forces are drawn against this line.
         Dim PS_backfill_botR_1 As New Point(XLOC0 + (PublicVariables.toeW + PublicVariables.stemTtoe + PublicVariables.stemT + PublicVariables.stemTheel + PublicVariables.heelW) * SCALER, YLOC0 + PublicVariables.stemH * SCALER)
 
-        gfx.DrawLine(Pen_backfill, PS_backfill_topR, PS_backfill_botR)
-        gfx.DrawLine(Pen_backfill, PS_backfill_botR, PS_backfill_botR_1)
+        gfx.DrawLine(Pen_backfill, PS_backfill_topR.X, PS_backfill_topR.Y, PS_backfill_botR.X, PS_backfill_botR.Y)
+        gfx.DrawLine(Pen_backfill, PS_backfill_botR.X, PS_backfill_botR.Y, PS_backfill_botR_1.X, PS_backfill_botR_1.Y)
 
         '----------draw sigma_h_backfill
         Dim x0, y0 As Single
@@ -49,7 +49,7 @@ Partial Public Class Output
         ' arrow tail back to the top.
         y0 = YLOC0 + (PublicVariables.stemH - PublicVariables.backH - Tan(PublicVariables.alpha * PI / 180) * (PublicVariables.stemTheel + PublicVariables.heelW - tmp)) * SCALER
         gfx.DrawLine(Pen_sigma, x, y, x0, y0)
-        gfx.DrawString(Format(drawbackfill(1, 3), "##0.0") + " psf", regFont, Brushes.Red, x + 5, y)
+        gfx.DrawString(Format(drawbackfill(1, 3), "##0.0") + " psf", regFont, XBrushes.Red, x + 5, y)
         ' y0 is moved to the bottom of the upper segment so the lower loop continues from there.
         ' The water symbol drawn in between does not use y0.
         y0 += drawbackfill(1, 1) * SCALER
@@ -68,7 +68,7 @@ Partial Public Class Output
             PtsWaterSym(0) = P1
             PtsWaterSym(1) = P2
             PtsWaterSym(2) = P3
-            gfx.DrawPolygon(Pen_water, PtsWaterSym)
+            gfx.DrawPolygon(Pen_water, PtsWaterSym.Select(Function(p) New XPoint(p.X, p.Y)).ToArray)
 
             gfx.DrawLine(Pen_water, xw - 14, yw, xw + 14, yw)
             gfx.DrawLine(Pen_water, xw - 7, yw + 4, xw + 7, yw + 4)
@@ -94,7 +94,7 @@ Partial Public Class Output
         End If
         x = x0 + 50
         y = y0 - Tan(drawbackfill(1, 6)) * (x - x0)
-        gfx.DrawString(Format(drawbackfill(1, 3) + drawbackfill(1, 4), "##0.0") + " psf", regFont, Brushes.Red, x + 5, y)
+        gfx.DrawString(Format(drawbackfill(1, 3) + drawbackfill(1, 4), "##0.0") + " psf", regFont, XBrushes.Red, x + 5, y)
         ' The lower envelope starts at the upper segment's final pressure width, not at the wall
         ' line.
         x0 += drawbackfill(1, 3) * (50 / (drawbackfill(1, 3) + drawbackfill(1, 4)))
@@ -115,7 +115,7 @@ Partial Public Class Output
         x = x0
         y = y0 - (drawbackfill(1, 1) + drawbackfill(1, 2)) * SCALER
         draw_dblarrow(gfx, Pen_dimension, x, y, x0, y0, "open", "small")
-        gfx.DrawString(Format(drawbackfill(1, 1) + drawbackfill(1, 2), "##0.00") + " ft", regFont, Brushes.Green, x + 2, y + 0.5 * (y0 - y) - 10)
+        gfx.DrawString(Format(drawbackfill(1, 1) + drawbackfill(1, 2), "##0.00") + " ft", regFont, XBrushes.Green, x + 2, y + 0.5 * (y0 - y) - 10)
 
 
     End Sub
@@ -127,8 +127,8 @@ Partial Public Class Output
         Dim PS_backfill_botR As New Point(XLOC0 + (PublicVariables.toeW + PublicVariables.stemTtoe + PublicVariables.stemT + PublicVariables.stemTheel + PublicVariables.heelW) * SCALER, YLOC0 + (PublicVariables.stemH - PublicVariables.backH - Tan(PublicVariables.alpha * PI / 180) * (PublicVariables.stemTheel + PublicVariables.heelW - tmp)) * SCALER)
         Dim PS_backfill_botR_1 As New Point(XLOC0 + (PublicVariables.toeW + PublicVariables.stemTtoe + PublicVariables.stemT + PublicVariables.stemTheel + PublicVariables.heelW) * SCALER, YLOC0 + PublicVariables.stemH * SCALER)
 
-        gfx.DrawLine(Pen_backfill, PS_backfill_topR, PS_backfill_botR)
-        gfx.DrawLine(Pen_backfill, PS_backfill_botR, PS_backfill_botR_1)
+        gfx.DrawLine(Pen_backfill, PS_backfill_topR.X, PS_backfill_topR.Y, PS_backfill_botR.X, PS_backfill_botR.Y)
+        gfx.DrawLine(Pen_backfill, PS_backfill_botR.X, PS_backfill_botR.Y, PS_backfill_botR_1.X, PS_backfill_botR_1.Y)
 
         '----------draw sigma_h_backfill
         Dim x0, y0 As Single
@@ -149,7 +149,7 @@ Partial Public Class Output
         ' drawn.
         y0 = YLOC0 + (PublicVariables.stemH - PublicVariables.backH - Tan(PublicVariables.alpha * PI / 180) * (PublicVariables.stemTheel + PublicVariables.heelW - tmp)) * SCALER + drawbackfill(1, 1) * SCALER
         gfx.DrawLine(Pen_sigma, x, y, x0, y0)
-        gfx.DrawString(Format(drawbackfill(1, 4), "##0.0") + " psf", regFont, Brushes.Red, x + 5, y)
+        gfx.DrawString(Format(drawbackfill(1, 4), "##0.0") + " psf", regFont, XBrushes.Red, x + 5, y)
         y0 += drawbackfill(1, 2) * SCALER
         Dim dy_total As Single
         Dim xw, yw As Single
@@ -166,7 +166,7 @@ Partial Public Class Output
             PtsWaterSym(0) = P1
             PtsWaterSym(1) = P2
             PtsWaterSym(2) = P3
-            gfx.DrawPolygon(Pen_water, PtsWaterSym)
+            gfx.DrawPolygon(Pen_water, PtsWaterSym.Select(Function(p) New XPoint(p.X, p.Y)).ToArray)
 
             gfx.DrawLine(Pen_water, xw - 14, yw, xw + 14, yw)
             gfx.DrawLine(Pen_water, xw - 7, yw + 4, xw + 7, yw + 4)
@@ -186,7 +186,7 @@ Partial Public Class Output
         End If
         x = x0 + 50
         y = y0 - Tan(drawbackfill(1, 6)) * (x - x0)
-        gfx.DrawString(Format(drawbackfill(1, 4) + drawbackfill(1, 5), "##0.0") + " psf", regFont, Brushes.Red, x + 5, y)
+        gfx.DrawString(Format(drawbackfill(1, 4) + drawbackfill(1, 5), "##0.0") + " psf", regFont, XBrushes.Red, x + 5, y)
         x0 += drawbackfill(1, 4) * (50 / (drawbackfill(1, 4) + drawbackfill(1, 5)))
         y0 = y0 - drawbackfill(1, 3) * SCALER - Tan(drawbackfill(1, 6)) * drawbackfill(1, 4) * (50 / (drawbackfill(1, 4) + drawbackfill(1, 5)))
         gfx.DrawLine(Pen_sigma, x, y, x0, y0)
@@ -201,7 +201,7 @@ Partial Public Class Output
         x = x0
         y = y0 - (drawbackfill(1, 2) + drawbackfill(1, 3)) * SCALER
         draw_dblarrow(gfx, Pen_dimension, x, y, x0, y0, "open", "small")
-        gfx.DrawString(Format(drawbackfill(1, 2) + drawbackfill(1, 3), "##0.00") + " ft", regFont, Brushes.Green, x, y + 0.5 * (y0 - y) - 10)
+        gfx.DrawString(Format(drawbackfill(1, 2) + drawbackfill(1, 3), "##0.00") + " ft", regFont, XBrushes.Green, x, y + 0.5 * (y0 - y) - 10)
 
     End Sub
     Sub draw_backfill_force(ByRef doc As Object, ByRef page As Object, ByVal gfx As XGraphics)
@@ -211,8 +211,8 @@ Partial Public Class Output
         Dim PS_backfill_topR As New Point(XLOC0 + (PublicVariables.toeW + PublicVariables.stemTtoe + PublicVariables.stemT + tmp) * SCALER, YLOC0 + (PublicVariables.stemH - PublicVariables.backH) * SCALER)
         Dim PS_backfill_botR As New Point(XLOC0 + (PublicVariables.toeW + PublicVariables.stemTtoe + PublicVariables.stemT + PublicVariables.stemTheel + PublicVariables.heelW) * SCALER, YLOC0 + (PublicVariables.stemH - PublicVariables.backH - Tan(PublicVariables.alpha * PI / 180) * (PublicVariables.stemTheel + PublicVariables.heelW - tmp)) * SCALER)
         Dim PS_backfill_botR_1 As New Point(XLOC0 + (PublicVariables.toeW + PublicVariables.stemTtoe + PublicVariables.stemT + PublicVariables.stemTheel + PublicVariables.heelW) * SCALER, YLOC0 + PublicVariables.stemH * SCALER)
-        gfx.DrawLine(Pen_backfill, PS_backfill_topR, PS_backfill_botR)
-        gfx.DrawLine(Pen_backfill, PS_backfill_botR, PS_backfill_botR_1)
+        gfx.DrawLine(Pen_backfill, PS_backfill_topR.X, PS_backfill_topR.Y, PS_backfill_botR.X, PS_backfill_botR.Y)
+        gfx.DrawLine(Pen_backfill, PS_backfill_botR.X, PS_backfill_botR.Y, PS_backfill_botR_1.X, PS_backfill_botR_1.Y)
         '----------draw force from backfill
         Dim x, y As Single
         Dim x0, y0 As Single
@@ -227,7 +227,7 @@ Partial Public Class Output
         If drawbackfill(1, 6) <> 0 Then
             Pen_force.DashStyle = XDashStyle.Dash
             draw_arrow(gfx, Pen_force, x, y, x0, y0, "filled", "large")
-            gfx.DrawString(Format(PublicVariables.F_backfill_H, "##0.0") + " lb/ft", regFont, Brushes.Red, x - 35, y + 15)
+            gfx.DrawString(Format(PublicVariables.F_backfill_H, "##0.0") + " lb/ft", regFont, XBrushes.Red, x - 35, y + 15)
 
             x = x0
             ' The vertical component arrow is scaled against the 75-point horizontal arrow so both
@@ -235,7 +235,7 @@ Partial Public Class Output
             ' 75 * 500 / 2000 = 18.75 points.
             y = y0 + 75 / PublicVariables.F_backfill_H * PublicVariables.F_backfill_V
             draw_arrow(gfx, Pen_force, x, y, x0, y0, "filled", "large")
-            gfx.DrawString(Format(-PublicVariables.F_backfill_V, "##0.0") + " lb/ft", regFont, Brushes.Red, x - 40, y - 5)
+            gfx.DrawString(Format(-PublicVariables.F_backfill_V, "##0.0") + " lb/ft", regFont, XBrushes.Red, x - 40, y - 5)
 
         End If
         ' Pen_force is a shared field, and the dashed style set above would otherwise carry over
@@ -248,7 +248,7 @@ Partial Public Class Output
         draw_arrow(gfx, Pen_force, x, y, x0, y0, "filled", "large")
         ' This is the resultant magnitude. For example, 2000 and 500 lb/ft give about 2061.6
         ' lb/ft.
-        gfx.DrawString(Format((PublicVariables.F_backfill_H ^ 2 + PublicVariables.F_backfill_V ^ 2) ^ 0.5, "##0.0") + " lb/ft", regFont, Brushes.Red, x - 35, y - 5)
+        gfx.DrawString(Format((PublicVariables.F_backfill_H ^ 2 + PublicVariables.F_backfill_V ^ 2) ^ 0.5, "##0.0") + " lb/ft", regFont, XBrushes.Red, x - 35, y - 5)
 
         '----------dimension from the bottom
         x0 = XLOC0 + PublicVariables.toeW / 3 * SCALER
@@ -258,7 +258,7 @@ Partial Public Class Output
         x = x0
         y = y0 - PublicVariables.dF_backfill_H * SCALER
         draw_dblarrow(gfx, Pen_dimension, x, y, x0, y0, "open", "small")
-        gfx.DrawString(Format(PublicVariables.dF_backfill_H, "##0.00") + " ft", regFont, Brushes.Green, x, y + 0.5 * (y0 - y) - 10)
+        gfx.DrawString(Format(PublicVariables.dF_backfill_H, "##0.00") + " ft", regFont, XBrushes.Green, x, y + 0.5 * (y0 - y) - 10)
 
     End Sub
     Sub draw_water_sigma(ByRef doc As Object, ByRef page As Object, ByVal gfx As XGraphics)
@@ -268,8 +268,8 @@ Partial Public Class Output
         Dim PS_backfill_topR As New Point(XLOC0 + (PublicVariables.toeW + PublicVariables.stemTtoe + PublicVariables.stemT + tmp) * SCALER, YLOC0 + (PublicVariables.stemH - PublicVariables.backH) * SCALER)
         Dim PS_backfill_botR As New Point(XLOC0 + (PublicVariables.toeW + PublicVariables.stemTtoe + PublicVariables.stemT + PublicVariables.stemTheel + PublicVariables.heelW) * SCALER, YLOC0 + (PublicVariables.stemH - PublicVariables.backH - Tan(PublicVariables.alpha * PI / 180) * (PublicVariables.stemTheel + PublicVariables.heelW - tmp)) * SCALER)
         Dim PS_backfill_botR_1 As New Point(XLOC0 + (PublicVariables.toeW + PublicVariables.stemTtoe + PublicVariables.stemT + PublicVariables.stemTheel + PublicVariables.heelW) * SCALER, YLOC0 + PublicVariables.stemH * SCALER)
-        gfx.DrawLine(Pen_backfill, PS_backfill_topR, PS_backfill_botR)
-        gfx.DrawLine(Pen_backfill, PS_backfill_botR, PS_backfill_botR_1)
+        gfx.DrawLine(Pen_backfill, PS_backfill_topR.X, PS_backfill_topR.Y, PS_backfill_botR.X, PS_backfill_botR.Y)
+        gfx.DrawLine(Pen_backfill, PS_backfill_botR.X, PS_backfill_botR.Y, PS_backfill_botR_1.X, PS_backfill_botR_1.Y)
         '----------draw sigma_h_water
         Dim x0, y0 As Single
         Dim x, y As Single
@@ -295,11 +295,11 @@ Partial Public Class Output
             y0 = YLOC0 + (PublicVariables.stemH + PublicVariables.footT - drawwater(1, 1)) * SCALER
         End If
         gfx.DrawLine(Pen_sigma, x, y, x0, y0)
-        gfx.DrawString(Format(drawwater(1, 2), "##0.0") + " psf", regFont, Brushes.Red, x + 5, y)
+        gfx.DrawString(Format(drawwater(1, 2), "##0.0") + " psf", regFont, XBrushes.Red, x + 5, y)
         x0 = XLOC0 + PublicVariables.toeW / 3 * SCALER
         x = x0
         draw_dblarrow(gfx, Pen_dimension, x, y, x0, y0, "open", "small")
-        gfx.DrawString(Format(drawwater(1, 1), "##0.00") + " ft", regFont, Brushes.Green, x, y + 0.5 * (y0 - y) - 10)
+        gfx.DrawString(Format(drawwater(1, 1), "##0.00") + " ft", regFont, XBrushes.Green, x, y + 0.5 * (y0 - y) - 10)
 
     End Sub
     Sub draw_water_force(ByRef doc As Object, ByRef page As Object, ByVal gfx As XGraphics)
@@ -309,8 +309,8 @@ Partial Public Class Output
         Dim PS_backfill_topR As New Point(XLOC0 + (PublicVariables.toeW + PublicVariables.stemTtoe + PublicVariables.stemT + tmp) * SCALER, YLOC0 + (PublicVariables.stemH - PublicVariables.backH) * SCALER)
         Dim PS_backfill_botR As New Point(XLOC0 + (PublicVariables.toeW + PublicVariables.stemTtoe + PublicVariables.stemT + PublicVariables.stemTheel + PublicVariables.heelW) * SCALER, YLOC0 + (PublicVariables.stemH - PublicVariables.backH - Tan(PublicVariables.alpha * PI / 180) * (PublicVariables.stemTheel + PublicVariables.heelW - tmp)) * SCALER)
         Dim PS_backfill_botR_1 As New Point(XLOC0 + (PublicVariables.toeW + PublicVariables.stemTtoe + PublicVariables.stemT + PublicVariables.stemTheel + PublicVariables.heelW) * SCALER, YLOC0 + PublicVariables.stemH * SCALER)
-        gfx.DrawLine(Pen_backfill, PS_backfill_topR, PS_backfill_botR)
-        gfx.DrawLine(Pen_backfill, PS_backfill_botR, PS_backfill_botR_1)
+        gfx.DrawLine(Pen_backfill, PS_backfill_topR.X, PS_backfill_topR.Y, PS_backfill_botR.X, PS_backfill_botR.Y)
+        gfx.DrawLine(Pen_backfill, PS_backfill_botR.X, PS_backfill_botR.Y, PS_backfill_botR_1.X, PS_backfill_botR_1.Y)
         '----------draw force from water
         Dim x, y As Single
         Dim x0, y0 As Single
@@ -319,7 +319,7 @@ Partial Public Class Output
         y0 = YLOC0 + (PublicVariables.stemH + PublicVariables.footT - PublicVariables.dF_water_H) * SCALER
         y = y0
         draw_arrow(gfx, Pen_force, x, y, x0, y0, "filled", "large")
-        gfx.DrawString(Format(PublicVariables.F_water_H, "##0.0") + " lb/ft", regFont, Brushes.Red, x - 35, y - 5)
+        gfx.DrawString(Format(PublicVariables.F_water_H, "##0.0") + " lb/ft", regFont, XBrushes.Red, x - 35, y - 5)
 
         '----------dimension from the bottom
         x0 = XLOC0 + PublicVariables.toeW / 3 * SCALER
@@ -327,7 +327,7 @@ Partial Public Class Output
         x = x0
         y = y0 - PublicVariables.dF_water_H * SCALER
         draw_dblarrow(gfx, Pen_dimension, x, y, x0, y0, "open", "small")
-        gfx.DrawString(Format(PublicVariables.dF_water_H, "##0.00") + " ft", regFont, Brushes.Green, x, y + 0.5 * (y0 - y) - 10)
+        gfx.DrawString(Format(PublicVariables.dF_water_H, "##0.00") + " ft", regFont, XBrushes.Green, x, y + 0.5 * (y0 - y) - 10)
     End Sub
     Sub draw_passive_sigma(ByRef doc As Object, ByRef page As Object, ByVal gfx As XGraphics)
         Dim x0, y0 As Single
@@ -387,13 +387,13 @@ Partial Public Class Output
         gfx.DrawLine(Pen_sigma, x, y, x0_old, y0)
         If PublicVariables.ifkey = False Or PublicVariables.ifkey And PublicVariables.ifpassonlytokey = False Then
             gfx.DrawLine(Pen_sigma, x0, y, x0, y0)
-            gfx.DrawString(Format(drawpassive(1, 3), "##0.0") + " psf", regFont, Brushes.Red, x - 40, y)
+            gfx.DrawString(Format(drawpassive(1, 3), "##0.0") + " psf", regFont, XBrushes.Red, x - 40, y)
         Else
             gfx.DrawLine(Pen_sigma, x0, y, x0, y0)
             ' The top pressure is labelled at the key top (y0) and the bottom pressure at the key
             ' bottom (y).
-            gfx.DrawString(Format(drawpassive(1, 3), "##0.0") + " psf", regFont, Brushes.Red, x - 40, y0)
-            gfx.DrawString(Format(drawpassive(1, 4), "##0.0") + " psf", regFont, Brushes.Red, x - 40, y)
+            gfx.DrawString(Format(drawpassive(1, 3), "##0.0") + " psf", regFont, XBrushes.Red, x - 40, y0)
+            gfx.DrawString(Format(drawpassive(1, 4), "##0.0") + " psf", regFont, XBrushes.Red, x - 40, y)
         End If
         ' The dimension is placed on the heel side, opposite the passive diagram drawn left of the
         ' toe.
@@ -401,10 +401,10 @@ Partial Public Class Output
         x = x0
         draw_dblarrow(gfx, Pen_dimension, x, y, x0, y0, "open", "small")
         If PublicVariables.ifkey = False Or PublicVariables.ifkey And PublicVariables.ifpassonlytokey = False Then
-            gfx.DrawString(Format(drawpassive(1, 1), "##0.00") + " ft", regFont, Brushes.Green, x, y + 0.5 * (y0 - y) - 10)
+            gfx.DrawString(Format(drawpassive(1, 1), "##0.00") + " ft", regFont, XBrushes.Green, x, y + 0.5 * (y0 - y) - 10)
         Else
             ' In the key-only case the dimension is the key depth, not drawpassive(1, 1).
-            gfx.DrawString(Format(PublicVariables.keyD, "##0.00") + " ft", regFont, Brushes.Green, x, y + 0.5 * (y0 - y) - 10)
+            gfx.DrawString(Format(PublicVariables.keyD, "##0.00") + " ft", regFont, XBrushes.Green, x, y + 0.5 * (y0 - y) - 10)
         End If
     End Sub
 

@@ -16,7 +16,7 @@ Partial Public Class Output
         fy1 = fy0
         draw_arrow(gfx, Pen_force, fx0, fy0, fx1, fy1, "filled", "large")
         ' The magnitude is printed unsigned, and the arrow always points right at the toe tip.
-        gfx.DrawString(Format(Math.Abs(F_passive_H), "##0.0") & " lb/ft", regFont, Brushes.Red, fx0 - 15, fy0 - 5)
+        gfx.DrawString(Format(Math.Abs(F_passive_H), "##0.0") & " lb/ft", regFont, XBrushes.Red, fx0 - 15, fy0 - 5)
 
         'arm
         fx1 = XLOC0 + (toeW + stemTtoe + stemT + stemTheel + heelW / 3) * SCALER
@@ -24,7 +24,7 @@ Partial Public Class Output
         fx0 = fx1
         fy0 = fy1 - dF_passive_H * SCALER
         draw_dblarrow(gfx, Pen_dimension, fx0, fy0, fx1, fy1, "open", "small")
-        gfx.DrawString(Format(Math.Abs(dF_passive_H), "##0.00") & " ft", regFont, Brushes.Green, fx0, fy0 + 0.5 * (fy1 - fy0) - 10)
+        gfx.DrawString(Format(Math.Abs(dF_passive_H), "##0.00") & " ft", regFont, XBrushes.Green, fx0, fy0 + 0.5 * (fy1 - fy0) - 10)
     End Sub
 
 
@@ -46,8 +46,8 @@ Partial Public Class Output
 
         fp3 = New Point(XLOC0 + (toeW + stemTtoe + stemT + stemTheel + heelW) * SCALER, YLOC0 + stemH * SCALER)
 
-        gfx.DrawLine(Pen_backfill, fp1, fp2)
-        gfx.DrawLine(Pen_backfill, fp2, fp3)
+        gfx.DrawLine(Pen_backfill, fp1.X, fp1.Y, fp2.X, fp2.Y)
+        gfx.DrawLine(Pen_backfill, fp2.X, fp2.Y, fp3.X, fp3.Y)
 
         'surcharge sigma
         fx0 = XLOC0 + (toeW + stemTtoe + stemT + stemTheel + heelW) * SCALER
@@ -76,13 +76,13 @@ Partial Public Class Output
         ' This uses fx1 and fy1 from the last loop pass, so the line joins the arrow tails from
         ' the bottom back up to the top.
         gfx.DrawLine(Pen_sigma, fx1, fy1, fx1, fy1 - drawHeight)
-        gfx.DrawString(Format(drawsurcharge, "##0.0") & " psf", regFont, Brushes.Red, fx1 + 5, fy1 - drawHeight / 2 - 10)
+        gfx.DrawString(Format(drawsurcharge, "##0.0") & " psf", regFont, XBrushes.Red, fx1 + 5, fy1 - drawHeight / 2 - 10)
 
         'surcharge arm
         fx0 = XLOC0 + toeW / 3 * SCALER
         fx1 = fx0
         draw_dblarrow(gfx, Pen_dimension, fx1, fy1, fx0, fy1 - drawHeight, "open", "small")
-        gfx.DrawString(Format(drawHeight / SCALER, "##0.00") & " ft", regFont, Brushes.Green, fx1, fy1 - drawHeight / 2 - 10)
+        gfx.DrawString(Format(drawHeight / SCALER, "##0.00") & " ft", regFont, XBrushes.Green, fx1, fy1 - drawHeight / 2 - 10)
     End Sub
 
 
@@ -98,8 +98,8 @@ Partial Public Class Output
                         YLOC0 + (stemH - backH - Math.Tan(alpha * Math.PI / 180) * (stemTheel + heelW - backStillL)) * SCALER)
         fp3 = New Point(XLOC0 + (toeW + stemTtoe + stemT + stemTheel + heelW) * SCALER, YLOC0 + stemH * SCALER)
 
-        gfx.DrawLine(Pen_backfill, fp1, fp2)
-        gfx.DrawLine(Pen_backfill, fp2, fp3)
+        gfx.DrawLine(Pen_backfill, fp1.X, fp1.Y, fp2.X, fp2.Y)
+        gfx.DrawLine(Pen_backfill, fp2.X, fp2.Y, fp3.X, fp3.Y)
 
         'surcharge force
         fx0 = XLOC0 + (toeW + stemTtoe + stemT + stemTheel + heelW) * SCALER + 75
@@ -107,7 +107,7 @@ Partial Public Class Output
         fy0 = YLOC0 + (stemH + footT - dF_surcharge_H) * SCALER
         fy1 = fy0
         draw_arrow(gfx, Pen_force, fx0, fy0, fx1, fy1, "filled", "large")
-        gfx.DrawString(Format(F_surcharge_H, "##0.0") & " lb/ft", regFont, Brushes.Red, fx0 - 35, fy0 - 5)
+        gfx.DrawString(Format(F_surcharge_H, "##0.0") & " lb/ft", regFont, XBrushes.Red, fx0 - 35, fy0 - 5)
 
         'surcharge arm
         fx1 = XLOC0 + toeW / 3 * SCALER
@@ -115,7 +115,7 @@ Partial Public Class Output
         fx0 = fx1
         fy0 = fy1 - dF_surcharge_H * SCALER
         draw_dblarrow(gfx, Pen_dimension, fx0, fy0, fx1, fy1, "open", "small")
-        gfx.DrawString(Format(dF_surcharge_H, "##0.00") & " ft", regFont, Brushes.Green, fx0, fy0 + (fy1 - fy0) * 0.5 - 10)
+        gfx.DrawString(Format(dF_surcharge_H, "##0.00") & " ft", regFont, XBrushes.Green, fx0, fy0 + (fy1 - fy0) * 0.5 - 10)
 
         'V surcharge force  
         fx0 = XLOC0 + dF_surcharge_V * SCALER
@@ -123,7 +123,7 @@ Partial Public Class Output
         fy0 = YLOC0 + (stemH - backH - Math.Tan(alpha * Math.PI / 180) * (stemTheel + heelW - backStillL) * 0.5) * SCALER - 75
         fy1 = fy0 + 75
         draw_arrow(gfx, Pen_force, fx0, fy0, fx1, fy1, "filled", "large")
-        gfx.DrawString(Format(Math.Abs(F_surcharge_V), "##0.0") & " lb/ft", regFont, Brushes.Red, fx0 + 5, fy0 + 10)
+        gfx.DrawString(Format(Math.Abs(F_surcharge_V), "##0.0") & " lb/ft", regFont, XBrushes.Red, fx0 + 5, fy0 + 10)
 
         'V surcharge arm
         fx1 = XLOC0
@@ -131,7 +131,7 @@ Partial Public Class Output
         fx0 = XLOC0 + dF_surcharge_V * SCALER
         fy0 = fy1
         draw_dblarrow(gfx, Pen_dimension, fx0, fy0, fx1, fy1, "open", "small")
-        gfx.DrawString(Format(dF_surcharge_V, "##0.00") & " ft", regFont, Brushes.Green, fx1 + (fx0 - fx1) * 0.5 - 25, fy0 - 5)
+        gfx.DrawString(Format(dF_surcharge_V, "##0.00") & " ft", regFont, XBrushes.Green, fx1 + (fx0 - fx1) * 0.5 - 25, fy0 - 5)
     End Sub
     Public Sub draw_lateral_sigma(ByRef doc As PdfDocument, ByRef page As PdfPage, ByVal gfx As XGraphics)
         Dim fx_bottom, fy_bottom, fx_top, fy_top, fx0, fx1, fy0, fy1 As Single
@@ -160,7 +160,7 @@ Partial Public Class Output
             If (i < 6) Then gfx.DrawLine(Pen_sigma, fx_bottom - 30, fy_bottom, fx1 - 30, fy1)
         Next
 
-        gfx.DrawString(Format(Math.Abs(latrlmag), "##0.0") & " psf", regFont, Brushes.Red, fx_top - 40, fy_top + (latrlloc2 - latrlloc1) * SCALER + 10)
+        gfx.DrawString(Format(Math.Abs(latrlmag), "##0.0") & " psf", regFont, XBrushes.Red, fx_top - 40, fy_top + (latrlloc2 - latrlloc1) * SCALER + 10)
 
         'Draw latreal load1 arm
         If latrlloc1 > 0 Then
@@ -170,7 +170,7 @@ Partial Public Class Output
             fy0 = fy_top
             fy1 = YLOC0
             draw_dblarrow(gfx, Pen_dimension, fx0, fy0, fx1, fy1, "open", "small")
-            gfx.DrawString(Format(latrlloc1, "##0.00") & " ft", regFont, Brushes.Green, fx0 - 40, fy0 + (fy1 - fy0) * 0.5)
+            gfx.DrawString(Format(latrlloc1, "##0.00") & " ft", regFont, XBrushes.Green, fx0 - 40, fy0 + (fy1 - fy0) * 0.5)
         End If
 
         'Draw latreal load2 arm
@@ -179,7 +179,7 @@ Partial Public Class Output
         fy0 = YLOC0 + latrlloc2 * SCALER
         fy1 = YLOC0 + latrlloc1 * SCALER
         draw_dblarrow(gfx, Pen_dimension, fx0, fy0, fx1, fy1, "open", "small")
-        gfx.DrawString(Format(latrlloc2 - latrlloc1, "##0.00") & " ft", regFont, Brushes.Green, fx0 - 35, fy0 + (fy1 - fy0) * 0.5)
+        gfx.DrawString(Format(latrlloc2 - latrlloc1, "##0.00") & " ft", regFont, XBrushes.Green, fx0 - 35, fy0 + (fy1 - fy0) * 0.5)
     End Sub
 
     Public Sub draw_lateral_force(ByRef doc As PdfDocument, ByRef page As PdfPage, ByVal gfx As XGraphics)
@@ -200,7 +200,7 @@ Partial Public Class Output
         Else
             draw_arrow(gfx, Pen_force, fx0, fy0, fx1, fy1, "filled", "large")
         End If
-        gfx.DrawString(Format(Math.Abs(F_lateral_H), "##0.0") & " lb/ft", regFont, Brushes.Red, fx0 - 10, fy0 - 10)
+        gfx.DrawString(Format(Math.Abs(F_lateral_H), "##0.0") & " lb/ft", regFont, XBrushes.Red, fx0 - 10, fy0 - 10)
 
         'lateral arm
         fx0 = fx0 - 40
@@ -208,7 +208,7 @@ Partial Public Class Output
         fy1 = YLOC0 + (stemH + footT) * SCALER
         fy0 = fy1 - dF_lateral_H * SCALER
         draw_dblarrow(gfx, Pen_dimension, fx1, fy0, fx0, fy1, "open", "small")
-        gfx.DrawString(Format(dF_lateral_H, "##0.00") & " ft", regFont, Brushes.Green, fx1 - 40, fy0 + 0.5 * dF_lateral_H * SCALER - 10)
+        gfx.DrawString(Format(dF_lateral_H, "##0.00") & " ft", regFont, XBrushes.Green, fx1 - 40, fy0 + 0.5 * dF_lateral_H * SCALER - 10)
     End Sub
 
     Public Sub draw_axial_force(ByRef doc As PdfDocument, ByRef page As PdfPage, ByVal gfx As XGraphics)
@@ -220,8 +220,8 @@ Partial Public Class Output
             fy1 = YLOC0
             fy0 = fy1 - 75
             draw_arrow(gfx, Pen_force, fx1, fy0, fx0, fy1, "filled", "large")
-            gfx.DrawString("DL = " & Format(Math.Abs(F_axialDL_V), "##0.0") & " lb/ft", regFont, Brushes.Red, fx1 + 5, fy0 + 15)
-            gfx.DrawString("LL = " & Format(Math.Abs(F_axialLL_V), "##0.0") & " lb/ft", regFont, Brushes.Red, fx1 + 5, fy0 + 35)
+            gfx.DrawString("DL = " & Format(Math.Abs(F_axialDL_V), "##0.0") & " lb/ft", regFont, XBrushes.Red, fx1 + 5, fy0 + 15)
+            gfx.DrawString("LL = " & Format(Math.Abs(F_axialLL_V), "##0.0") & " lb/ft", regFont, XBrushes.Red, fx1 + 5, fy0 + 35)
 
             'axial arm
             fx1 = XLOC0
@@ -229,7 +229,7 @@ Partial Public Class Output
             fx0 = XLOC0 + dF_axial_V * SCALER
             fy0 = fy1
             draw_dblarrow(gfx, Pen_dimension, fx0, fy0, fx1, fy1, "open", "small")
-            gfx.DrawString(Format(dF_axial_V, "##0.00") & " ft", regFont, Brushes.Green, fx1 + 0.5 * dF_axial_V * SCALER - 20, fy0 - 5)
+            gfx.DrawString(Format(dF_axial_V, "##0.00") & " ft", regFont, XBrushes.Green, fx1 + 0.5 * dF_axial_V * SCALER - 20, fy0 - 5)
         End If
 
         If topshear <> 0 Then
@@ -245,7 +245,7 @@ Partial Public Class Output
             Else
                 draw_arrow(gfx, Pen_force, fx1, fy1, fx0, fy0, "filled", "large")
             End If
-            gfx.DrawString("V = " & Format(Math.Abs(topshear), "##0.0") & " lb/ft", regFont, Brushes.Red, fx0 + 5, fy0 + 5)
+            gfx.DrawString("V = " & Format(Math.Abs(topshear), "##0.0") & " lb/ft", regFont, XBrushes.Red, fx0 + 5, fy0 + 5)
 
 
             'h
@@ -254,7 +254,7 @@ Partial Public Class Output
             fx0 = XLOC0 - 20
             fy0 = YLOC0 + (stemH + footT) * SCALER
             draw_dblarrow(gfx, Pen_dimension, fx0, fy0, fx1, fy1, "open", "small")
-            gfx.DrawString(Format(stemH + footT, "##0.00") & " ft", regFont, Brushes.Green, fx1 - 60, fy1 + 0.5 * stemH * SCALER)
+            gfx.DrawString(Format(stemH + footT, "##0.00") & " ft", regFont, XBrushes.Green, fx1 - 60, fy1 + 0.5 * stemH * SCALER)
 
         End If
 
@@ -275,7 +275,7 @@ Partial Public Class Output
             End If
 
             draw_arrowarc(gfx, Pen_force, fx0, fy0, starta, sweepa, "filled", "large")
-            gfx.DrawString("M = " & Format(Math.Abs(topmoment), "##0.0") & " lbs-ft/ft", regFont, Brushes.Red, fx0 - 90, fy0 + 10)
+            gfx.DrawString("M = " & Format(Math.Abs(topmoment), "##0.0") & " lbs-ft/ft", regFont, XBrushes.Red, fx0 - 90, fy0 + 10)
         End If
     End Sub
     Public Sub draw_adjacent_horizontal_sigma(ByRef doc As PdfDocument, ByRef page As PdfPage, ByVal gfx As XGraphics, ByRef kk As Integer)
@@ -329,36 +329,36 @@ Partial Public Class Output
                 ' before it, and only once. At ii = 1 this reads row 0, so that row must hold a
                 ' value.
                 If adjcstripfordisp(ii, 2) < adjcstripfordisp(ii - 1, 2) And printsignmax = False Then
-                    gfx.DrawString(Format(adjcstrip_sigma_max, "##0.0") & " psf", regFont, Brushes.Red, fx0 + 5, fy0 - 5)
+                    gfx.DrawString(Format(adjcstrip_sigma_max, "##0.0") & " psf", regFont, XBrushes.Red, fx0 + 5, fy0 - 5)
                     printsignmax = True
                 End If
                 If ii = 20 Then
-                    gfx.DrawString(Format(adjcstripfordisp(ii, 2), "##0.0") & " psf", regFont, Brushes.Red, fx0 + 5, fy0 + 5)
+                    gfx.DrawString(Format(adjcstripfordisp(ii, 2), "##0.0") & " psf", regFont, XBrushes.Red, fx0 + 5, fy0 + 5)
                 End If
 
             ElseIf kk = 2 Then
                 If adjclinefordisp(ii, 2) < adjclinefordisp(ii - 1, 2) And printsignmax = False Then
-                    gfx.DrawString(Format(adjcline_sigma_max, "##0.0") & " psf", regFont, Brushes.Red, fx0 + 5, fy0 - 5)
+                    gfx.DrawString(Format(adjcline_sigma_max, "##0.0") & " psf", regFont, XBrushes.Red, fx0 + 5, fy0 - 5)
                     printsignmax = True
                 End If
                 If ii = 20 Then
-                    gfx.DrawString(Format(adjclinefordisp(ii, 2), "##0.0") & " psf", regFont, Brushes.Red, fx0 + 5, fy0 + 5)
+                    gfx.DrawString(Format(adjclinefordisp(ii, 2), "##0.0") & " psf", regFont, XBrushes.Red, fx0 + 5, fy0 + 5)
                 End If
 
             ElseIf kk = 3 Then
                 If adjcpointfordisp(ii, 2) < adjcpointfordisp(ii - 1, 2) And printsignmax = False Then
-                    gfx.DrawString(Format(adjcpoint_sigma_max, "##0.0") & " psf", regFont, Brushes.Red, fx0 + 5, fy0 - 5)
+                    gfx.DrawString(Format(adjcpoint_sigma_max, "##0.0") & " psf", regFont, XBrushes.Red, fx0 + 5, fy0 - 5)
                     printsignmax = True
                 End If
                 If ii = 20 Then
-                    gfx.DrawString(Format(adjcpointfordisp(ii, 2), "##0.0") & " psf", regFont, Brushes.Red, fx0 + 5, fy0 + 5)
+                    gfx.DrawString(Format(adjcpointfordisp(ii, 2), "##0.0") & " psf", regFont, XBrushes.Red, fx0 + 5, fy0 + 5)
                 End If
             End If
 
 
         Next
         ' The 21 points are joined with a smoothed curve rather than straight segments.
-        gfx.DrawCurve(Pen_sigma, fp.ToArray)
+        gfx.DrawCurve(Pen_sigma, fp.Select(Function(p) New XPoint(p.X, p.Y)).ToArray)
 
         'adjcstrip arm
         fx1 = XLOC0 + toeW / 3 * SCALER
@@ -373,11 +373,11 @@ Partial Public Class Output
         If kk = 1 Then
             ' The label is the depth of the 20th sample below the load. It equals the drawn span
             ' only when the samples reach the footing or key bottom.
-            gfx.DrawString(Format(adjcstripfordisp(20, 1), "##0.00") & " ft", regFont, Brushes.Green, fx0, fy1 + (fy0 - fy1) * 0.5 - 10)
+            gfx.DrawString(Format(adjcstripfordisp(20, 1), "##0.00") & " ft", regFont, XBrushes.Green, fx0, fy1 + (fy0 - fy1) * 0.5 - 10)
         ElseIf kk = 2 Then
-            gfx.DrawString(Format(adjclinefordisp(20, 1), "##0.00") & " ft", regFont, Brushes.Green, fx0, fy1 + (fy0 - fy1) * 0.5 - 10)
+            gfx.DrawString(Format(adjclinefordisp(20, 1), "##0.00") & " ft", regFont, XBrushes.Green, fx0, fy1 + (fy0 - fy1) * 0.5 - 10)
         ElseIf kk = 3 Then
-            gfx.DrawString(Format(adjcpointfordisp(20, 1), "##0.00") & " ft", regFont, Brushes.Green, fx0, fy1 + (fy0 - fy1) * 0.5 - 10)
+            gfx.DrawString(Format(adjcpointfordisp(20, 1), "##0.00") & " ft", regFont, XBrushes.Green, fx0, fy1 + (fy0 - fy1) * 0.5 - 10)
         End If
 
 
@@ -407,7 +407,7 @@ Partial Public Class Output
         fy0 = fy1
         fx0 = fx1 + 50
         draw_arrow(gfx, Pen_force, fx0, fy0, fx1, fy1, "filled", "large")
-        gfx.DrawString(Format(Math.Abs(drawF), "##0.0") & " lb/ft", regFont, Brushes.Red, fx0 - 35, fy0 - 5)
+        gfx.DrawString(Format(Math.Abs(drawF), "##0.0") & " lb/ft", regFont, XBrushes.Red, fx0 - 35, fy0 - 5)
 
         'adjcstrip arm
         fx1 = XLOC0 + toeW / 3 * SCALER
@@ -416,7 +416,7 @@ Partial Public Class Output
         ' fy0 still holds the force level set above, so this dimension runs from the force line
         ' down to the footing bottom.
         draw_dblarrow(gfx, Pen_dimension, fx0, fy0, fx1, fy1, "open", "small")
-        gfx.DrawString(Format(drawD, "##0.00") & " ft", regFont, Brushes.Green, fx0 + 2, fy0 + 0.5 * (fy1 - fy0))
+        gfx.DrawString(Format(drawD, "##0.00") & " ft", regFont, XBrushes.Green, fx0 + 2, fy0 + 0.5 * (fy1 - fy0))
 
     End Sub
 

@@ -47,11 +47,11 @@ Partial Public Class Output
         x1 = XLOC0 + (toeW + stemTtoe + stemT + loc) * SCALER
         y1 = YLOC0 + (stemH - backH + D) * SCALER
         If keytext = "Strip" Then
-            gfx.DrawString(Format(Abs(mag), "##0.0") & " psf", regFont, Brushes.Red, x1 + 0.5 * W * SCALER - 30, y1 - 40)
+            gfx.DrawString(Format(Abs(mag), "##0.0") & " psf", regFont, XBrushes.Red, x1 + 0.5 * W * SCALER - 30, y1 - 40)
         ElseIf keytext = "Line" Then
-            gfx.DrawString(Format(Abs(mag), "##0.0") & " plf", regFont, Brushes.Red, x1 + 0.5 * W * SCALER - 30, y1 - 40)
+            gfx.DrawString(Format(Abs(mag), "##0.0") & " plf", regFont, XBrushes.Red, x1 + 0.5 * W * SCALER - 30, y1 - 40)
         ElseIf keytext = "Point" Then
-            gfx.DrawString(Format(Abs(mag), "##0.0") & " lbs", regFont, Brushes.Red, x1 + 0.5 * W * SCALER - 30, y1 - 40)
+            gfx.DrawString(Format(Abs(mag), "##0.0") & " lbs", regFont, XBrushes.Red, x1 + 0.5 * W * SCALER - 30, y1 - 40)
         End If
         xdist = loc : xfill2 = H1 * (backH - D + footT)
         If xdist >= xfill2 Then
@@ -70,9 +70,9 @@ Partial Public Class Output
 
         Pen_sigma.DashStyle = XDashStyle.Solid
         gfx.DrawLine(Pen_sigma, x1 - 10, y1 + 10, x1 - 25, y1 + 10)
-        gfx.DrawString("1", regFont, Brushes.Red, x1 - 20, y1 + 7)
+        gfx.DrawString("1", regFont, XBrushes.Red, x1 - 20, y1 + 7)
         gfx.DrawLine(Pen_sigma, x1 - 25, y1 + 10, x1 - 25, y1 + 10 + 1 / H1 * 15)
-        gfx.DrawString(Str(1 / H1), regFont, Brushes.Red, (x1 - 20 - 1 / H1 * 15), y1 + 10 + 0.7 / H1 * 15)
+        gfx.DrawString(Str(1 / H1), regFont, XBrushes.Red, (x1 - 20 - 1 / H1 * 15), y1 + 10 + 0.7 / H1 * 15)
 
         ' ycomp1 gains only the part of the load width that lies over the heel: all of W, the part
         ' up to the heel end, or nothing.
@@ -111,14 +111,14 @@ Partial Public Class Output
             ' mag*W/(W + 2*xfill2). For example, 200 psf over 4 ft with xfill2 = 4 ft gives
             ' 200*4/12 = 66.7 psf. Line and point loads spread over 2*xfill2 only, so an xfill2 of
             ' zero gives an infinite value rather than an exception.
-            gfx.DrawString(Format(Abs(mag * W / (2 * xfill2 + W)), "##0.0") & " psf", regFont, Brushes.Red, x2 + 0.5 * ycomp1 * SCALER - 20, y2 - 18)
+            gfx.DrawString(Format(Abs(mag * W / (2 * xfill2 + W)), "##0.0") & " psf", regFont, XBrushes.Red, x2 + 0.5 * ycomp1 * SCALER - 20, y2 - 18)
         ElseIf keytext = "Line" Then
-            gfx.DrawString(Format(Abs(mag / (2 * xfill2)), "##0.0") & " psf", regFont, Brushes.Red, x2 + 0.5 * ycomp1 * SCALER - 20, y2 - 18) 'effective strip width for line should be zero
+            gfx.DrawString(Format(Abs(mag / (2 * xfill2)), "##0.0") & " psf", regFont, XBrushes.Red, x2 + 0.5 * ycomp1 * SCALER - 20, y2 - 18) 'effective strip width for line should be zero
         ElseIf keytext = "Point" Then
-            gfx.DrawString(Format(Abs(mag / (2 * xfill2)), "##0.0") & " plf", regFont, Brushes.Red, x2 + 0.5 * ycomp1 * SCALER - 20, y2 - 18)
+            gfx.DrawString(Format(Abs(mag / (2 * xfill2)), "##0.0") & " plf", regFont, XBrushes.Red, x2 + 0.5 * ycomp1 * SCALER - 20, y2 - 18)
         End If
         draw_dblarrow(gfx, Pen_dimension, x2, y2 + 25, x2 + ycomp1 * SCALER, y2 + 25, "open", "small")
-        gfx.DrawString(Format(ycomp1, "##0.00") & " ft", regFont, Brushes.Green, (x2 + 0.5 * ycomp1 * SCALER - 20), y2 + 22)
+        gfx.DrawString(Format(ycomp1, "##0.00") & " ft", regFont, XBrushes.Green, (x2 + 0.5 * ycomp1 * SCALER - 20), y2 + 22)
 
         draw_arrow(gfx, Pen_sigma, x2, y2 - 15, x2, y2, "filled", "small")
         ' Arrows are placed every 15 points. Floor drops the last partial gap, so 50 points gives
@@ -143,19 +143,19 @@ Partial Public Class Output
         ' from the displayed depth so the label matches.
         If ifkey = True And ifadjustkeypress = False Then
             If kk = 1 Then
-                gfx.DrawString(Format(adjcstripfordisp(20, 1) - keyD, "##0.00") & " ft", regFont, Brushes.Green, x1 + 3, y1 + 0.5 * (y2 - y1) - 10)
+                gfx.DrawString(Format(adjcstripfordisp(20, 1) - keyD, "##0.00") & " ft", regFont, XBrushes.Green, x1 + 3, y1 + 0.5 * (y2 - y1) - 10)
             ElseIf kk = 2 Then 'line load
-                gfx.DrawString(Format(adjclinefordisp(20, 1) - keyD, "##0.00") & " ft", regFont, Brushes.Green, x1 + 3, y1 + 0.5 * (y2 - y1) - 10)
+                gfx.DrawString(Format(adjclinefordisp(20, 1) - keyD, "##0.00") & " ft", regFont, XBrushes.Green, x1 + 3, y1 + 0.5 * (y2 - y1) - 10)
             ElseIf kk = 3 Then
-                gfx.DrawString(Format(adjcpointfordisp(20, 1) - keyD, "##0.00") & " ft", regFont, Brushes.Green, x1 + 3, y1 + 0.5 * (y2 - y1) - 10)
+                gfx.DrawString(Format(adjcpointfordisp(20, 1) - keyD, "##0.00") & " ft", regFont, XBrushes.Green, x1 + 3, y1 + 0.5 * (y2 - y1) - 10)
             End If
         Else
             If kk = 1 Then
-                gfx.DrawString(Format(adjcstripfordisp(20, 1), "##0.00") & " ft", regFont, Brushes.Green, x1 + 3, y1 + 0.5 * (y2 - y1) - 10)
+                gfx.DrawString(Format(adjcstripfordisp(20, 1), "##0.00") & " ft", regFont, XBrushes.Green, x1 + 3, y1 + 0.5 * (y2 - y1) - 10)
             ElseIf kk = 2 Then 'line load
-                gfx.DrawString(Format(adjclinefordisp(20, 1), "##0.00") & " ft", regFont, Brushes.Green, x1 + 3, y1 + 0.5 * (y2 - y1) - 10)
+                gfx.DrawString(Format(adjclinefordisp(20, 1), "##0.00") & " ft", regFont, XBrushes.Green, x1 + 3, y1 + 0.5 * (y2 - y1) - 10)
             ElseIf kk = 3 Then
-                gfx.DrawString(Format(adjcpointfordisp(20, 1), "##0.00") & " ft", regFont, Brushes.Green, x1 + 3, y1 + 0.5 * (y2 - y1) - 10)
+                gfx.DrawString(Format(adjcpointfordisp(20, 1), "##0.00") & " ft", regFont, XBrushes.Green, x1 + 3, y1 + 0.5 * (y2 - y1) - 10)
             End If
         End If
 
@@ -181,14 +181,14 @@ Partial Public Class Output
         x2 = x1
         ' The arrow stands at loc from XLOC0, the toe's left edge, and ends on the footing bottom.
         draw_arrow(gfx, Pen_force, x2, y1, x1, y2, "filled", "large")
-        gfx.DrawString(Format(Abs(fv), "##0.0") & " lb/ft", regFont, Brushes.Red, x1 - 25, y1 - 5)
+        gfx.DrawString(Format(Abs(fv), "##0.0") & " lb/ft", regFont, XBrushes.Red, x1 - 25, y1 - 5)
 
         x1 = XLOC0
         y1 = YLOC0 + (stemH + footT) * SCALER - 37.5
         y2 = y1
         ' This dimension runs from XLOC0 to the arrow, 37.5 points above the footing bottom.
         draw_dblarrow(gfx, Pen_dimension, x1, y2, x2, y1, "open", "small")
-        gfx.DrawString(Format(loc, "##0.00") & " ft", regFont, Brushes.Green, x1 + 0.5 * (x2 - x1) - 20, y2 - 3)
+        gfx.DrawString(Format(loc, "##0.00") & " ft", regFont, XBrushes.Green, x1 + 0.5 * (x2 - x1) - 20, y2 - 3)
 
     End Sub
 
@@ -205,8 +205,8 @@ Partial Public Class Output
         ' The backfill surface rises at alpha degrees from the stem face to the heel end.
         pt2 = New Point(XLOC0 + (toeW + stemTtoe + stemT + stemTheel + heelW) * SCALER, YLOC0 + (stemH - backH - Tan(alpha * PI / 180.0) * (stemTheel + heelW - H1)) * SCALER)
         pt3 = New Point(XLOC0 + (toeW + stemTtoe + stemT + stemTheel + heelW) * SCALER, YLOC0 + stemH * SCALER)
-        gfx.DrawLine(Pen_backfill, pt1, pt2)
-        gfx.DrawLine(Pen_backfill, pt2, pt3)
+        gfx.DrawLine(Pen_backfill, pt1.X, pt1.Y, pt2.X, pt2.Y)
+        gfx.DrawLine(Pen_backfill, pt2.X, pt2.Y, pt3.X, pt3.Y)
 
 
         x3 = XLOC0 + (toeW + stemTtoe + stemT + stemTheel + heelW) * SCALER
@@ -223,13 +223,13 @@ Partial Public Class Output
 
         'draw seismic total force first (60 length)
         draw_arrow(gfx, Pen_sigma, x2, y2, x3, y1, "filled", "small")
-        gfx.DrawString(Format(drawseismic(1, 3), "##0.0") & " psf", regFont, Brushes.Red, x2 - 30, y2 + 15) 'draw seismic total force
+        gfx.DrawString(Format(drawseismic(1, 3), "##0.0") & " psf", regFont, XBrushes.Red, x2 - 30, y2 + 15) 'draw seismic total force
 
         y1 = YLOC0 + (stemH - backH - Tan(alpha * PI / 180.0) * (stemTheel + heelW - H1)) * SCALER
         x1 = x3 + (60) * Cos(drawseismic(1, 4) * PI / 180.0)
         y3 = y1 - (60) * Sin(drawseismic(1, 4) * PI / 180.0)
         draw_arrow(gfx, Pen_sigma, x1, y3, x3, y1, "filled", "small")
-        gfx.DrawString(Format(drawseismic(1, 2), "##0.0") & " psf", regFont, Brushes.Red, x1 - 50, y3 - 5)
+        gfx.DrawString(Format(drawseismic(1, 2), "##0.0") & " psf", regFont, XBrushes.Red, x1 - 50, y3 - 5)
         gfx.DrawLine(Pen_sigma, x1, y3, x2, y2)
 
         ' The five inner arrows are spaced at sixths of drawseismic(1,1) down the heel end. Their
@@ -252,8 +252,8 @@ Partial Public Class Output
         pt2 = New Point(XLOC0 + (toeW + stemTtoe + stemT + stemTheel + heelW) * SCALER, YLOC0 + (stemH - backH - Tan(alpha * PI / 180.0) * (stemTheel + heelW - H1)) * SCALER)
         pt3 = New Point(XLOC0 + (toeW + stemTtoe + stemT + stemTheel + heelW) * SCALER, YLOC0 + stemH * SCALER)
 
-        gfx.DrawLine(Pen_backfill, pt1, pt2)
-        gfx.DrawLine(Pen_backfill, pt2, pt3)
+        gfx.DrawLine(Pen_backfill, pt1.X, pt1.Y, pt2.X, pt2.Y)
+        gfx.DrawLine(Pen_backfill, pt2.X, pt2.Y, pt3.X, pt3.Y)
 
         x2 = XLOC0 + (toeW + stemTtoe + stemT + stemTheel + heelW) * SCALER + 50
         x1 = XLOC0 + (toeW + stemTtoe + stemT + stemTheel + heelW) * SCALER
@@ -264,13 +264,13 @@ Partial Public Class Output
         ' With a zero angle, only the resultant is drawn.
         If drawseismic(1, 4) <> 0 Then
             draw_arrow(gfx, Pen_force, x2, y1, x1, y2, "filled", "")
-            gfx.DrawString(Format(F_seismic_H, "##0.0") & " lb/ft", regFont, Brushes.Red, x2 - 35, y1 + 12)  'draw lateral seismic total force
+            gfx.DrawString(Format(F_seismic_H, "##0.0") & " lb/ft", regFont, XBrushes.Red, x2 - 35, y1 + 12)  'draw lateral seismic total force
             x2 = x1
             ' The vertical component's length is scaled by F_V/F_H against the 50-point horizontal
             ' arrow. This is what ties the arrow's direction to the force ratio.
             y1 = y2 + (50) / F_seismic_H * F_seismic_V
             draw_arrow(gfx, Pen_force, x2, y1, x1, y2, "filled", "")
-            gfx.DrawString(Format(-F_seismic_V, "##0.0") & " lb/ft", regFont, Brushes.Red, x2 - 40, y1 - 5)  'draw lateral seismic total force
+            gfx.DrawString(Format(-F_seismic_V, "##0.0") & " lb/ft", regFont, XBrushes.Red, x2 - 40, y1 - 5)  'draw lateral seismic total force
         End If
         Pen_force.DashStyle = XDashStyle.Solid
 
@@ -280,7 +280,7 @@ Partial Public Class Output
         y1 = y2 + (50) / F_seismic_H * F_seismic_V
         draw_arrow(gfx, Pen_force, x2, y1, x1, y2, "filled", "")
         ' This is the resultant magnitude, for example sqrt(300^2 + 400^2) = 500 lb/ft.
-        gfx.DrawString(Format(((F_seismic_H ^ 2 + F_seismic_V ^ 2) ^ 0.5), "##0.0") & " lb/ft", regFont, Brushes.Red, x2 - 35, y1 - 5)  'draw lateral seismic total force
+        gfx.DrawString(Format(((F_seismic_H ^ 2 + F_seismic_V ^ 2) ^ 0.5), "##0.0") & " lb/ft", regFont, XBrushes.Red, x2 - 35, y1 - 5)  'draw lateral seismic total force
 
         ' The height dimension is placed a third of the way across the toe so it stays clear of
         ' the force arrows.
@@ -289,7 +289,7 @@ Partial Public Class Output
         x2 = x1
         y2 = y1 - (dF_seismic_H) * SCALER
         draw_dblarrow(gfx, Pen_dimension, x2, y2, x1, y1, "open", "small")
-        gfx.DrawString(Format(dF_seismic_H, "##0.00") & " ft", regFont, Brushes.Green, x2 + 2, y2 + 0.5 * (y1 - y2) - 10)
+        gfx.DrawString(Format(dF_seismic_H, "##0.00") & " ft", regFont, XBrushes.Green, x2 + 2, y2 + 0.5 * (y1 - y2) - 10)
 
     End Sub
 
@@ -301,14 +301,14 @@ Partial Public Class Output
         x2 = x1
         y2 = y1 + 40
         draw_arrow(gfx, Pen_force, x1, y1, x2, y2, "filled", "large")
-        gfx.DrawString(Format(-W_stem, "##0.0") & " lb/ft", regFont, Brushes.Red, x2 - 35, y1 - 5)
+        gfx.DrawString(Format(-W_stem, "##0.0") & " lb/ft", regFont, XBrushes.Red, x2 - 35, y1 - 5)
 
         x1 = XLOC0 + (toeW + stemTtoe + stemT + stemTheel + heelW) * 0.5 * SCALER
         y1 = YLOC0 + (stemH + footT / 2) * SCALER
         x2 = x1
         y2 = y1 + 40
         draw_arrow(gfx, Pen_force, x1, y1, x2, y2, "filled", "large")
-        gfx.DrawString(Format(-W_footing, "##0.0") & " lb/ft", regFont, Brushes.Red, x2 + 5, y1 + 30)
+        gfx.DrawString(Format(-W_footing, "##0.0") & " lb/ft", regFont, XBrushes.Red, x2 + 5, y1 + 30)
 
         ' The key weight is drawn whenever a key exists, whatever the value of ifadjustkeypress.
         If ifkey = True Then
@@ -317,7 +317,7 @@ Partial Public Class Output
             x2 = x1
             y2 = y1 + 40
             draw_arrow(gfx, Pen_force, x1, y1, x2, y2, "filled", "large")
-            gfx.DrawString(Format(-W_key, "##0.0") & " lb/ft", regFont, Brushes.Red, x2 - 50, y1 + 30)
+            gfx.DrawString(Format(-W_key, "##0.0") & " lb/ft", regFont, XBrushes.Red, x2 - 50, y1 + 30)
         End If
 
     End Sub
@@ -332,19 +332,19 @@ Partial Public Class Output
         pt2 = New Point(XLOC0 + (toeW + stemTtoe + stemT + stemTheel + heelW) * SCALER, YLOC0 + (stemH - backH - Tan(alpha * PI / 180.0) * (stemTheel + heelW - H1)) * SCALER)
         pt3 = New Point(XLOC0 + (toeW + stemTtoe + stemT + stemTheel + heelW) * SCALER, YLOC0 + stemH * SCALER)
 
-        gfx.DrawLine(Pen_backfill, pt1, pt2)
-        gfx.DrawLine(Pen_backfill, pt2, pt3)
+        gfx.DrawLine(Pen_backfill, pt1.X, pt1.Y, pt2.X, pt2.Y)
+        gfx.DrawLine(Pen_backfill, pt2.X, pt2.Y, pt3.X, pt3.Y)
 
         ' Passive soil and its weight are drawn only when W_passive_1 is negative.
         If W_passive_1 < 0 Then
-            gfx.DrawLine(Pens.Silver, XLOC0, YLOC0 + (stemH) * SCALER, XLOC0, YLOC0 + (stemH - passD + footT) * SCALER) 'draw passive soil
-            gfx.DrawLine(Pens.Silver, XLOC0, YLOC0 + (stemH - passD + footT) * SCALER, XLOC0 + (toeW + stemTtoe) * SCALER, YLOC0 + (stemH - passD + footT) * SCALER) 'draw passive soil
+            gfx.DrawLine(XPens.Silver, XLOC0, YLOC0 + (stemH) * SCALER, XLOC0, YLOC0 + (stemH - passD + footT) * SCALER) 'draw passive soil
+            gfx.DrawLine(XPens.Silver, XLOC0, YLOC0 + (stemH - passD + footT) * SCALER, XLOC0 + (toeW + stemTtoe) * SCALER, YLOC0 + (stemH - passD + footT) * SCALER) 'draw passive soil
             x2 = XLOC0 + (dW_passive_1) * SCALER
             y2 = YLOC0 + (stemH - (passD - footT) / 2) * SCALER
             x1 = x2
             y1 = y2 - 40
             draw_arrow(gfx, Pen_force, x1, y1, x2, y2, "filled", "large")
-            gfx.DrawString(Format(-W_passive, "##0.0") & " lb/ft", regFont, Brushes.Red, x1 - 55, y1 + 30)
+            gfx.DrawString(Format(-W_passive, "##0.0") & " lb/ft", regFont, XBrushes.Red, x1 - 55, y1 + 30)
         End If
 
         'only display W_backfill at back
@@ -355,7 +355,7 @@ Partial Public Class Output
             y1 = y2 + 40
 
             draw_arrow(gfx, Pen_force, x2, y2, x1, y1, "filled", "large")
-            gfx.DrawString(Format(-W_backfill, "##0.0") & " lb/ft", regFont, Brushes.Red, x1 + 5, y2 + 30)
+            gfx.DrawString(Format(-W_backfill, "##0.0") & " lb/ft", regFont, XBrushes.Red, x1 + 5, y2 + 30)
         End If
     End Sub
 

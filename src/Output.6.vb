@@ -98,35 +98,35 @@ Partial Public Class Output
         YLOC0 = y
 
         ' draw rectangle to serve as frame
-        gfx.DrawRectangle(Pens.Black, XLOC0, YLOC0, XL0, YL0)
+        gfx.DrawRectangle(XPens.Black, XLOC0, YLOC0, XL0, YL0)
 
         xgr = x
         xmid = x + XL0
         ymid = y + 0.5 * YL0
         ySTR = ymid
         ' draw horrizontal grid lines and show Z height locations   
-        sf.FormatFlags = CType(StringFormatFlags.DirectionVertical, XStringFormatFlags)
+        'sf.FormatFlags = CType(StringFormatFlags.DirectionVertical, XStringFormatFlags) ' PDFsharp 1.50 has no FormatFlags; its PDF text was never vertical
 
-        gfx.DrawString("Stem Height (ft)", regFont, Brushes.Black, xmid + 35, ymid - 50, sf) ' This section draws stem height vertically on the right hand side of the graph
+        gfx.DrawString("Stem Height (ft)", regFont, XBrushes.Black, xmid + 35, ymid - 50, sf) ' This section draws stem height vertically on the right hand side of the graph
 
         ' draw top of stem "0.0"
         ymid = y
         ySTR = ymid
 
-        gfx.DrawString("0.0 (top)", regFont, Brushes.Black, xmid + 5, ymid + 4)
+        gfx.DrawString("0.0 (top)", regFont, XBrushes.Black, xmid + 5, ymid + 4)
 
         'write Z heights on right side and dashed grid lines across page
         For i As Integer = 1 To Z
             ymid = y + i * divid * SCALERY
             ySTR = ymid
-            gfx.DrawString(Format(i * divid, "##0.0"), regFont, Brushes.Black, xmid + 5, ymid + 4)
+            gfx.DrawString(Format(i * divid, "##0.0"), regFont, XBrushes.Black, xmid + 5, ymid + 4)
             gfx.DrawLine(DashedLine, xgr, ymid, xmid, ySTR)
         Next
 
         ymid = y + YL0
         ySTR = ymid
 
-        gfx.DrawString(Format(stemH, "##0.0"), regFont, Brushes.Black, xmid + 5, ymid + 4)
+        gfx.DrawString(Format(stemH, "##0.0"), regFont, XBrushes.Black, xmid + 5, ymid + 4)
 
         For i As Integer = 0 To Z
             ' The comparisons are strict, so a peak exactly at a gridline height, or at 0, matches
@@ -136,12 +136,12 @@ Partial Public Class Output
                 ySTR = ymid
                 ' The y position is clamped 3 points above the bottom edge so a peak at the base
                 ' stays inside the frame.
-                gfx.DrawString(Format(Mmaxtot / 1000, "##0.00"), regFont, Brushes.Red, xtext + Mmaxtot * SCALERX / 1000 + 3, Math.Min(ymid + 4, y + YL0 - 3))
+                gfx.DrawString(Format(Mmaxtot / 1000, "##0.00"), regFont, XBrushes.Red, xtext + Mmaxtot * SCALERX / 1000 + 3, Math.Min(ymid + 4, y + YL0 - 3))
                 ' The peak's dashed line and height label are drawn only when it sits more than
                 ' 15% of a division from both neighbouring gridlines.
                 If maxz - i * divid > 0.15 * divid And (i + 1) * divid - maxz > 0.15 * divid And maxz <> stemH Then 'avoid overlap dashed lines below
                     gfx.DrawLine(DashedLine, xgr, ymid, xmid, ySTR)
-                    gfx.DrawString(Format(maxz, "##0.0"), regFont, Brushes.Red, x - 20, ymid + 4)
+                    gfx.DrawString(Format(maxz, "##0.0"), regFont, XBrushes.Red, x - 20, ymid + 4)
                 End If
             End If
 
@@ -151,10 +151,10 @@ Partial Public Class Output
 
                 ' Negative peaks are written left of the zero axis; the extra 25 points leave room
                 ' for the text.
-                gfx.DrawString(Format(Mmintot / 1000, "##0.00"), regFont, Brushes.Red, xtext - (Mmintot) * SCALERX / 1000 - 25, Math.Min(ymid + 4, y + YL0 - 3))
+                gfx.DrawString(Format(Mmintot / 1000, "##0.00"), regFont, XBrushes.Red, xtext - (Mmintot) * SCALERX / 1000 - 25, Math.Min(ymid + 4, y + YL0 - 3))
                 If maxz_neg - i * divid > 0.15 * divid And (i + 1) * divid - maxz_neg > 0.15 * divid And maxz_neg <> stemH Then       'avoid overlap dashed lines below
                     gfx.DrawLine(DashedLine, xgr, ymid, xmid, ySTR)
-                    gfx.DrawString(Format(maxz_neg, "##0.0"), regFont, Brushes.Red, x - 20, ymid + 4)
+                    gfx.DrawString(Format(maxz_neg, "##0.0"), regFont, XBrushes.Red, x - 20, ymid + 4)
                 End If
             End If
 
@@ -164,11 +164,11 @@ Partial Public Class Output
         ySTR = ymid
         If action = 1 Then
             xgr = x + XL0 / 2 - 40
-            gfx.DrawString("Moment (kip-ft/ft)", regFont, Brushes.Black, xgr, ymid + 30)
+            gfx.DrawString("Moment (kip-ft/ft)", regFont, XBrushes.Black, xgr, ymid + 30)
         End If
         If action = 2 Then
             xgr = x + XL0 / 2 - 30
-            gfx.DrawString("Shear (kip/ft)", regFont, Brushes.Black, xgr, ymid + 30)
+            gfx.DrawString("Shear (kip/ft)", regFont, XBrushes.Black, xgr, ymid + 30)
         End If
 
         ' Fixed quarter-height gridlines, independent of divid.
@@ -176,62 +176,62 @@ Partial Public Class Output
             xgr = x : xmid = x + XL0
             ymid = y
             ySTR = ymid
-            gfx.DrawString("(top) 0.0", regFont, Brushes.Black, xmid + 5, ymid + 4)
+            gfx.DrawString("(top) 0.0", regFont, XBrushes.Black, xmid + 5, ymid + 4)
 
             ymid = y + 0.25 * YL0
             ySTR = ymid
-            gfx.DrawString(Format(0.25 * stemH, "##0.0"), regFont, Brushes.Black, xmid + 5, ymid + 4)
+            gfx.DrawString(Format(0.25 * stemH, "##0.0"), regFont, XBrushes.Black, xmid + 5, ymid + 4)
             gfx.DrawLine(DashedLine, xgr, ymid, xmid, ySTR)
 
             ymid = y + 0.5 * YL0
             ySTR = ymid
-            gfx.DrawString(Format(0.5 * stemH, "##0.0"), regFont, Brushes.Black, xmid + 5, ymid + 4)
-            sf.FormatFlags = CType(StringFormatFlags.DirectionVertical, XStringFormatFlags)
+            gfx.DrawString(Format(0.5 * stemH, "##0.0"), regFont, XBrushes.Black, xmid + 5, ymid + 4)
+            'sf.FormatFlags = CType(StringFormatFlags.DirectionVertical, XStringFormatFlags) ' PDFsharp 1.50 has no FormatFlags; its PDF text was never vertical
 
-            gfx.DrawString("Stem Height (ft)", regFont, Brushes.Black, xmid + 35, ymid - 50, sf)
+            gfx.DrawString("Stem Height (ft)", regFont, XBrushes.Black, xmid + 35, ymid - 50, sf)
             gfx.DrawLine(DashedLine, xgr, ymid, xmid, ySTR)
 
             ymid = y + 0.75 * YL0
             ySTR = ymid
-            gfx.DrawString(Format(0.75 * stemH, "##0.0"), regFont, Brushes.Black, xmid + 5, ymid + 4)
+            gfx.DrawString(Format(0.75 * stemH, "##0.0"), regFont, XBrushes.Black, xmid + 5, ymid + 4)
             gfx.DrawLine(DashedLine, xgr, ymid, xmid, ySTR)
 
             ymid = y + YL0
             ySTR = ymid
-            gfx.DrawString(Format(stemH, "##0.0"), regFont, Brushes.Black, xmid + 5, ymid)
+            gfx.DrawString(Format(stemH, "##0.0"), regFont, XBrushes.Black, xmid + 5, ymid)
 
             xgr = x + XL0 / 2 - 40
-            gfx.DrawString("Moment (kip-ft/ft)", regFont, Brushes.Black, xgr, ymid + 30)
+            gfx.DrawString("Moment (kip-ft/ft)", regFont, XBrushes.Black, xgr, ymid + 30)
         End If
 
         If action = 3 Then               't = 0 for top of stem on graphs
             xgr = x : xmid = x + XL0
             ymid = y
             ySTR = ymid
-            gfx.DrawString("0.0 (top)", regFont, Brushes.Black, xmid + 7, ymid + 4)
+            gfx.DrawString("0.0 (top)", regFont, XBrushes.Black, xmid + 7, ymid + 4)
 
             ymid = y + 0.25 * YL0
             ySTR = ymid
-            gfx.DrawString(Format(0.25 * stemH, "##0.0"), regFont, Brushes.Black, xmid + 7, ymid + 4)
+            gfx.DrawString(Format(0.25 * stemH, "##0.0"), regFont, XBrushes.Black, xmid + 7, ymid + 4)
             gfx.DrawLine(DashedLine, xgr, ymid, xmid, ySTR)
 
             ymid = y + 0.5 * YL0
             ySTR = ymid
-            gfx.DrawString(Format(0.5 * stemH, "##0.0"), regFont, Brushes.Black, xmid + 7, ymid + 4)
+            gfx.DrawString(Format(0.5 * stemH, "##0.0"), regFont, XBrushes.Black, xmid + 7, ymid + 4)
             gfx.DrawLine(DashedLine, xgr, ymid, xmid, ySTR)
 
-            gfx.DrawString("Stem Height (ft)", regFont, Brushes.Black, xmid + 35, ymid - 50, sf)
+            gfx.DrawString("Stem Height (ft)", regFont, XBrushes.Black, xmid + 35, ymid - 50, sf)
             ymid = y + 0.75 * YL0
             ySTR = ymid
-            gfx.DrawString(Format(0.75 * stemH, "##0.0"), regFont, Brushes.Black, xmid + 7, ymid + 4)
+            gfx.DrawString(Format(0.75 * stemH, "##0.0"), regFont, XBrushes.Black, xmid + 7, ymid + 4)
             gfx.DrawLine(DashedLine, xgr, ymid, xmid, ySTR)
 
             ymid = y + YL0
             ySTR = ymid
-            gfx.DrawString(Format(stemH, "##0.0"), regFont, Brushes.Black, xmid + 7, ymid)
+            gfx.DrawString(Format(stemH, "##0.0"), regFont, XBrushes.Black, xmid + 7, ymid)
 
             xgr = x + XL0 / 2 - 30
-            gfx.DrawString("Shear (kip/ft)", regFont, Brushes.Black, xgr, ymid + 30)
+            gfx.DrawString("Shear (kip/ft)", regFont, XBrushes.Black, xgr, ymid + 30)
         End If
 
         'draws the legend
@@ -239,14 +239,14 @@ Partial Public Class Output
             ' These style changes stay on the shared pens after this call returns.
             RedPen.DashStyle = XDashStyle.Dash
             gfx.DrawLine(RedPen, dispLeftMarg + 15, ymid + 52, dispLeftMarg + 38, ymid + 52)
-            gfx.DrawString("Factored Load", regFont, Brushes.Black, dispLeftMarg + 43, ymid + 55)
+            gfx.DrawString("Factored Load", regFont, XBrushes.Black, dispLeftMarg + 43, ymid + 55)
             gfx.DrawLine(BluePen, dispLeftMarg + 125, ymid + 52, dispLeftMarg + 148, ymid + 52)
-            gfx.DrawString("Design Strength (Straight Bars)", regFont, Brushes.Black, dispLeftMarg + 153, ymid + 55)
+            gfx.DrawString("Design Strength (Straight Bars)", regFont, XBrushes.Black, dispLeftMarg + 153, ymid + 55)
             ' The solid straight-bar sample must be drawn before this line. BluePen stays dashed
             ' for anything drawn with it later.
             BluePen.DashStyle = XDashStyle.Dash
             gfx.DrawLine(BluePen, dispLeftMarg + 310, ymid + 52, dispLeftMarg + 333, ymid + 52)
-            gfx.DrawString("Design Strength (Hooked Bars)", regFont, Brushes.Black, dispLeftMarg + 338, ymid + 55)
+            gfx.DrawString("Design Strength (Hooked Bars)", regFont, XBrushes.Black, dispLeftMarg + 338, ymid + 55)
         End If
 
         'draws the top scale in the graph
@@ -254,41 +254,41 @@ Partial Public Class Output
         xmid = xgr
         ymid = y
         ySTR = y + YL0
-        gfx.DrawString("0.0", regFont, Brushes.Black, xgr - 10, ySTR + 12)
-        gfx.DrawLine(Pens.DarkGray, xgr, ymid, xmid, ySTR)
+        gfx.DrawString("0.0", regFont, XBrushes.Black, xgr - 10, ySTR + 12)
+        gfx.DrawLine(XPens.DarkGray, xgr, ymid, xmid, ySTR)
 
         ' Seven ticks at thirds of scalemax, e.g. scalemax = 9 gives -9.0, -6.0, -3.0, 0.0, 3.0,
         ' 6.0, 9.0. Only the zero line is solid.
         xgr = x + 14 + (2 / 3) * scalemax * SCALERX
         xmid = xgr
-        gfx.DrawString("-" + Format(scalemax / 3, "##0.0"), regFont, Brushes.Black, xgr - 12, ySTR + 12)
+        gfx.DrawString("-" + Format(scalemax / 3, "##0.0"), regFont, XBrushes.Black, xgr - 12, ySTR + 12)
         gfx.DrawLine(DashedLine, xgr, ymid, xmid, ySTR)
 
         xgr = x + 14 + (scalemax + (1 / 3) * scalemax) * SCALERX
         xmid = xgr
-        gfx.DrawString(Format(scalemax / 3, "##0.0"), regFont, Brushes.Black, xgr - 12, ySTR + 12)
+        gfx.DrawString(Format(scalemax / 3, "##0.0"), regFont, XBrushes.Black, xgr - 12, ySTR + 12)
         gfx.DrawLine(DashedLine, xgr, ymid, xmid, ySTR)
 
         xgr = x + 14 + (1 / 3) * scalemax * SCALERX
         xmid = xgr
-        gfx.DrawString("-" + Format(2 * scalemax / 3, "##0.0"), regFont, Brushes.Black, xgr - 12, ySTR + 12)
+        gfx.DrawString("-" + Format(2 * scalemax / 3, "##0.0"), regFont, XBrushes.Black, xgr - 12, ySTR + 12)
         gfx.DrawLine(DashedLine, xgr, ymid, xmid, ySTR)
 
         xgr = x + 14 + (scalemax + (2 / 3) * scalemax) * SCALERX
         xmid = xgr
-        gfx.DrawString(Format(2 * scalemax / 3, "##0.0"), regFont, Brushes.Black, xgr - 12, ySTR + 12)
+        gfx.DrawString(Format(2 * scalemax / 3, "##0.0"), regFont, XBrushes.Black, xgr - 12, ySTR + 12)
         gfx.DrawLine(DashedLine, xgr, ymid, xmid, ySTR)
 
         xgr = x + 14
         xmid = xgr
 
-        gfx.DrawString("-" + Format(scalemax, "##0.0"), regFont, Brushes.Black, xgr - 12, ySTR + 12)
+        gfx.DrawString("-" + Format(scalemax, "##0.0"), regFont, XBrushes.Black, xgr - 12, ySTR + 12)
         gfx.DrawLine(DashedLine, xgr, ymid, xmid, ySTR)
 
         xgr = x + 14 + (scalemax + scalemax) * SCALERX
         xmid = xgr
 
-        gfx.DrawString(Format(scalemax, "##0.0"), regFont, Brushes.Black, xgr - 12, ySTR + 12)
+        gfx.DrawString(Format(scalemax, "##0.0"), regFont, XBrushes.Black, xgr - 12, ySTR + 12)
         gfx.DrawLine(DashedLine, xgr, ymid, xmid, ySTR)
 
     End Sub
@@ -310,7 +310,7 @@ Partial Public Class Output
         Dim y, x As Single
         Dim MAX As Single
         Dim M As Single
-        Dim redpen2 As New XPen(Color.Red, 1.5)
+        Dim redpen2 As New XPen(XColors.Red, 1.5)
         DashBluePen.DashPattern = New Double() {3, 3, 3, 3} '  dashed line
         redpen2.DashPattern = New Double() {2.5, 1.5, 2.5, 1.5}
 
@@ -333,7 +333,7 @@ Partial Public Class Output
             ListCurve.Add(New Point(CInt(x), CInt(y)))
         Next
         ' DrawCurve fits a smooth curve through all 51 stations, index 0 included.
-        gfx.DrawCurve(redpen2, ListCurve.ToArray())     'red
+        gfx.DrawCurve(redpen2, ListCurve.Select(Function(p) New XPoint(p.X, p.Y)).ToArray())     'red
 
 
         ' Each strength and load line starts at the zero axis at the stem top before following the
@@ -348,7 +348,7 @@ Partial Public Class Output
             x = XLOC0 + (MAX + stem_Mh(i)) / 1000 * SCALERX + 14
             ListResist_neg.Add(New Point(CInt(x), CInt(y)))
         Next
-        gfx.DrawLines(DashBluePen, ListResist_neg.ToArray())                    ' short dashes
+        gfx.DrawLines(DashBluePen, ListResist_neg.Select(Function(p) New XPoint(p.X, p.Y)).ToArray())                    ' short dashes
 
         y = YLOC0
         x = XLOC0 + MAX / 1000 * SCALERX + 14
@@ -358,7 +358,7 @@ Partial Public Class Output
             x = XLOC0 + (MAX - stem_Mh_neg(i)) / 1000 * SCALERX + 14
             ListResist.Add(New Point(CInt(x), CInt(y)))
         Next
-        gfx.DrawLines(DashBluePen, ListResist.ToArray())
+        gfx.DrawLines(DashBluePen, ListResist.Select(Function(p) New XPoint(p.X, p.Y)).ToArray())
 
         y = YLOC0
         x = XLOC0 + MAX / 1000 * SCALERX + 14
@@ -368,7 +368,7 @@ Partial Public Class Output
             x = XLOC0 + (MAX + stem_M(i)) / 1000 * SCALERX + 14
             ListLoad.Add(New Point(CInt(x), CInt(y)))
         Next
-        gfx.DrawLines(BluePen, ListLoad.ToArray())
+        gfx.DrawLines(BluePen, ListLoad.Select(Function(p) New XPoint(p.X, p.Y)).ToArray())
 
         y = YLOC0
         x = XLOC0 + MAX / 1000 * SCALERX + 14
@@ -378,7 +378,7 @@ Partial Public Class Output
             x = XLOC0 + (MAX - stem_M_neg(i)) / 1000 * SCALERX + 14
             ListLoad_neg.Add(New Point(CInt(x), CInt(y)))
         Next
-        gfx.DrawLines(BluePen, ListLoad_neg.ToArray())
+        gfx.DrawLines(BluePen, ListLoad_neg.Select(Function(p) New XPoint(p.X, p.Y)).ToArray())
 
     End Sub
 

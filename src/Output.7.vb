@@ -221,7 +221,7 @@ Partial Public Class Output
                 Vpts_smoothened.Add(New Point(Math.Round(V_array_smoothened(Vj)), Math.Round(y0)))
             End If
         Next Vj
-        gfx.DrawLines(BluePen, Vpts_smoothened.ToArray())
+        gfx.DrawLines(BluePen, Vpts_smoothened.Select(Function(p) New XPoint(p.X, p.Y)).ToArray())
 
         For i As Integer = 0 To 50  'Calculate points for Vneg
             y0 = YLOC0 + z_stem(i) * SCALERY
@@ -230,7 +230,7 @@ Partial Public Class Output
             Mptsx = XLOC0 + 14 + (maxV - Stem_Vn_neg(i)) / 1000 * SCALERX
             Vpts_neg.Add(New Point(Math.Round(Mptsx), Math.Round(y0)))
         Next
-        gfx.DrawLines(BluePen, Vpts_neg.ToArray())
+        gfx.DrawLines(BluePen, Vpts_neg.Select(Function(p) New XPoint(p.X, p.Y)).ToArray())
 
     End Sub
 
@@ -262,13 +262,13 @@ Partial Public Class Output
 
         Dim rectStyle As Rectangle
 
-        gfx.DrawLine(Pens.Black, dispLeftMarg + 20, y + 1 * dY - 1, dispLeftMarg + dispallowedL - 20, y + 1 * dY - 1)
+        gfx.DrawLine(XPens.Black, dispLeftMarg + 20, y + 1 * dY - 1, dispLeftMarg + dispallowedL - 20, y + 1 * dY - 1)
         rectStyle = New Rectangle(dispLeftMarg + 20, y + 2 * dY - 2, dispallowedL - 40, 2 * dY)
-        gfx.DrawRectangle(New SolidBrush(Color.LightGray), rectStyle)
-        gfx.DrawLine(Pens.Black, dispLeftMarg + 20, y + 2 * dY - 2, dispLeftMarg + dispallowedL - 20, y + 2 * dY - 2)
-        gfx.DrawLine(Pens.Black, dispLeftMarg + 20, y + 3 * dY - 3, dispLeftMarg + dispallowedL - 20, y + 3 * dY - 3)
+        gfx.DrawRectangle(New XSolidBrush(XColors.LightGray), rectStyle.X, rectStyle.Y, rectStyle.Width, rectStyle.Height)
+        gfx.DrawLine(XPens.Black, dispLeftMarg + 20, y + 2 * dY - 2, dispLeftMarg + dispallowedL - 20, y + 2 * dY - 2)
+        gfx.DrawLine(XPens.Black, dispLeftMarg + 20, y + 3 * dY - 3, dispLeftMarg + dispallowedL - 20, y + 3 * dY - 3)
 
-        gfx.DrawLine(Pens.Black, dispLeftMarg + 143, y + 0 * dY - 3, dispLeftMarg + 143, y + 4 * dY - 2)
+        gfx.DrawLine(XPens.Black, dispLeftMarg + 143, y + 0 * dY - 3, dispLeftMarg + 143, y + 4 * dY - 2)
 
         ' This box uses fixed page coordinates and does not follow y or the margins.
         Dim rect2 As New XRect(62, 465, 465, 66)
@@ -290,8 +290,8 @@ Partial Public Class Output
                   ByVal y As Single)
 
 #Region "Initialize variables"
-        Dim RedPen As New XPen(Color.Red, 0.5)
-        Dim BluePen As New XPen(Color.Blue, 1)
+        Dim RedPen As New XPen(XColors.Red, 0.5)
+        Dim BluePen As New XPen(XColors.Blue, 1)
 
         Dim rectY As Single
 
@@ -304,8 +304,8 @@ Partial Public Class Output
         textH = gfx.MeasureString("100", regFont).Height
 
         rectY = y + 5 * dY
-        gfx.DrawRectangle(New SolidBrush(Color.Silver), x, rectY, 175, 35)
-        gfx.DrawRectangle(New SolidBrush(Color.Silver), x, rectY - 2 * dY, 35, 2 * dY + 35)
+        gfx.DrawRectangle(New XSolidBrush(XColors.Silver), x, rectY, 175, 35)
+        gfx.DrawRectangle(New XSolidBrush(XColors.Silver), x, rectY - 2 * dY, 35, 2 * dY + 35)
 
 
         ' A silver tooth pointing out and a white notch cutting in give the cut edges of the
@@ -314,30 +314,30 @@ Partial Public Class Output
      New Point(Math.Round(x), Math.Round(rectY)), _
      New Point(Math.Round(x - 7), Math.Round(rectY + 3.5)), _
      New Point(Math.Round(x), Math.Round(rectY + 7))}
-        gfx.DrawPolygon(New SolidBrush(Color.Silver), trianglePoints, XFillMode.Alternate)
+        gfx.DrawPolygon(New XSolidBrush(XColors.Silver), trianglePoints.Select(Function(p) New XPoint(p.X, p.Y)).ToArray, XFillMode.Alternate)
 
 
         trianglePoints = { _
              New Point(Math.Round(x), Math.Round(rectY + 7)), _
              New Point(Math.Round(x + 7), Math.Round(rectY + 10.5)), _
              New Point(Math.Round(x), Math.Round(rectY + 14))}
-        gfx.DrawPolygon(New SolidBrush(Color.White), trianglePoints, XFillMode.Alternate)
+        gfx.DrawPolygon(New XSolidBrush(XColors.White), trianglePoints.Select(Function(p) New XPoint(p.X, p.Y)).ToArray, XFillMode.Alternate)
 
 
         trianglePoints = { _
              New Point(Math.Round(x + 10.5), Math.Round(rectY - 2 * dY)), _
              New Point(Math.Round(x + 14), Math.Round(rectY - 2 * dY - 7)), _
              New Point(Math.Round(x + 17.5), Math.Round(rectY - 2 * dY))}
-        gfx.DrawPolygon(New SolidBrush(Color.Silver), trianglePoints, XFillMode.Alternate)
+        gfx.DrawPolygon(New XSolidBrush(XColors.Silver), trianglePoints.Select(Function(p) New XPoint(p.X, p.Y)).ToArray, XFillMode.Alternate)
 
         trianglePoints = { _
              New Point(Math.Round(x + 17.5), Math.Round(rectY - 2 * dY)), _
              New Point(Math.Round(x + 21), Math.Round(rectY - 2 * dY + 7)), _
              New Point(Math.Round(x + 24.5), Math.Round(rectY - 2 * dY))}
-        gfx.DrawPolygon(New SolidBrush(Color.White), trianglePoints, XFillMode.Alternate)
+        gfx.DrawPolygon(New XSolidBrush(XColors.White), trianglePoints.Select(Function(p) New XPoint(p.X, p.Y)).ToArray, XFillMode.Alternate)
 
         gfx.DrawLine(BluePen, x + 35, rectY, x + 35, rectY + 80)
-        gfx.DrawString("Critical Section for Moment and Shear", regFont, Brushes.Blue, x + 40, rectY + 80)
+        gfx.DrawString("Critical Section for Moment and Shear", regFont, XBrushes.Blue, x + 40, rectY + 80)
         Dim arrowx As Single
         Dim arrowi As Integer
 
@@ -349,7 +349,7 @@ Partial Public Class Output
             End If
         Next arrowi
         ' arrowx is left at the last arrow, x + 175, so the label starts just past the heel end.
-        gfx.DrawString(Format(gammaD(1, governing) * concgamma * footT, "##0.0") + " psf - concrete self-weight", regFont, Brushes.Red, arrowx + 5, rectY - 14 + textH)
+        gfx.DrawString(Format(gammaD(1, governing) * concgamma * footT, "##0.0") + " psf - concrete self-weight", regFont, XBrushes.Red, arrowx + 5, rectY - 14 + textH)
 
         ' Each load block moves rectY up by its own height so the next block stacks on top.
         ' Reordering the blocks reorders the stack.
@@ -361,7 +361,7 @@ Partial Public Class Output
                 gfx.DrawLine(RedPen, arrowx, rectY - 20, arrowx + 17.5, rectY - 20)
             End If
         Next arrowi
-        gfx.DrawString(Format(gammaD(1, governing) * gamma * backH, "##0.0") + " psf - soil weight", regFont, Brushes.Red, arrowx + 5, rectY - 20 + textH)
+        gfx.DrawString(Format(gammaD(1, governing) * gamma * backH, "##0.0") + " psf - soil weight", regFont, XBrushes.Red, arrowx + 5, rectY - 20 + textH)
 
 
         rectY = rectY - 20
@@ -383,7 +383,7 @@ Partial Public Class Output
             Next arrowi
             ' heelW * Tan(alpha) is the rise of the sloped backfill across the heel, with alpha in
             ' degrees.
-            gfx.DrawString(Format(gammaD(1, governing) * gamma * (heelW * Math.Tan(alpha * Math.PI / 180)), "##0.0") + " psf - soil weight (sloped portion)", regFont, Brushes.Red, arrowx + 5, rectY - 16 + textH)
+            gfx.DrawString(Format(gammaD(1, governing) * gamma * (heelW * Math.Tan(alpha * Math.PI / 180)), "##0.0") + " psf - soil weight (sloped portion)", regFont, XBrushes.Red, arrowx + 5, rectY - 16 + textH)
             rectY = rectY - 16
         End If
 
@@ -396,7 +396,7 @@ Partial Public Class Output
                     gfx.DrawLine(RedPen, arrowx, rectY - 14, arrowx + 17.5, rectY - 14)
                 End If
             Next arrowi
-            gfx.DrawString(Format(gammaL(1, governing) * unisurP, "##0.0") + " psf - uniform surcharge", regFont, Brushes.Red, arrowx + 5, rectY - 14 + textH)
+            gfx.DrawString(Format(gammaL(1, governing) * unisurP, "##0.0") + " psf - uniform surcharge", regFont, XBrushes.Red, arrowx + 5, rectY - 14 + textH)
 
             rectY = rectY - 14
 
@@ -413,7 +413,7 @@ Partial Public Class Output
             Next arrowi
             ' The adjacent footing force is spread over heelW, so heelW must be nonzero. rectY is
             ' not moved after this block because nothing stacks above it.
-            gfx.DrawString(Format(gammaL(1, governing) * -F_adjacent_V / heelW, "##0.0") + " psf - adjacent footing", regFont, Brushes.Red, arrowx + 5, rectY - 14 + textH)
+            gfx.DrawString(Format(gammaL(1, governing) * -F_adjacent_V / heelW, "##0.0") + " psf - adjacent footing", regFont, XBrushes.Red, arrowx + 5, rectY - 14 + textH)
 
         End If
 
@@ -440,10 +440,10 @@ Partial Public Class Output
                     If arrowi = 0 Then
                         ' Labels show 1.4 times the pressures. The arrows depend only on their
                         ' ratios.
-                        gfx.DrawString(Format(1.4 * y_appldBR, "##0.0") + " psf", regFont, Brushes.Red, arrowx + 3, rectY + 30)
+                        gfx.DrawString(Format(1.4 * y_appldBR, "##0.0") + " psf", regFont, XBrushes.Red, arrowx + 3, rectY + 30)
                     End If
                     If arrowi = 8 Then
-                        gfx.DrawString(Format(1.4 * y_gross_qa, "##0.0") + " psf - soil bearing pressure", regFont, Brushes.Red, arrowx + 3, rectY + 15)
+                        gfx.DrawString(Format(1.4 * y_gross_qa, "##0.0") + " psf - soil bearing pressure", regFont, XBrushes.Red, arrowx + 3, rectY + 15)
                     End If
                 Next arrowi
                 gfx.DrawLine(RedPen, x + 35, rectY + 21, x + 175, rectY + 21 / y_appldBR * y_gross_qa)
@@ -460,7 +460,7 @@ Partial Public Class Output
                     If arrowx < x + 35 + x_max * 140 / heelW - 18 Then draw_arrow(gfx, Pen_sigma, arrowx, rectY + 20 * (x_selected - 17.5 * arrowi) / x_selected, arrowx, rectY, "filled", "small")
 
                     If arrowi = 0 Then
-                        gfx.DrawString(Format(1.4 * y_appldBR, "##0.0") + " psf - soil bearing pressure", regFont, Brushes.Red, arrowx + 3, rectY + 30)
+                        gfx.DrawString(Format(1.4 * y_appldBR, "##0.0") + " psf - soil bearing pressure", regFont, XBrushes.Red, arrowx + 3, rectY + 30)
                     End If
                 Next arrowi
 

@@ -15,34 +15,34 @@ Partial Public Class Output
         Dim xbase, ybase As Single
         Dim points(8) As Single
         Dim diff As Single
-        Dim BR_rect As New XPen(Color.Red, 0.5), BR_arrow As New XPen(Color.Blue, 0.5), OTM_line As New XPen(Color.Blue, 1.0)
+        Dim BR_rect As New XPen(XColors.Red, 0.5), BR_arrow As New XPen(XColors.Blue, 0.5), OTM_line As New XPen(XColors.Blue, 1.0)
         OTM_line.DashPattern = New Double() {3, 3, 3, 3}
         ' Sets the slab top 2*dY below y, so the stem, 2*dY+35 tall, starts at y.
         ybase = y + 2 * dY
         ' The footing spans xbase−175 to xbase, and the stem occupies its right 35 units. The load
         ' arrows start at xbase−175 and cover the 140-unit toe in 8 steps of 17.5.
         xbase = x + dispallowedL - 100
-        gfx.DrawRectangle(New SolidBrush(Color.Silver), xbase - 35 - 140, ybase, 35 + 140, 35.0)
-        gfx.DrawRectangle(New SolidBrush(Color.Silver), xbase - 35, ybase - 2 * dY, 35.0, 2 * dY + 35.0)
+        gfx.DrawRectangle(New XSolidBrush(XColors.Silver), xbase - 35 - 140, ybase, 35 + 140, 35.0)
+        gfx.DrawRectangle(New XSolidBrush(XColors.Silver), xbase - 35, ybase - 2 * dY, 35.0, 2 * dY + 35.0)
         Dim Rp_a, Rp_b, Rp_c As Point
         'TOE
         Rp_a = New Point(xbase, ybase)
         Rp_b = New Point(xbase + 7, ybase + 3.5)
         Rp_c = New Point(xbase, ybase + 7)
-        gfx.DrawPolygon(New SolidBrush(Color.Silver), New Point() {Rp_a, Rp_b, Rp_c}, XFillMode.Alternate)
+        gfx.DrawPolygon(New XSolidBrush(XColors.Silver), New Point() {Rp_a, Rp_b, Rp_c}.Select(Function(p) New XPoint(p.X, p.Y)).ToArray, XFillMode.Alternate)
         Rp_a = New Point(xbase, ybase + 7)
         Rp_b = New Point(xbase - 7, ybase + 10.5)
         Rp_c = New Point(xbase, ybase + 14)
-        gfx.DrawPolygon(New SolidBrush(Color.White), New Point() {Rp_a, Rp_b, Rp_c}, XFillMode.Alternate)
+        gfx.DrawPolygon(New XSolidBrush(XColors.White), New Point() {Rp_a, Rp_b, Rp_c}.Select(Function(p) New XPoint(p.X, p.Y)).ToArray, XFillMode.Alternate)
         'HEEL
         Rp_a = New Point(xbase - 10.5, ybase - 2 * dY)
         Rp_b = New Point(xbase - 14, ybase - 2 * dY - 7)
         Rp_c = New Point(xbase - 17.5, ybase - 2 * dY)
-        gfx.DrawPolygon(New SolidBrush(Color.Silver), New Point() {Rp_a, Rp_b, Rp_c}, XFillMode.Alternate)
+        gfx.DrawPolygon(New XSolidBrush(XColors.Silver), New Point() {Rp_a, Rp_b, Rp_c}.Select(Function(p) New XPoint(p.X, p.Y)).ToArray, XFillMode.Alternate)
         Rp_a = New Point(xbase - 17.5, ybase - 2 * dY)
         Rp_b = New Point(xbase - 17.5 - 3.5, ybase - 2 * dY + 7)
         Rp_c = New Point(xbase - 17.5 - 7, ybase - 2 * dY)
-        gfx.DrawPolygon(New SolidBrush(Color.White), New Point() {Rp_a, Rp_b, Rp_c}, XFillMode.Alternate)
+        gfx.DrawPolygon(New XSolidBrush(XColors.White), New Point() {Rp_a, Rp_b, Rp_c}.Select(Function(p) New XPoint(p.X, p.Y)).ToArray, XFillMode.Alternate)
 
         ' The dashed line at the stem face marks the moment section. The one 30 units further into
         ' the toe marks the shear section, labelled "d" and set off by the two arrows.
@@ -50,11 +50,11 @@ Partial Public Class Output
         draw_arrow(gfx, BR_arrow, xbase - 18, ybase + dY, xbase - 35, ybase + dY, "open", "small")
         gfx.DrawLine(OTM_line, xbase - 65, ybase, xbase - 65, ybase + 80)
         draw_arrow(gfx, BR_arrow, xbase - 80, ybase + dY, xbase - 65, ybase + dY, "open", "small")
-        gfx.DrawString("d", regFont, Brushes.Blue, xbase - 90, ybase + dY + 3)
+        gfx.DrawString("d", regFont, XBrushes.Blue, xbase - 90, ybase + dY + 3)
         ' The label is right-aligned so it ends 3 units past the shear section line.
         diff = gfx.MeasureString("Critical Section for:   Shear", regFont).Width
-        gfx.DrawString("Critical Section for:   Shear", regFont, Brushes.Blue, xbase - 65 - diff + 3, ybase + 90)
-        gfx.DrawString("Moment", regFont, Brushes.Blue, xbase - 40, ybase + 90)
+        gfx.DrawString("Critical Section for:   Shear", regFont, XBrushes.Blue, xbase - 65 - diff + 3, ybase + 90)
+        gfx.DrawString("Moment", regFont, XBrushes.Blue, xbase - 40, ybase + 90)
 
 
         ' Nine arrows mark the eight intervals of the toe. The top line is drawn only for i < 8 so
@@ -64,7 +64,7 @@ Partial Public Class Output
             draw_arrow(gfx, Pen_sigma, xbase, ybase - 14, xbase, ybase, "filled", "small")
             If i <> 8 Then gfx.DrawLine(Pen_sigma, xbase, ybase - 14, xbase + 17.5, ybase - 14)
             If i = 0 Then
-                gfx.DrawString(Format(gammaD(1, governing) * concgamma * footT, "##0.0") & " psf - concrete self-weight", regFont, Brushes.Red, xbase - 146, ybase - 7)
+                gfx.DrawString(Format(gammaD(1, governing) * concgamma * footT, "##0.0") & " psf - concrete self-weight", regFont, XBrushes.Red, xbase - 146, ybase - 7)
             End If
         Next
         ' This lifts the baseline to the top of the concrete arrows so the soil arrows stack on
@@ -78,7 +78,7 @@ Partial Public Class Output
                 draw_arrow(gfx, Pen_sigma, xbase, ybase - 21, xbase, ybase, "filled", "small")
                 If i <> 8 Then gfx.DrawLine(Pen_sigma, xbase, ybase - 21, xbase + 17.5, ybase - 21)
                 If i = 0 Then
-                    gfx.DrawString(Format(gammaD(1, governing) * passgamma * (passD - footT), "##0.0") & " psf - soil weight", regFont, Brushes.Red, xbase - 105, ybase - 15)
+                    gfx.DrawString(Format(gammaD(1, governing) * passgamma * (passD - footT), "##0.0") & " psf - soil weight", regFont, XBrushes.Red, xbase - 105, ybase - 15)
                 End If
             Next
         End If
@@ -103,11 +103,11 @@ Partial Public Class Output
             If i = 0 Then
                 ' The labels show 1.4 times the values the arrows are scaled from. The arrow
                 ' lengths depend only on ratios, so the factor does not change them.
-                gfx.DrawString(Format(1.4 * appldBRpres, "##0.0") & " psf - soil bearing pressure", regFont, Brushes.Red, xbase - 150, ybase + 15)
+                gfx.DrawString(Format(1.4 * appldBRpres, "##0.0") & " psf - soil bearing pressure", regFont, XBrushes.Red, xbase - 150, ybase + 15)
             End If
 
             If i = 8 Then
-                gfx.DrawString(Format(1.4 * points(i), "##0.0") & " psf", regFont, Brushes.Red, xbase + 5, ybase + 12)
+                gfx.DrawString(Format(1.4 * points(i), "##0.0") & " psf", regFont, XBrushes.Red, xbase + 5, ybase + 12)
             End If
         Next
         xbase = x + dispallowedL - 275

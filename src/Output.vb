@@ -6,23 +6,23 @@ Imports PdfSharp.Drawing
 Partial Public Class Output
     Inherits System.Windows.Forms.Form
 
-    Dim Pen_force As New XPen(Color.Red, 1.5)
-    Dim Pen_sigma As New XPen(Color.Red, 0.5)
-    Dim Pen_dimension As New XPen(Color.Green, 0.5)
-    Dim Pen_water As New XPen(Color.Blue, 0.5)
-    Dim Pen_backfill As New XPen(Color.Silver, 0.5)
-    Dim Pen_conc_outline As New XPen(Color.Silver, 0.5)
-    Dim Pen_masn_outline As New XPen(Color.Peru, 0.5)
-    Dim arrowPen_dash1 As New XPen(Color.DeepPink, 0.5)
-    Dim arrowPen_dash2 As New XPen(Color.DeepPink, 0.5)
-    Dim measarrow As New XPen(Color.DeepPink, 0.5)
-    Dim DashedLine As New XPen(Color.Gray, 0.5)
-    Dim RedPen As New XPen(Color.Red, 1.5)
-    Dim BluePen As New XPen(Color.Blue, 1.5)
-    Dim BlackPen As New XPen(Color.Black, 0.5)
-    Dim DashBluePen As New XPen(Color.Blue, 1.5)
-    Dim conc_brush As New XSolidBrush(Color.Silver)
-    Dim masn_brush As New XSolidBrush(Color.Peru)
+    Dim Pen_force As New XPen(XColors.Red, 1.5)
+    Dim Pen_sigma As New XPen(XColors.Red, 0.5)
+    Dim Pen_dimension As New XPen(XColors.Green, 0.5)
+    Dim Pen_water As New XPen(XColors.Blue, 0.5)
+    Dim Pen_backfill As New XPen(XColors.Silver, 0.5)
+    Dim Pen_conc_outline As New XPen(XColors.Silver, 0.5)
+    Dim Pen_masn_outline As New XPen(XColors.Peru, 0.5)
+    Dim arrowPen_dash1 As New XPen(XColors.DeepPink, 0.5)
+    Dim arrowPen_dash2 As New XPen(XColors.DeepPink, 0.5)
+    Dim measarrow As New XPen(XColors.DeepPink, 0.5)
+    Dim DashedLine As New XPen(XColors.Gray, 0.5)
+    Dim RedPen As New XPen(XColors.Red, 1.5)
+    Dim BluePen As New XPen(XColors.Blue, 1.5)
+    Dim BlackPen As New XPen(XColors.Black, 0.5)
+    Dim DashBluePen As New XPen(XColors.Blue, 1.5)
+    Dim conc_brush As New XSolidBrush(XColors.Silver)
+    Dim masn_brush As New XSolidBrush(XColors.Peru)
     ''' <summary>
     ''' Three units drawn, three left blank, repeated.
     ''' </summary>
@@ -43,7 +43,7 @@ Partial Public Class Output
     Dim regSLFont_BL As New XFont("Symbol", 13, XFontStyle.Bold)
     Dim HFFont As New XFont("Times New Roman", 11, XFontStyle.Bold)
     Dim HFItalicFont As New XFont("Times New Roman", 11, XFontStyle.Italic)
-    Dim blackBrush As New XSolidBrush(Color.Black)
+    Dim blackBrush As New XSolidBrush(XColors.Black)
     Dim SqrtPen As New XPen(XColors.Black, 0.5)
     'Don't use: Small Superscripts/Subscripts 
     Dim prntDialog As New PrintDialog
@@ -280,7 +280,7 @@ Partial Public Class Output
             arrowhead_ysize = 1.65
         End If
         Dim rect As Rectangle = New Rectangle(point1_x, point1_y, 30, 30)
-        gfx.DrawArc(Pen1, rect, startAngle, sweepAngle)
+        gfx.DrawArc(Pen1, rect.X, rect.Y, rect.Width, rect.Height, startAngle, sweepAngle)
 
         'arrow base
         Larrowx = X - arrowhead_ysize

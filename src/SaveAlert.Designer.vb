@@ -90,4 +90,5 @@ Partial Class SaveAlert
     Friend WithEvents Button2 As Button
     Friend WithEvents Button1 As Button
     Friend WithEvents Label1 As Label
+    Friend WithEvents SaveFileDialog1 As New SaveFileDialog
 End Class

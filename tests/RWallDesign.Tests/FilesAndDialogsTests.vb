@@ -1,0 +1,207 @@
+Imports System.ComponentModel
+Imports App = RWallDesign.My.MyProject
+
+''' <summary>
+''' Input files and the small dialogs (issue 4), through the program's own menu items and handlers.
+''' The program starts as a user starts it, with an Online licence that nothing confirms (no server
+''' listens), so the licence stays refused and the start goes on to DefaultInput.txt.
+''' </summary>
+Public Class FilesAndDialogsTests
+    Implements IDisposable
+
+    Private ReadOnly dir As String = Path.GetDirectoryName(Application.ExecutablePath)
+    Private ReadOnly work As String = Path.Combine(Path.GetTempPath(), "rtwall_files_" & Guid.NewGuid().ToString("N"))
+
+    Sub New()
+        Directory.CreateDirectory(work)
+        File.WriteAllText(Path.Combine(dir, "License.txt"), "TYPE".PadRight(39) & "Online" & vbCrLf)
+    End Sub
+
+    ''' <summary>
+    ''' Answers the modal windows: a file dialog gets Path typed and its Save / Open pressed, any
+    ''' other modal window (message box, Restraints, SaveAlert) is noted and closed.
+    ''' </summary>
+    Friend Class ModalAnswer
+        Public FilePath As String
+        Public ReadOnly Seen As New List(Of String)
+        Private WithEvents Ticker As New Timer With {.Interval = 200, .Enabled = True}
+
+        Private Shared Function All(c As Control) As IEnumerable(Of Control)
+            Return c.Controls.Cast(Of Control).SelectMany(Function(k) {k}.Concat(All(k)))
+        End Function
+
+        Private Sub Ticker_Tick(sender As Object, e As EventArgs) Handles Ticker.Tick
+            For Each f As Form In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Modal).ToList()
+                Seen.Add(f.GetType().Name)
+                If f.GetType().DeclaringType Is GetType(CommonDialog) Then
+                    All(f).OfType(Of ComboBox).First(Function(c) c.GetType() Is GetType(ComboBox) AndAlso c.DropDownStyle = ComboBoxStyle.DropDown).Text = FilePath
+                    All(f).OfType(Of Button).First(Function(b) b.Text = "Save" Or b.Text = "Open").PerformClick()
+                Else
+                    f.Close()
+                End If
+            Next
+        End Sub
+    End Class
+
+    ''' <summary>
+    ''' Starts the program on an STA thread; once the start (Form1_Shown) is done, steps runs with
+    ''' the window, then the window closes.
+    ''' </summary>
+    Private Sub RunProgram(steps As Action(Of MainForm, ModalAnswer))
+        Dim err As Exception = Nothing
+        Dim t As New Threading.Thread(
+            Sub()
+                Try
+                    Dim answer As New ModalAnswer
+                    Dim f = App.Forms.MainForm
+                    AddHandler f.Shown, Sub() f.BeginInvoke(
+                        Sub()
+                            Try
+                                answer.Seen.Clear()
+                                steps(f, answer)
+                            Catch ex As Exception
+                                err = ex
+                            End Try
+                            direct_exit = True
+                            f.Close()
+                        End Sub)
+                    Application.Run(f)
+                Catch ex As Exception
+                    err = ex
+                End Try
+            End Sub)
+        t.SetApartmentState(Threading.ApartmentState.STA)
+        t.Start()
+        Assert.True(t.Join(120000), "the program did not close")
+        If err IsNot Nothing Then Throw New Exception("in the program run", err)
+    End Sub
+
+    ''' <summary>
+    ''' Every input of the window and of the Restraints and Stepped dialogs, one "Name=Value" each.
+    ''' </summary>
+    Private Shared Function Inputs(f As MainForm) As List(Of String)
+        Dim l As New List(Of String)
+        For Each form As Form In {f, App.Forms.Restraints, App.Forms.Stepped}
+            Dim walk As Action(Of Control) = Sub(c)
+                                                 For Each k As Control In c.Controls
+                                                     If TypeOf k Is CheckBox Then l.Add(form.Name & "." & k.Name & "=" & CType(k, CheckBox).Checked)
+                                                     If TypeOf k Is TextBox Or TypeOf k Is ComboBox Then l.Add(form.Name & "." & k.Name & "=" & k.Text)
+                                                     walk(k)
+                                                 Next
+                                             End Sub
+            walk(form)
+        Next
+        Return l
+    End Function
+
+    Private Shared Sub Validate(c As Control)
+        GetType(Control).GetMethod("OnValidating", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(c, {New CancelEventArgs})
+    End Sub
+
+    <Fact>
+    Public Sub Files_SaveAsThenOpen_BringsEveryInputBack()
+        Dim file = Path.Combine(work, "wall.txt")
+        RunProgram(
+            Sub(f, answer)
+                f.ComboBox1.Text = "Reinforced Masonry"
+                f.ComboBox16.Text = "Strength"
+                f.CheckBox6.Checked = True
+                App.Forms.Restraints.ComboBox1.Text = "2"
+                App.Forms.Restraints.TextBox2.Text = "5.5"
+                App.Forms.Restraints.CheckBox1.Checked = True
+                f.CheckBox13.Checked = True
+                App.Forms.Stepped.ComboBox1.Text = "4"
+                f.CheckBox21.Checked = True
+                f.ComboBox3.SelectedIndex = 1
+                f.ComboBox4.Text = "At-Rest"
+                f.TextBox27.Text = "14"
+                f.TextBox11.Text = "33"
+                f.Text1.Text = "Round trip = 1"
+                Dim saved = Inputs(f)
+                dirpath = work : filename = "wall.txt" : answer.FilePath = file
+                f.SaveAsToolStripMenuItem.PerformClick()
+                Assert.Contains("TextBox27=14", IO.File.ReadAllLines(file))
+                Assert.Equal(0, indexchange)
+
+                f.ComboBox1.Text = "Reinforced Concrete"
+                f.CheckBox6.Checked = False
+                f.CheckBox21.Checked = False
+                App.Forms.Stepped.ComboBox1.Text = "2"
+                f.TextBox27.Text = "10"
+                f.Text1.Text = ""
+                Assert.NotEqual(saved, Inputs(f))
+                Dim sketch = f.PictureBox1.Image
+                f.OpenToolStripMenuItem.PerformClick()
+                Assert.Equal(saved, Inputs(f))
+                Assert.NotSame(sketch, f.PictureBox1.Image)
+                Assert.Equal(0, indexchange)
+                Assert.False(default_file)
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Files_SetDefault_WritesDefaultInputAndTheNextStartLoadsIt()
+        Dim file = Path.Combine(dir, "DefaultInput.txt")
+        Try
+            RunProgram(
+                Sub(f, answer)
+                    f.TextBox27.Text = "13"
+                    f.Text1.Text = "Default project"
+                    f.SetDefaultToolStripMenuItem.PerformClick()
+                    Assert.True(IO.File.Exists(file))
+                    Assert.True(App.Forms.FileSavedAsDefault.Visible)
+                End Sub)
+            RunProgram(
+                Sub(f, answer)
+                    Assert.Equal("13", f.TextBox27.Text)
+                    Assert.Equal("Default project", f.Text1.Text)
+                    Assert.False(default_file)
+                    Assert.Equal(0, indexchange)
+                End Sub)
+        Finally
+            IO.File.Delete(file)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub Dialogs_OutOfRangeEntry_ShowsErrorAndRestoresValue()
+        RunProgram(
+            Sub(f, answer)
+                Dim popup = App.Forms.ErrorMessage
+                f.TextBox27.Text = "60"
+                Validate(f.TextBox27)
+                Assert.True(popup.Visible)
+                Assert.Equal("Stem height cannot be more than 50 ft!", popup.Label1.Text)
+                Assert.Equal(New Point(errmessx, errmessy), popup.Location)
+                Assert.Equal("50", f.TextBox27.Text)
+                ' A second entry while the pop-up is open shows the new message.
+                f.TextBox23.Text = "7"
+                f.TextBox27.Text = "3"
+                Validate(f.TextBox27)
+                Assert.True(popup.Visible)
+                Assert.Equal("Stem height cannot be less than backfill or passive height!", popup.Label1.Text)
+                Assert.Equal(" 7", f.TextBox27.Text)
+                popup.Close()
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Dialogs_ExitOrCloseWithUnsavedChanges_AsksWithSaveAlert()
+        RunProgram(
+            Sub(f, answer)
+                direct_exit = False
+                f.TextBox1.Text = "1.6"
+                Assert.Equal(1, indexchange)
+                f.ExitToolStripMenuItem1.PerformClick()
+                Assert.Equal({"SaveAlert"}, answer.Seen)
+                f.Close()
+                Assert.Equal({"SaveAlert", "SaveAlert"}, answer.Seen)
+                Assert.False(f.IsDisposed)
+            End Sub)
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        IO.File.Delete(Path.Combine(dir, "License.txt"))
+        Directory.Delete(work, True)
+    End Sub
+End Class
