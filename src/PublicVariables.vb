@@ -431,7 +431,7 @@ Partial Module PublicVariables
     Public cmugamma As Single
     Public code As String
     Public combineSLresF As Boolean
-    Public comp9 As String
+    Public comp9 As String = ""
     Public concfc As Single
     Public concgamma As Single
     Public CPUid As String
@@ -477,7 +477,7 @@ Partial Module PublicVariables
     Public e_BR As Single
     Public Edu_Email As String
     Public effk_active As Single
-    Public email9 As String
+    Public email9 As String = ""
     Public errmess As String
     Public errmessx As Integer
     Public errmessy As Integer
@@ -601,10 +601,10 @@ Partial Module PublicVariables
     Public passphi As Single
     Public Phi_M As Single
     Public Phi_V As Single
-    Public phn9 As String
-    Public prep9 As String
+    Public phn9 As String = ""
+    Public prep9 As String = ""
     Public prntpagenumber As Single
-    Public pro9 As String
+    Public pro9 As String = ""
     Public Psi_e As Single
     Public Psi_g As Single
     Public Psi_s As Single
