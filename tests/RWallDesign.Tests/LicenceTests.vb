@@ -90,34 +90,8 @@ Public Class LicenceTests
         t.Start()
         Assert.True(t.Join(120000), "the program did not close")
         If err IsNot Nothing Then Throw New Exception("in the program run", err)
-        File.AppendAllText("/tmp/lic_seen.txt", "== " & Lic_Type & vbLf & String.Join(vbLf, closer.Seen) & vbLf & "run_ok=" & run_ok & vbLf)
         Return closer
     End Function
-
-    <Fact>
-    Public Sub Licence_TmpEachType()
-        StartServer(AppVersion().ToString())
-        WriteLicense("TYPE USB", "ORID 1001")
-        RunProgram()
-        WriteLicense("TYPE Educational", "MAIL a@b.edu")
-        RunProgram(Sub(f, c)
-                       Click(f, "UnlockStudentLicenseToolStripMenuItem_Click")
-                       Application.DoEvents()
-                       Dim sv = Application.OpenForms.Cast(Of Form).First(Function(x) x.Name = "student_verify")
-                       sv.Controls("TextBox1").Text = "123"
-                       CType(sv.Controls("Button1"), Button).PerformClick()
-                   End Sub)
-        WriteLicense("TYPE Trial")
-        RunProgram(Sub(f, c) Click(f, "RegisterYourLicenseToolStripMenuItem_Click"))
-        WriteLicense("TYPE Online", "ORID 1001", "SECD ABCD")
-        RunProgram(Sub(f, c)
-                       Click(f, "ActivateToolStripMenuItem_Click")
-                       Click(f, "HrsOfflineCheckoutToolStripMenuItem_Click")
-                       Click(f, "Return48hrsOfflineLicenseToolStripMenuItem_Click")
-                       Click(f, "ReToolStripMenuItem_Click")
-                       Click(f, "ResetLicenseToolStripMenuItem_Click")
-                   End Sub)
-    End Sub
 
     <Fact>
     Public Sub Licence_OnlineAtStartIsRefused_CheckSaysLicenceError()
