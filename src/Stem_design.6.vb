@@ -160,8 +160,8 @@ Partial Module Stem_design
     End Function
 
     ''' <summary>
-    ''' Hooked development length in ft in the footing concrete, with the heel_design expressions
-    ''' for each code edition; at least 8db and 6 in.
+    ''' Hooked development length in ft in the footing concrete, with the heel_design factors for
+    ''' each code edition; at least 8db and 6 in.
     ''' </summary>
     Private Function L_hooked(ByVal db As Single, ByVal spcg As Single) As Single
         Dim psic As Single = 1
@@ -172,7 +172,9 @@ Partial Module Stem_design
             Dim omega As Single = 1
             If Not (db <= 1.375 And spcg >= 12 * db) Then psic = 1.25
             If concfc / 144 < 6000 Then omega = concfc / 144 / 15000 + 0.6
-            L_hooked = Max(Max(8 * db, 6), db * 0.0182 * Psi_e * 1.6 * psic * omega * rebarfy / 144 / lambda / Sqrt(concfc / 144)) / 12
+            ' ACI 318-19 25.4.3.1: fy ψe ψr ψo ψc db^1.5 / (55λ√f'c), ψr = 1.6 without confining
+            ' reinforcement.
+            L_hooked = Max(Max(8 * db, 6), db ^ 1.5 * Psi_e * 1.6 * psic * omega * rebarfy / 144 / 55 / lambda / Sqrt(concfc / 144)) / 12
         End If
     End Function
 
