@@ -387,33 +387,33 @@ Partial Public Class Output
         headergraph.DrawImage(XImage.FromStream(logo), LeftMarg + allowedL + 5 - 90, TopMarg - 104, nbm.Width * 72 / nbm.HorizontalResolution, nbm.Height * 72 / nbm.VerticalResolution)
         
         If Lic_Type = "Trial" Then
-            headergraph.DrawString("RTWall Trial Version Output", HFFont, blackBrush, LeftMarg, TopMarg - 123)
+            headergraph.DrawString("RTWall Trial Version Output", HFFont, blackBrush, LeftMarg, TopMarg - 123, XStringFormats.TopLeft)
         Else
-            headergraph.DrawString("RTWall Output", HFFont, blackBrush, LeftMarg, TopMarg - 123)
+            headergraph.DrawString("RTWall Output", HFFont, blackBrush, LeftMarg, TopMarg - 123, XStringFormats.TopLeft)
         End If
 
         ' In a custom format string "/" is the current culture's date separator, so the printed
         ' separator can differ by machine; the date is the day the report is built.
-        headergraph.DrawString("DATE: " & DateTime.Today.ToString("MM/dd/yyyy"), HFFont, blackBrush, LeftMarg + 470, TopMarg - 123)
+        headergraph.DrawString("DATE: " & DateTime.Today.ToString("MM/dd/yyyy"), HFFont, blackBrush, LeftMarg + 470, TopMarg - 123, XStringFormats.TopLeft)
         ' Header rows sit at fixed offsets above TopMarg, 22 units apart (-103, -81, -59, -37,
         ' -15), with each label 2 units below its rule; the table stops 95 units short of the
         ' right edge to leave room for the logo.
         headergraph.DrawLine(TablePen, LeftMarg - 5, TopMarg - 103, LeftMarg + allowedL + 5 - 95, TopMarg - 103)
-        headergraph.DrawString("Project:", HFFont, blackBrush, LeftMarg, TopMarg - 101)
+        headergraph.DrawString("Project:", HFFont, blackBrush, LeftMarg, TopMarg - 101, XStringFormats.TopLeft)
         ' Each value starts where its label's measured width ends, so changing a label's text or
         ' HFFont moves its value.
-        headergraph.DrawString(pro9, HFItalicFont, blackBrush, LeftMarg + headergraph.MeasureString("Project:", HFFont).Width, TopMarg - 101)
+        headergraph.DrawString(pro9, HFItalicFont, blackBrush, LeftMarg + headergraph.MeasureString("Project:", HFFont).Width, TopMarg - 101, XStringFormats.TopLeft)
         headergraph.DrawLine(TablePen, LeftMarg - 5, TopMarg - 81, LeftMarg + allowedL + 5 - 95, TopMarg - 81)
-        headergraph.DrawString("Prepared by:", HFFont, blackBrush, LeftMarg, TopMarg - 79)
-        headergraph.DrawString(prep9, HFItalicFont, blackBrush, LeftMarg + headergraph.MeasureString("Prepared by:", HFFont).Width, TopMarg - 79)
+        headergraph.DrawString("Prepared by:", HFFont, blackBrush, LeftMarg, TopMarg - 79, XStringFormats.TopLeft)
+        headergraph.DrawString(prep9, HFItalicFont, blackBrush, LeftMarg + headergraph.MeasureString("Prepared by:", HFFont).Width, TopMarg - 79, XStringFormats.TopLeft)
         headergraph.DrawLine(TablePen, LeftMarg - 5, TopMarg - 59, LeftMarg + allowedL + 5 - 95, TopMarg - 59)
-        headergraph.DrawString("Company:", HFFont, blackBrush, LeftMarg, TopMarg - 57)
-        headergraph.DrawString(comp9, HFItalicFont, blackBrush, LeftMarg + headergraph.MeasureString("Company:", HFFont).Width, TopMarg - 57)
+        headergraph.DrawString("Company:", HFFont, blackBrush, LeftMarg, TopMarg - 57, XStringFormats.TopLeft)
+        headergraph.DrawString(comp9, HFItalicFont, blackBrush, LeftMarg + headergraph.MeasureString("Company:", HFFont).Width, TopMarg - 57, XStringFormats.TopLeft)
         headergraph.DrawLine(TablePen, LeftMarg - 5, TopMarg - 37, LeftMarg + allowedL + 5 - 95, TopMarg - 37)
-        headergraph.DrawString("Phone:", HFFont, blackBrush, LeftMarg, TopMarg - 35)
-        headergraph.DrawString(phn9, HFItalicFont, blackBrush, LeftMarg + headergraph.MeasureString("Phone:", HFFont).Width, TopMarg - 35)
-        headergraph.DrawString("Email:", HFFont, blackBrush, LeftMarg + 200, TopMarg - 35)
-        headergraph.DrawString(email9, HFItalicFont, blackBrush, LeftMarg + 200 + headergraph.MeasureString("Email:", HFFont).Width, TopMarg - 35)
+        headergraph.DrawString("Phone:", HFFont, blackBrush, LeftMarg, TopMarg - 35, XStringFormats.TopLeft)
+        headergraph.DrawString(phn9, HFItalicFont, blackBrush, LeftMarg + headergraph.MeasureString("Phone:", HFFont).Width, TopMarg - 35, XStringFormats.TopLeft)
+        headergraph.DrawString("Email:", HFFont, blackBrush, LeftMarg + 200, TopMarg - 35, XStringFormats.TopLeft)
+        headergraph.DrawString(email9, HFItalicFont, blackBrush, LeftMarg + 200 + headergraph.MeasureString("Email:", HFFont).Width, TopMarg - 35, XStringFormats.TopLeft)
 
         headergraph.DrawLine(TablePen, LeftMarg - 5, TopMarg - 15, LeftMarg + allowedL + 5 - 95, TopMarg - 15)
         'vertical line left column

@@ -1,5 +1,3 @@
-Imports System.ComponentModel
-Imports App = RWallDesign.My.MyProject
 
 ''' <summary>
 ''' Input files and the small dialogs (issue 4), through the program's own menu items and handlers.
@@ -9,71 +7,11 @@ Imports App = RWallDesign.My.MyProject
 Public Class FilesAndDialogsTests
     Implements IDisposable
 
-    Private ReadOnly dir As String = Path.GetDirectoryName(Application.ExecutablePath)
     Private ReadOnly work As String = Path.Combine(Path.GetTempPath(), "rtwall_files_" & Guid.NewGuid().ToString("N"))
 
     Sub New()
         Directory.CreateDirectory(work)
-        File.WriteAllText(Path.Combine(dir, "License.txt"), "TYPE".PadRight(39) & "Online" & vbCrLf)
-    End Sub
-
-    ''' <summary>
-    ''' Answers the modal windows: a file dialog gets Path typed and its Save / Open pressed, any
-    ''' other modal window (message box, Restraints, SaveAlert) is noted and closed.
-    ''' </summary>
-    Friend Class ModalAnswer
-        Public FilePath As String
-        Public ReadOnly Seen As New List(Of String)
-        Private WithEvents Ticker As New Timer With {.Interval = 200, .Enabled = True}
-
-        Private Shared Function All(c As Control) As IEnumerable(Of Control)
-            Return c.Controls.Cast(Of Control).SelectMany(Function(k) {k}.Concat(All(k)))
-        End Function
-
-        Private Sub Ticker_Tick(sender As Object, e As EventArgs) Handles Ticker.Tick
-            For Each f As Form In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Modal).ToList()
-                Seen.Add(f.GetType().Name)
-                If f.GetType().DeclaringType Is GetType(CommonDialog) Then
-                    All(f).OfType(Of ComboBox).First(Function(c) c.GetType() Is GetType(ComboBox) AndAlso c.DropDownStyle = ComboBoxStyle.DropDown).Text = FilePath
-                    All(f).OfType(Of Button).First(Function(b) b.Text = "Save" Or b.Text = "Open").PerformClick()
-                Else
-                    f.Close()
-                End If
-            Next
-        End Sub
-    End Class
-
-    ''' <summary>
-    ''' Starts the program on an STA thread; once the start (Form1_Shown) is done, steps runs with
-    ''' the window, then the window closes.
-    ''' </summary>
-    Private Sub RunProgram(steps As Action(Of MainForm, ModalAnswer))
-        Dim err As Exception = Nothing
-        Dim t As New Threading.Thread(
-            Sub()
-                Try
-                    Dim answer As New ModalAnswer
-                    Dim f = App.Forms.MainForm
-                    AddHandler f.Shown, Sub() f.BeginInvoke(
-                        Sub()
-                            Try
-                                answer.Seen.Clear()
-                                steps(f, answer)
-                            Catch ex As Exception
-                                err = ex
-                            End Try
-                            direct_exit = True
-                            f.Close()
-                        End Sub)
-                    Application.Run(f)
-                Catch ex As Exception
-                    err = ex
-                End Try
-            End Sub)
-        t.SetApartmentState(Threading.ApartmentState.STA)
-        t.Start()
-        Assert.True(t.Join(120000), "the program did not close")
-        If err IsNot Nothing Then Throw New Exception("in the program run", err)
+        WriteLicense("TYPE Online")
     End Sub
 
     ''' <summary>
@@ -94,15 +32,11 @@ Public Class FilesAndDialogsTests
         Return l
     End Function
 
-    Private Shared Sub Validate(c As Control)
-        GetType(Control).GetMethod("OnValidating", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(c, {New CancelEventArgs})
-    End Sub
-
     <Fact>
     Public Sub Files_SaveAsThenOpen_BringsEveryInputBack()
         Dim file = Path.Combine(work, "wall.txt")
         RunProgram(
-            Sub(f, answer)
+            Sub(f, said)
                 f.ComboBox1.Text = "Reinforced Masonry"
                 f.ComboBox16.Text = "Strength"
                 f.CheckBox6.Checked = True
@@ -118,7 +52,7 @@ Public Class FilesAndDialogsTests
                 f.TextBox11.Text = "33"
                 f.Text1.Text = "Round trip = 1"
                 Dim saved = Inputs(f)
-                dirpath = work : filename = "wall.txt" : answer.FilePath = file
+                dirpath = work : filename = "wall.txt" : said.FilePath = file
                 f.SaveAsToolStripMenuItem.PerformClick()
                 Assert.Contains("TextBox27=14", IO.File.ReadAllLines(file))
                 Assert.Equal(0, indexchange)
@@ -141,10 +75,10 @@ Public Class FilesAndDialogsTests
 
     <Fact>
     Public Sub Files_SetDefault_WritesDefaultInputAndTheNextStartLoadsIt()
-        Dim file = Path.Combine(dir, "DefaultInput.txt")
+        Dim file = Path.Combine(ExeDir, "DefaultInput.txt")
         Try
             RunProgram(
-                Sub(f, answer)
+                Sub(f, said)
                     f.TextBox27.Text = "13"
                     f.Text1.Text = "Default project"
                     f.SetDefaultToolStripMenuItem.PerformClick()
@@ -152,7 +86,7 @@ Public Class FilesAndDialogsTests
                     Assert.True(App.Forms.FileSavedAsDefault.Visible)
                 End Sub)
             RunProgram(
-                Sub(f, answer)
+                Sub(f, said)
                     Assert.Equal("13", f.TextBox27.Text)
                     Assert.Equal("Default project", f.Text1.Text)
                     Assert.False(default_file)
@@ -166,7 +100,7 @@ Public Class FilesAndDialogsTests
     <Fact>
     Public Sub Dialogs_OutOfRangeEntry_ShowsErrorAndRestoresValue()
         RunProgram(
-            Sub(f, answer)
+            Sub(f, said)
                 Dim popup = App.Forms.ErrorMessage
                 f.TextBox27.Text = "60"
                 Validate(f.TextBox27)
@@ -188,20 +122,20 @@ Public Class FilesAndDialogsTests
     <Fact>
     Public Sub Dialogs_ExitOrCloseWithUnsavedChanges_AsksWithSaveAlert()
         RunProgram(
-            Sub(f, answer)
+            Sub(f, said)
                 direct_exit = False
                 f.TextBox1.Text = "1.6"
                 Assert.Equal(1, indexchange)
                 f.ExitToolStripMenuItem1.PerformClick()
-                Assert.Equal({"SaveAlert"}, answer.Seen)
+                Assert.Equal(1, said.Seen.Where(Function(s) s.StartsWith("SaveAlert|")).Count())
                 f.Close()
-                Assert.Equal({"SaveAlert", "SaveAlert"}, answer.Seen)
+                Assert.Equal(2, said.Seen.Where(Function(s) s.StartsWith("SaveAlert|")).Count())
                 Assert.False(f.IsDisposed)
             End Sub)
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        IO.File.Delete(Path.Combine(dir, "License.txt"))
+        IO.File.Delete(Path.Combine(ExeDir, "License.txt"))
         Directory.Delete(work, True)
     End Sub
 End Class

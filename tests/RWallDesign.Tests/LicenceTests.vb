@@ -1,4 +1,3 @@
-Imports Cfg = RWallDesign.My.MySettings
 
 ''' <summary>
 ''' The licence and update jobs against the stand-in server (stubs/LicenceServer), which refuses every
@@ -11,7 +10,6 @@ Public Class LicenceTests
     Private ReadOnly names() As String = {"LicenceServer", "SecureLicenceServer", "InternetCheck"}
     Private ReadOnly saved As New Dictionary(Of String, String)
     Private server As Process
-    Private ReadOnly dir As String = Path.GetDirectoryName(Application.ExecutablePath)
 
     Sub New()
         For Each n In names
@@ -49,49 +47,9 @@ Public Class LicenceTests
         Return GetType(MainForm).Assembly.GetName().Version
     End Function
 
-    Private Sub WriteLicense(ParamArray lines() As String)
-        File.WriteAllText(Path.Combine(dir, "License.txt"), String.Join(vbCrLf, lines.Select(Function(l) l.Substring(0, 4).PadRight(39) & l.Substring(5))) & vbCrLf)
-    End Sub
-
     Private Sub Click(f As Form, handler As String)
         GetType(MainForm).GetMethod(handler, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, {f, EventArgs.Empty})
     End Sub
-
-    ''' <summary>
-    ''' Starts MainForm (the thread's default instance) on an STA thread; once Form1_Shown has run,
-    ''' steps runs with the form, then the form closes. Returns what the dialogs said.
-    ''' </summary>
-    Private Function RunProgram(Optional steps As Action(Of MainForm, DialogCloser) = Nothing) As DialogCloser
-        Dim closer As DialogCloser = Nothing
-        Dim err As Exception = Nothing
-        Dim t As New Threading.Thread(
-            Sub()
-                Try
-                    closer = New DialogCloser()
-                    Dim f = Global.RWallDesign.My.MyProject.Forms.MainForm
-                    ' Form1_Shown may have closed the form already (no licence).
-                    AddHandler f.Shown, Sub() If Not f.IsDisposed Then f.BeginInvoke(
-                        Sub()
-                            Try
-                                If steps IsNot Nothing Then steps(f, closer)
-                            Catch ex As Exception
-                                err = ex
-                            End Try
-                            direct_exit = True
-                            If Not f.IsDisposed Then f.Close()
-                        End Sub)
-                    Application.Run(f)
-                    closer.Dispose()
-                Catch ex As Exception
-                    err = ex
-                End Try
-            End Sub)
-        t.SetApartmentState(Threading.ApartmentState.STA)
-        t.Start()
-        Assert.True(t.Join(120000), "the program did not close")
-        If err IsNot Nothing Then Throw New Exception("in the program run", err)
-        Return closer
-    End Function
 
     <Fact>
     Public Sub Licence_OnlineAtStartIsRefused_CheckSaysLicenceError()
@@ -128,8 +86,8 @@ Public Class LicenceTests
         WriteLicense("TYPE Online", "ORID 1001", "SECD ABCD")
         Dim said = RunProgram(
             Sub(f, c)
-                File.WriteAllLines(Path.Combine(dir, "OfflineCheckOut1.txt"), {"HRD1     " & New Simple3Des("<ENCRYPTION_KEY_1>").EncryptData(CPUid), "HRD2     " & New Simple3Des("<ENCRYPTION_KEY_2>").EncryptData("another")})
-                File.WriteAllLines(Path.Combine(dir, "OfflineCheckOut2.txt"), {"DTM1     " & New Simple3Des("<ENCRYPTION_KEY_1>").EncryptData("1"), "DTM2     " & New Simple3Des("<ENCRYPTION_KEY_2>").EncryptData("1")})
+                File.WriteAllLines(Path.Combine(ExeDir, "OfflineCheckOut1.txt"), {"HRD1     " & New Simple3Des("<ENCRYPTION_KEY_1>").EncryptData(CPUid), "HRD2     " & New Simple3Des("<ENCRYPTION_KEY_2>").EncryptData("another")})
+                File.WriteAllLines(Path.Combine(ExeDir, "OfflineCheckOut2.txt"), {"DTM1     " & New Simple3Des("<ENCRYPTION_KEY_1>").EncryptData("1"), "DTM2     " & New Simple3Des("<ENCRYPTION_KEY_2>").EncryptData("1")})
                 Click(f, "Return48hrsOfflineLicenseToolStripMenuItem_Click")
             End Sub)
         Assert.True(said.Said("Offline licensing information do not match."), String.Join(vbLf, said.Seen))
@@ -165,7 +123,7 @@ Public Class LicenceTests
         Dim said = RunProgram()
         Assert.StartsWith("order_info|", said.Seen.First())
         Assert.False(run_ok)
-        Assert.False(File.Exists(Path.Combine(dir, "License.txt")))
+        Assert.False(File.Exists(Path.Combine(ExeDir, "License.txt")))
     End Sub
 
     <Fact>
@@ -200,7 +158,7 @@ Public Class LicenceTests
     Public Sub Dispose() Implements IDisposable.Dispose
         If server IsNot Nothing AndAlso Not server.HasExited Then server.Kill()
         For Each n In {"License.txt", "OfflineCheckOut1.txt", "OfflineCheckOut2.txt"}
-            File.Delete(Path.Combine(dir, n))
+            File.Delete(Path.Combine(ExeDir, n))
         Next
         For Each n In names
             Cfg.Default(n) = saved(n)
