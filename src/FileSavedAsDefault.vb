@@ -1,8 +1,12 @@
 ''' <summary>
-''' Notice shown (modeless) after File > Set Default wrote DefaultInput.txt beside the program.
+''' Notice shown (modeless) after File > Set Default wrote DefaultInput.txt beside the program: the
+''' FileSaved notice with its own text.
 ''' </summary>
 Public Class FileSavedAsDefault
-    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
-        Me.Close()
+    Inherits FileSaved
+
+    Public Sub New()
+        Label1.Text = "Inputs saved as the default input file."
+        Name = "FileSavedAsDefault"
     End Sub
 End Class

@@ -26,13 +26,13 @@ Partial Module Stem_design
 
 
         If checkmoment = "No" Then
-            M_ratio = Math.Max(M_ratio, M_ratio_neg)
             If M_ratio_neg > M_ratio Then
                 M_ratio_i = M_ratio_neg_i
                 factored_M(M_ratio_i) = factored_M_Neg(M_ratio_neg_i)
                 M_ratio_d = M_ratio_neg_d
                 stemlongspcg = stem2longspcg
             End If
+            M_ratio = Math.Max(M_ratio, M_ratio_neg)
         End If
 
         If M_ratio > 0 Then
@@ -370,12 +370,12 @@ Partial Module Stem_design
             MainForm.S_M_Label.ForeColor = Color.Green
         End If
 
-        V_ratio = Math.Max(V_ratio, V_ratio_neg)
         If V_ratio_neg > V_ratio Then
             V_ratio_i = V_ratio_neg_i
             factored_V(V_ratio_i) = factored_V_Neg(V_ratio_neg_i)
             V_ratio_d = V_ratio_neg_d
         End If
+        V_ratio = Math.Max(V_ratio, V_ratio_neg)
         ' When V_ratio is not positive, nothing is printed and S_V_Label keeps its previous text
         ' and color.
         If V_ratio > 0 Then

@@ -433,19 +433,19 @@ Partial Module Stem_design
         ' For the symmetric case the larger ratio becomes M_ratio and V_ratio, which the single
         ' check below reports.
         If check = "No" Then
-            M_ratio = Math.Max(M_ratio, M_ratio_neg)
             If M_ratio_neg > M_ratio Then
                 M_ratio_i = M_ratio_neg_i
                 factored_M(M_ratio_i) = factored_M_Neg(M_ratio_neg_i)
                 M_ratio_d = M_ratio_neg_d
                 stemlongspcg = stem2longspcg
             End If
-            V_ratio = Math.Max(V_ratio, V_ratio_neg)
+            M_ratio = Math.Max(M_ratio, M_ratio_neg)
             If V_ratio_neg > V_ratio Then
                 V_ratio_i = V_ratio_neg_i
                 factored_V(V_ratio_i) = factored_V_Neg(V_ratio_neg_i)
                 V_ratio_d = V_ratio_neg_d
             End If
+            V_ratio = Math.Max(V_ratio, V_ratio_neg)
         End If
 
         '***************************************************

@@ -310,14 +310,16 @@ Module stability_calcs
         If PublicVariables.ifrestd Then
             Dim VV As Single
             Dim MV As Single
+            Dim R As Single
             ' Each column i of restdR is split by load type. Rows 0 and 2 take the earth factor,
             ' row 1 water, rows 3, 4 and 8 live, row 7 dead, row 9 the top lateral factor, row 5
             ' the lateral pressure factor and row 6 seismic.
             For i As Integer = PublicVariables.restd_num - 1 To 0 Step -1
                 'resultant vertical restoring load and moment about the left side of the footing
-                VV = VV + gamg * (PublicVariables.restdR(0, i) + PublicVariables.restdR(2, i)) + gami * (PublicVariables.restdR(1, i)) + game * (PublicVariables.restdR(3, i) + PublicVariables.restdR(4, i) + PublicVariables.restdR(8, i)) + gamc * PublicVariables.restdR(7, i) + toplatgam * (PublicVariables.restdR(9, i)) + topgam * PublicVariables.restdR(5, i) + gamlr * PublicVariables.restdR(6, i)
+                R = gamg * (PublicVariables.restdR(0, i) + PublicVariables.restdR(2, i)) + gami * (PublicVariables.restdR(1, i)) + game * (PublicVariables.restdR(3, i) + PublicVariables.restdR(4, i) + PublicVariables.restdR(8, i)) + gamc * PublicVariables.restdR(7, i) + toplatgam * (PublicVariables.restdR(9, i)) + topgam * PublicVariables.restdR(5, i) + gamlr * PublicVariables.restdR(6, i)
+                VV = VV + R
                 ' The arm is restdH(i) + footT, so it is measured from the base of the footing.
-                MV = MV + VV * (PublicVariables.restdH(i) + PublicVariables.footT)
+                MV = MV + R * (PublicVariables.restdH(i) + PublicVariables.footT)
             Next
 
             hsum = hsum + Math.Abs(VV)
@@ -475,8 +477,12 @@ Module stability_calcs
             Output.shift_x(des_VV)
             Output.reg(doc, page, gfx, "---")
             Output.shift_x(des_MV)
-            Output.reg(doc, page, gfx, Str(Format(Math.Abs(PublicVariables.dF_adjacent_V * game * PublicVariables.F_adjacent_V), "##0.0")))
-            vsum = vsum + Math.Abs(PublicVariables.dF_adjacent_V * game * PublicVariables.F_adjacent_V)
+            If PublicVariables.ifsurchV Then
+                Output.reg(doc, page, gfx, Str(Format(Math.Abs(PublicVariables.dF_adjacent_V * game * PublicVariables.F_adjacent_V), "##0.0")))
+                vsum = vsum + Math.Abs(PublicVariables.dF_adjacent_V * game * PublicVariables.F_adjacent_V)
+            Else
+                Output.reg(doc, page, gfx, "N.A.")
+            End If
         End If
 
         'S seismic resisting load

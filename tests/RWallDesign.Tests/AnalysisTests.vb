@@ -53,6 +53,157 @@ Public Class AnalysisTests
         Assert.True(PdfSharp.Pdf.IO.PdfReader.Open(pdf, PdfSharp.Pdf.IO.PdfDocumentOpenMode.Import).PageCount > 5)
     End Sub
 
+    ' ---- The rules the job rests on, one branch each: SimpleWall plus the branch's inputs. ----
+
+    <Fact>
+    Public Sub Analysis_WaterInBackfill_AddsHydrostaticPressure()
+        RunProgram(
+            Sub(f, said)
+                SimpleWall(f)
+                f.CheckBox16.Checked = True : f.TextBox21.Text = "4" : f.TextBox18.Text = "120"
+                Check(f)
+                ' Water 4 ft over the 1 ft footing: 62.4 x 5^2 / 2 = 780 lb at 5/3 ft; stem base 62.4 x 4^3 / 6 = 665.6.
+                Assert.Equal(780, F_water_H, 1)
+                Assert.Equal(5 / 3, dF_water_H, 3)
+                Assert.Equal(665.6, water_M(50), 1)
+                ' Soil 35 x 5^2/2 + 175 x 5 + 35 x 57.6/100 x 5^2/2 = 1564.5; heel soil 100 x 4 x 5 + 120 x 4 x 4 = 3920.
+                Assert.Equal(0.35 * (2700 + 3920) / (1564.5 + 780), CDbl(f.SL_Label.Text), 2)
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Analysis_SurchargeAndAdjacentLineLoad_AddTheirThrusts()
+        RunProgram(
+            Sub(f, said)
+                SimpleWall(f)
+                f.CheckBox19.Checked = True : f.TextBox38.Text = "200"
+                f.CheckBox7.Checked = True : f.TextBox4.Text = "5" : f.TextBox3.Text = "0" : f.TextBox7.Text = "1000"
+                Check(f)
+                ' K = 35/100: 0.35 x 200 x 10 = 700 lb at 5 ft; stem base 0.35 x 200 x 9^2 / 2 = 2835 lb-ft.
+                Assert.Equal(700, F_surcharge_H, 1)
+                Assert.Equal(5, dF_surcharge_H, 3)
+                Assert.Equal(2835, surcharge_M(50), 0)
+                ' Line load, m = 5/10 > 0.4: integral of 4Q m^2 n / (pi H (m^2 + n^2)^2) = 2Q / (pi (1 + m^2)) = 509.3 lb.
+                Assert.Equal(509.3, F_adjacent_H, 0)
+                Assert.Equal(2205 / (1750 + 700 + 509.3), CDbl(f.SL_Label.Text), 2)
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Analysis_MononobeOkabe_GivesTheSeismicIncrement()
+        RunProgram(
+            Sub(f, said)
+                SimpleWall(f)
+                f.TextBox8.Text = "0"
+                f.CheckBox21.Checked = True : f.TextBox44.Text = "0.2" : f.TextBox43.Text = "0" : f.TextBox37.Text = "30"
+                Check(f)
+                ' psi = atan 0.2; KAE = cos^2(30 - psi) / (cos^2 psi [1 + sqrt(sin 30 sin(30 - psi) / cos psi)]^2) = 0.4733,
+                ' KA = 1/3: 100 x 10^2 / 2 x (0.4733 - 0.3333) = 699.7 lb at 0.6 x 10 ft.
+                Assert.Equal(699.7, F_seismic_H, 1)
+                Assert.Equal(6, dF_seismic_H, 3)
+                ' Sliding with 0.7E: 2205 / (1750 + 0.7 x 699.7).
+                Assert.Equal(2205 / (1750 + 0.7 * 699.7), CDbl(f.SL_Label.Text), 2)
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Analysis_ShearKey_AddsKeyWeightAndPassiveToItsBottom()
+        RunProgram(
+            Sub(f, said)
+                SimpleWall(f)
+                f.CheckBox18.Checked = True
+                f.ComboBox5.Text = "EFP" : f.TextBox16.Text = "300"
+                Check(f)
+                ' 12 x 12 in. key under the stem: 150 lb at 4.5 ft; passive 300 x 2^2 / 2 = 600 lb at 2/3 - 1 ft.
+                Assert.Equal(-150, W_key, 1)
+                Assert.Equal(4.5, dW_key, 3)
+                Assert.Equal(-600, F_passive_H, 1)
+                Assert.Equal(-1 / 3, dF_passive_H, 3)
+                ' Backfill to the key bottom 35 x 11^2 / 2 = 2117.5 lb at 11/3 - 1 ft; weights 6450 lb, 38025 lb-ft.
+                Assert.Equal((600 + 0.35 * 6450) / 2117.5, CDbl(f.SL_Label.Text), 2)
+                Assert.Equal(38025 / (2117.5 * 8 / 3 + 600 / 3), CDbl(f.OT_Label.Text), 2)
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Analysis_StemPropped_AtTheTop_SolvesThePropAndBaseMoment()
+        RunProgram(
+            Sub(f, said)
+                ' The Restraints dialog opens and closes with its values: one restraint 0.0 ft below the top, fixed base.
+                f.CheckBox6.Checked = True
+                SimpleWall(f)
+                Check(f)
+                Assert.Contains(said.Seen, Function(s) s.StartsWith("Restraints|"))
+                ' Propped cantilever, triangle w = 35 x 9 = 315 psf at the fixed end: R = wL/10 = 283.5 lb, M = wL^2/15 = 1701.
+                Assert.Equal(-283.5, restdR(0, 0), 3.0)
+                Assert.Equal(1.6 * 1701, factored_M(50), 30.0)
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Analysis_MasonryASD_ChecksServiceMomentAgainstAllowableStresses()
+        RunProgram(
+            Sub(f, said)
+                SimpleWall(f)
+                ' 8 in. medium-weight block, #4 @ 16 in. centered, f'm 1500 psi, Grade 60; 2 in. bottom cover leaves 10 in. for the 9 in. hook.
+                f.ComboBox1.Text = "Reinforced Masonry" : f.ComboBox16.Text = "ASD" : f.TextBox57.Text = "2"
+                Check(f)
+                ' D + H: M = 35 x 9^3 / 6 = 4252.5 lb-ft, V = 1417.5 lb.
+                Assert.Equal(4252.5, factored_M(50), 1)
+                ' d = 7.625/2 in., n = 29000/(0.9 x 1500) = 21.5, rho = 0.15/(12 d): k = 0.311, j = 0.896;
+                ' Ms = 0.15 x 32000 x j d / 12 = 1366.7 lb-ft (Mm with Fb = 0.45 f'm: 1369).
+                Assert.Equal(4252.5 / 1366.7, CDbl(f.S_M_Label.Text), 2)
+                ' Fv = 1.125 sqrt(1500) x 7.625 x 12 = 3987 lb.
+                Assert.Equal(1417.5 / 3986.8, CDbl(f.S_V_Label.Text), 2)
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Analysis_MasonryStrength_ChecksFactoredMomentAgainstNominalStrength()
+        RunProgram(
+            Sub(f, said)
+                SimpleWall(f)
+                f.ComboBox1.Text = "Reinforced Masonry" : f.ComboBox16.Text = "Strength" : f.TextBox57.Text = "2"
+                Check(f)
+                ' a = 0.15 x 60000 / (0.8 x 1500 x 12) = 0.625 in.; phi Mn = 0.9 x 0.15 x 60000 x (3.8125 - 0.3125) / 12 = 2362.5.
+                Assert.Equal(6804 / 2362.5, CDbl(f.S_M_Label.Text), 2)
+                ' phi Vn = 0.8 x 2.25 sqrt(1500) x 7.625 x 12 = 6379 lb, Vu = 1.6 x 1417.5.
+                Assert.Equal(2268 / 6378.7, CDbl(f.S_V_Label.Text), 2)
+                ' rho = 0.0033 < 0.64 x 1500 x 0.0025 / (0.0025 + 1.5 x 60000 / 29e6) / 60000 = 0.0071.
+                Assert.Equal("OK", f.S_O_Label.Text)
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Analysis_CoulombActiveRankinePassive_UseTheirCoefficients()
+        RunProgram(
+            Sub(f, said)
+                SimpleWall(f)
+                f.ComboBox4.Text = "Coulomb" : f.TextBox11.Text = "30" : f.TextBox8.Text = "20"
+                f.ComboBox5.Text = "Rankine" : f.TextBox16.Text = "30" : f.TextBox26.Text = "2"
+                Check(f)
+                ' Ka = cos^2 30 / (cos 20 [1 + sqrt(sin 50 sin 30 / cos 20)]^2) = 0.2973; Kp = tan^2 60 = 3.
+                Assert.Equal(0.2973, k_active, 4)
+                Assert.Equal(3, k_passive, 3)
+                ' 0.2973 x 100 x 10^2 / 2 x cos 20 = 1396.9 lb; passive 3 x 100 x 3^2 / 2 = 1350 lb.
+                Assert.Equal(1396.9, F_backfill_H, 0)
+                Assert.Equal(-1350, F_passive_H, 0)
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Analysis_LicenceRefused_CheckWritesNoReport()
+        Dim said = RunProgram(
+            Sub(f, c)
+                SimpleWall(f)
+                f.Check_Button.PerformClick()
+                Assert.False(f.Panel2.Visible)
+                Assert.False(f.Report_Button.Enabled)
+            End Sub)
+        Assert.True(said.Said("Program cannot run due to a license error."), String.Join(vbLf, said.Seen))
+        Assert.False(File.Exists(pdf))
+    End Sub
+
     Public Sub Dispose() Implements IDisposable.Dispose
         File.Delete(Path.Combine(ExeDir, "License.txt"))
     End Sub
