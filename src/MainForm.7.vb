@@ -419,7 +419,8 @@ Partial Public Class MainForm
         Dim url As System.String
 
         url = "http://licensing.example/product/download.php?isbn=520080625M"
-        Process.Start(url) 'open the author webpage
+        ' Under Mono, Process.Start opens no address: the desktop's opener, xdg-open, does.
+        If Type.GetType("Mono.Runtime") Is Nothing Then Process.Start(url) Else Process.Start("xdg-open", url) 'open the author webpage
 
     End Sub
     Private Sub CheckForUpdatesToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles CheckForUpdatesToolStripMenuItem.Click
@@ -432,7 +433,7 @@ Partial Public Class MainForm
         Dim url As System.String
 
         url = "http://licensing.example/product/download.php?isbn=520080625"
-        Process.Start(url) 'open the author webpage
+        If Type.GetType("Mono.Runtime") Is Nothing Then Process.Start(url) Else Process.Start("xdg-open", url) 'open the author webpage
     End Sub
     Private Sub AboutToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles AboutToolStripMenuItem.Click
 

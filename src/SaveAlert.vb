@@ -3,7 +3,9 @@ Public Class SaveAlert
     Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button2.Click
         indexchange = 0
         Me.Close()
-        MainForm.Close()
+        ' Posted, so that MainForm closes once this dialog's modal loop has ended (under Mono a
+        ' close inside it is lost).
+        MainForm.BeginInvoke(New MethodInvoker(AddressOf MainForm.Close))
     End Sub
 
     Private Sub Button3_Click(sender As Object, e As EventArgs) Handles Button3.Click
@@ -39,6 +41,7 @@ Public Class SaveAlert
             End If
         End If
         Me.Close()
-        MainForm.Close()
+        ' Posted, as in Button2_Click.
+        MainForm.BeginInvoke(New MethodInvoker(AddressOf MainForm.Close))
     End Sub
 End Class

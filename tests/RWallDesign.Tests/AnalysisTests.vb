@@ -204,6 +204,19 @@ Public Class AnalysisTests
         Assert.False(File.Exists(pdf))
     End Sub
 
+    <Fact>
+    Public Sub Analysis_QuickButton_HidesAndShowsTheResults()
+        RunProgram(
+            Sub(f, said)
+                Check(f)
+                Assert.True(f.Panel2.Visible)
+                f.QuickButton.PerformClick()
+                Assert.False(f.Panel2.Visible)
+                f.QuickButton.PerformClick()
+                Assert.True(f.Panel2.Visible)
+            End Sub)
+    End Sub
+
     Public Sub Dispose() Implements IDisposable.Dispose
         File.Delete(Path.Combine(ExeDir, "License.txt"))
     End Sub

@@ -120,7 +120,7 @@ Public Class FilesAndDialogsTests
     End Sub
 
     <Fact>
-    Public Sub Dialogs_ExitOrCloseWithUnsavedChanges_AsksWithSaveAlert()
+    Public Sub Dialogs_ExitOrCloseWithUnsavedChanges_AsksWithSaveAlert_DontSaveEnds()
         RunProgram(
             Sub(f, said)
                 direct_exit = False
@@ -131,6 +131,55 @@ Public Class FilesAndDialogsTests
                 f.Close()
                 Assert.Equal(2, said.Seen.Where(Function(s) s.StartsWith("SaveAlert|")).Count())
                 Assert.False(f.IsDisposed)
+                ' Don't Save ends the program.
+                said.Press = "Don't Save"
+                f.ExitToolStripMenuItem1.PerformClick()
+                Assert.Equal(3, said.Seen.Where(Function(s) s.StartsWith("SaveAlert|")).Count())
+            End Sub, closes:=False)
+    End Sub
+
+    <Fact>
+    Public Sub Dialogs_ExitWithNoChange_ClosesWithoutAPopUp()
+        RunProgram(
+            Sub(f, said)
+                direct_exit = False
+                said.Seen.Clear()
+                f.ExitToolStripMenuItem1.PerformClick()
+                Assert.Empty(said.Seen)
+                Assert.False(App.Forms.ErrorMessage.Visible)
+            End Sub, closes:=False)
+    End Sub
+
+    <Fact>
+    Public Sub Dialogs_HelpManual_HandsTheAddressToTheBrowser()
+        Dim seen = Path.Combine(work, "browser.txt")
+        Dim script = Path.Combine(work, "browser.sh")
+        File.WriteAllText(script, "#!/bin/sh" & vbLf & "echo ""$1"" > " & seen & vbLf)
+        Diagnostics.Process.Start("chmod", "+x " & script).WaitForExit()
+        Environment.SetEnvironmentVariable("BROWSER", script)
+        Try
+            RunProgram(
+                Sub(f, said)
+                    f.ManualToolStripMenuItem.PerformClick()
+                    Dim wait = Diagnostics.Stopwatch.StartNew()
+                    While Not File.Exists(seen) And wait.ElapsedMilliseconds < 20000
+                        Application.DoEvents()
+                    End While
+                    Assert.Equal("http://licensing.example/product/download.php?isbn=520080625M", File.ReadAllText(seen).Trim())
+                    Assert.True(f.Visible)
+                End Sub)
+        Finally
+            Environment.SetEnvironmentVariable("BROWSER", Nothing)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub Dialogs_TipButton_ShowsItsTip()
+        RunProgram(
+            Sub(f, said)
+                f.TabControl1.SelectedTab = f.TabPage2
+                f.Button6.PerformClick()
+                Assert.True(said.Said("Tips: Depth of soil over toe to ignore|Specify the depth of soil over the footing toe"), String.Join(vbLf, said.Seen))
             End Sub)
     End Sub
 

@@ -3,12 +3,14 @@
 ''' <summary>
 ''' Answers the modal windows a job opens while a test drives the program: a file dialog gets
 ''' FilePath typed and its Save / Open pressed; any other (message box, dialog) is noted as
-''' "Type|Caption|Text" and closed, so the test can assert what the program said.
+''' "Type|Caption|Text" and closed (or its button named Press pressed), so the test can assert
+''' what the program said.
 ''' </summary>
 Friend Class DialogCloser
     Implements IDisposable
 
     Public FilePath As String
+    Public Press As String
     Public ReadOnly Seen As New List(Of String)
     Private WithEvents Ticker As New Timer With {.Interval = 200, .Enabled = True}
 
@@ -25,7 +27,17 @@ Friend Class DialogCloser
                 ' Mono's message box keeps its text in a private field.
                 Dim text = f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
                 Seen.Add(f.GetType().Name & "|" & f.Text & "|" & If(text Is Nothing, "", CStr(text.GetValue(f))))
-                f.Close()
+                Dim answer = All(f).OfType(Of Button).FirstOrDefault(Function(b) b.Text = Press)
+                If answer IsNot Nothing Then
+                    ' A left click posted through Mono's XplatUI reaches the dialog's loop as a message,
+                    ' as a user's click does (a timer tick runs inside Mono's GetMessage).
+                    Dim msg = GetType(Control).Assembly.GetType("System.Windows.Forms.Msg")
+                    Dim post = GetType(Control).Assembly.GetType("System.Windows.Forms.XplatUI").GetMethod("PostMessage", BindingFlags.NonPublic Or BindingFlags.Static, Nothing, {GetType(IntPtr), msg, GetType(IntPtr), GetType(IntPtr)}, Nothing)
+                    post.Invoke(Nothing, {answer.Handle, [Enum].ToObject(msg, &H201), New IntPtr(1), New IntPtr(&H50005)})
+                    post.Invoke(Nothing, {answer.Handle, [Enum].ToObject(msg, &H202), IntPtr.Zero, New IntPtr(&H50005)})
+                Else
+                    f.Close()
+                End If
             End If
         Next
     End Sub
@@ -61,10 +73,11 @@ Friend Module TestProgram
 
     ''' <summary>
     ''' Starts the program as My.MyApplication does (the thread's default MainForm in Application.Run)
-    ''' on an STA thread; once Form1_Shown has run, steps runs with the window, then it closes.
+    ''' on an STA thread; once Form1_Shown has run, steps runs with the window, then it closes
+    ''' (unless closes is False: then the steps must end the program themselves).
     ''' Returns what the modal windows said.
     ''' </summary>
-    Public Function RunProgram(Optional steps As Action(Of MainForm, DialogCloser) = Nothing) As DialogCloser
+    Public Function RunProgram(Optional steps As Action(Of MainForm, DialogCloser) = Nothing, Optional closes As Boolean = True) As DialogCloser
         Dim closer As DialogCloser = Nothing
         Dim err As Exception = Nothing
         Dim t As New Threading.Thread(
@@ -81,7 +94,7 @@ Friend Module TestProgram
                                 err = ex
                             End Try
                             direct_exit = True
-                            If Not f.IsDisposed Then f.Close()
+                            If closes And Not f.IsDisposed Then f.Close()
                         End Sub)
                     Application.Run(f)
                     closer.Dispose()
