@@ -78,4 +78,13 @@ Module FileIO
         End If
     End Sub
 
+    ''' <summary>
+    ''' Opens a document or web address as the desktop does. On Windows Process.Start goes through
+    ''' the shell; Mono's opens neither (it tries to run a file itself), so there the desktop's
+    ''' opener, xdg-open, does.
+    ''' </summary>
+    Friend Sub shell_open(ByVal target As String)
+        If Type.GetType("Mono.Runtime") Is Nothing Then System.Diagnostics.Process.Start(target) Else System.Diagnostics.Process.Start("xdg-open", """" & target & """")
+    End Sub
+
 End Module

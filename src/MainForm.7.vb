@@ -419,8 +419,7 @@ Partial Public Class MainForm
         Dim url As System.String
 
         url = "http://licensing.example/product/download.php?isbn=520080625M"
-        ' Under Mono, Process.Start opens no address: the desktop's opener, xdg-open, does.
-        If Type.GetType("Mono.Runtime") Is Nothing Then Process.Start(url) Else Process.Start("xdg-open", url) 'open the author webpage
+        shell_open(url) 'open the author webpage
 
     End Sub
     Private Sub CheckForUpdatesToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles CheckForUpdatesToolStripMenuItem.Click
@@ -433,7 +432,7 @@ Partial Public Class MainForm
         Dim url As System.String
 
         url = "http://licensing.example/product/download.php?isbn=520080625"
-        If Type.GetType("Mono.Runtime") Is Nothing Then Process.Start(url) Else Process.Start("xdg-open", url) 'open the author webpage
+        shell_open(url) 'open the author webpage
     End Sub
     Private Sub AboutToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles AboutToolStripMenuItem.Click
 

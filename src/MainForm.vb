@@ -400,9 +400,7 @@ errhandle:
     End Sub
 
     Private Sub Report_Button_Click(sender As Object, e As EventArgs)
-        ' Mono does not open a document through the shell (it tries to run the file itself), so
-        ' there the desktop's opener, xdg-open, opens the report.
-        If Type.GetType("Mono.Runtime") Is Nothing Then System.Diagnostics.Process.Start(filename) Else System.Diagnostics.Process.Start("xdg-open", """" & filename & """")
+        shell_open(filename)
     End Sub
 
     Private Sub QuickButton_Click(sender As Object, e As EventArgs)

@@ -3,8 +3,8 @@ Public Class update_yes
         Dim url As String
         url = "http://secure.vendor.example/product/download.php?isbn=520080625"
         ' .NET Framework starts processes through the shell by default, so a web address opens in
-        ' the default browser; Mono does not, so there the desktop's opener, xdg-open, opens it.
-        If Type.GetType("Mono.Runtime") Is Nothing Then System.Diagnostics.Process.Start(url) Else System.Diagnostics.Process.Start("xdg-open", url)
+        ' the default browser.
+        shell_open(url)
     End Sub
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
