@@ -334,7 +334,7 @@ Partial Module Stem_design
 
                 Output.reg(doc, page, gfx, "/ft) " &
                            "(" & Format(rebarfs, "##0.0") & " psi) " &
-                           "(" & Format(j_value, "##0.000") & ") " &
+                           "(" & Format(j_value_neg, "##0.000") & ") " &
                            "(" & Format(M_ratio_neg_d * 12, "##0.00") & " in.)")
 
                 Output.reg(doc, page, gfx, " = " & Format(bfactor * rebarfs * 144 * As_value_neg * j_value_neg * M_ratio_neg_d / 1000, "##0.00") & " kip-ft/ft")

@@ -156,14 +156,14 @@ Partial Module Stem_design
             ' changing these terms does not change the reported length. Dividing fy and f'c by 144
             ' gives psi. Because they are concatenated without Format, they print with full
             ' precision.
-            Output.reg(doc, page, gfx, "= (" & Format(stemlong_db ^ 2, "##0.0") & " in.) (3/40)[(" & rebarfy / 144 & " psi) / (" & Format(lambda, "##0.0") & ") ")
+            Output.reg(doc, page, gfx, "= (" & Format(stemlong_db, "##0.0") & " in.) (3/40)[(" & rebarfy / 144 & " psi) / (" & Format(lambda, "##0.0") & ") ")
             Output.reg_sqrt(doc, page, gfx, "(" & stemconcfc / 144 & " psi)")
             Output.reg(doc, page, gfx, "] (" & Format(Psi_t, "##0.0") & ") (" & Format(Psi_e, "##0.0") & ") (" & Format(Psi_s, "##0.0") & ")")
             If code = "2021 IBC" Then
                 Output.reg(doc, page, gfx, " (" & Format(Psi_g, "##0.00") & ")")
             End If
 
-            Output.reg(doc, page, gfx, " / [(" & Format(c_b, "##0.00") & " + " & Format(K_tr, "##0.0") & ") / (" & Format(stemlong_db ^ 2, "##0.0") & " in.)]")
+            Output.reg(doc, page, gfx, " / [(" & Format(c_b, "##0.00") & " + " & Format(K_tr, "##0.0") & ") / (" & Format(stemlong_db, "##0.0") & " in.)]")
             Output.NewLine(doc, page, gfx, 1.0#)
             Output.shift_x(80)
             Output.reg(doc, page, gfx, "= " & Format(L_d_RC, "##0.00") & " ft")
@@ -221,7 +221,7 @@ Partial Module Stem_design
                 Output.reg(doc, page, gfx, " 1.0 ft      (Development of straight bar in concrete)")
                 Output.NewLine(doc, page, gfx, 1.15)
                 Output.shift_x(80)
-                Output.reg(doc, page, gfx, "= (" & Format(stem2long_db ^ 2, "##0.0") & " in.) (3/40)[(" & rebarfy / 144 & " psi) / (" & Format(lambda, "##0.0") & ") ")
+                Output.reg(doc, page, gfx, "= (" & Format(stem2long_db, "##0.0") & " in.) (3/40)[(" & rebarfy / 144 & " psi) / (" & Format(lambda, "##0.0") & ") ")
                 Output.reg_sqrt(doc, page, gfx, "(" & stemconcfc / 144 & " psi)")
                 ' The secondary curtain uses its own Psi_s_neg and c_b_neg but shares Psi_t,
                 ' Psi_e, lambda and K_tr with the primary bars.
@@ -229,7 +229,7 @@ Partial Module Stem_design
                 If code = "2021 IBC" Then
                     Output.reg(doc, page, gfx, " (" & Format(Psi_g, "##0.00") & ")")
                 End If
-                Output.reg(doc, page, gfx, " / [(" & Format(c_b_neg, "##0.00") & " + " & Format(K_tr, "##0.0") & ") / (" & Format(stem2long_db ^ 2, "##0.0") & " in.)]")
+                Output.reg(doc, page, gfx, " / [(" & Format(c_b_neg, "##0.00") & " + " & Format(K_tr, "##0.0") & ") / (" & Format(stem2long_db, "##0.0") & " in.)]")
                 Output.NewLine(doc, page, gfx, 1.0#)
                 Output.shift_x(80)
                 Output.reg(doc, page, gfx, "= " & Format(L_d_RC_neg, "##0.00") & " ft")
@@ -428,7 +428,7 @@ Partial Module Stem_design
         If stemlongpos = "Two curtains" And (stemlongsize = stem2longsize And stemlongspcg = stem2longspcg And stemlongcvr = stem2longcvr) Then check = "No"
         ' One curtain is symmetric only when it sits at mid-thickness (cover equal to half of
         ' stemT) with no tapers.
-        If stemlongpos = "One curtain" And (stemlongcvr = 0.5 * stemT) And stemTtoe = 0 And stemTheel = 0 Then check = "No"
+        If stemlongpos = "One curtain" And (stemlongcvr = 0.5 * stemT * 12) And stemTtoe = 0 And stemTheel = 0 Then check = "No"
 
         ' For the symmetric case the larger ratio becomes M_ratio and V_ratio, which the single
         ' check below reports.

@@ -88,7 +88,7 @@ Partial Module Stem_design
         Else
             ' When no steel area satisfies the loads, one wide cell with a message replaces the
             ' numeric cells.
-            g.X = g.X + g.Width : g.Width = 10 * box_L2
+            g.X = g.X + g.Width : g.Width = 11 * box_L2
             Output.textbox(doc, page, gfx, "Current geometry does not work for the applied loads.", g, str_format, "reg")
         End If
 
@@ -113,7 +113,7 @@ Partial Module Stem_design
                 Output.textbox(doc, page, gfx, Format(req_As_neg(5 * i) * 144, "##0.00"), g, str_format, "reg")
             Next
         Else
-            g.X = g.X + g.Width : g.Width = 10 * box_L2
+            g.X = g.X + g.Width : g.Width = 11 * box_L2
             Output.textbox(doc, page, gfx, "Current geometry does not work for the applied loads.", g, str_format, "reg")
         End If
 

@@ -142,7 +142,7 @@ Module adjacent_calcs
                     Call Output.under(doc, page, gfx, "<")
                     Call Output.reg(doc, page, gfx, " 0.4H:")
                     Call Output.NewLine(doc, page, gfx)
-                    Call Output.symbsubreg(doc, page, gfx, "σ", "z")
+                    Call Output.symbsubreg(doc, page, gfx, "s", "z")
                     Call Output.reg(doc, page, gfx, "= [0.203q/H][(z/H)/")
                     Call Output.regsupreg(doc, page, gfx, "(0.16 + (z/H)", "2")
                     Call Output.regsupreg(doc, page, gfx, ")", "2")

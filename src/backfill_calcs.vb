@@ -413,12 +413,14 @@ Module backfill_calcs
                     End If
 
                     ' The crack zone h_dry carries no force. The lever arm therefore spans only
-                    ' h_w + h_act, measured up from the bottom of h_act.
+                    ' h_w + h_act, measured up from the bottom of h_act. When the crack reaches
+                    ' the whole submerged height, nothing is loaded and the arm is 0.
                     area = Tsq_eq * h_w / 2
                     ta = Tsq_eq * h_act
                     T_triaW = dirs * h_act / 2
 
-                    dF_backfill_H = h_w + h_act - (area * 2 * h_w / 3 + ta * (h_w + h_act / 2) + T_triaW * (h_w + 2 * h_act / 3)) / (area + T_triaW + ta)
+                    dF_backfill_H = 0
+                    If area + T_triaW + ta > 0 Then dF_backfill_H = h_w + h_act - (area * 2 * h_w / 3 + ta * (h_w + h_act / 2) + T_triaW * (h_w + 2 * h_act / 3)) / (area + T_triaW + ta)
                 End If
                 If ifkey = True And ifadjustkeypress = False Then
                     dF_backfill_H = dF_backfill_H - keyD
@@ -593,10 +595,12 @@ Module backfill_calcs
                             two_in_incrmnt(mu, 1) = 0.08335 * k_active * (0.1667 + 2 * (two_in_incrmnt(mu, 0) - stemH + backH)) * gamma
                         End If
                     Else
+                        ' Below the water table, the dry pressure at the water table plus the
+                        ' submerged pressure of the depth below it, as for the stem shears above.
                         If analysis = "EFP" Then
-                            two_in_incrmnt(mu, 1) = 0.08335 * EFPgamma_eff * (0.1667 + 2 * (two_in_incrmnt(mu, 0) - stemH + backH))
+                            two_in_incrmnt(mu, 1) = 0.08335 * (2 * EFPgamma * (backH - waterD) + EFPgamma_eff * (0.1667 + 2 * (two_in_incrmnt(mu, 0) - stemH + waterD)))
                         Else
-                            two_in_incrmnt(mu, 1) = 0.08335 * effk_active * (0.1667 + 2 * (two_in_incrmnt(mu, 0) - stemH + backH)) * di
+                            two_in_incrmnt(mu, 1) = 0.08335 * (2 * k_active * (backH - waterD) * gamma + effk_active * (0.1667 + 2 * (two_in_incrmnt(mu, 0) - stemH + waterD)) * di)
                         End If
                     End If
                 End If

@@ -279,7 +279,7 @@ Module heel_design
 
 
             fVc = System.Math.Max(12, PublicVariables.heellong_db * (3 * PublicVariables.rebarfy / 144 / 40 / PublicVariables.lambda / System.Math.Sqrt(PublicVariables.concfc / 144)) * (psi_T * psi_R * System.Math.Min(1.7, psi_S * psi_E) / System.Math.Min(2.5, (Av_min + Mue) / PublicVariables.heellong_db))) / 12
-            fVs = System.Math.Max(System.Math.Max(8 * PublicVariables.heellong_db, 6), PublicVariables.heellong_db * 0.0182 * psi_E * lod * psi_C * Omega_A * (PublicVariables.rebarfy / 144) / PublicVariables.lambda / System.Math.Sqrt(PublicVariables.concfc / 144)) / 12
+            fVs = System.Math.Max(System.Math.Max(8 * PublicVariables.heellong_db, 6), PublicVariables.heellong_db ^ 1.5 * 0.0182 * psi_E * lod * psi_C * Omega_A * (PublicVariables.rebarfy / 144) / PublicVariables.lambda / System.Math.Sqrt(PublicVariables.concfc / 144)) / 12
         End If
 
         OUTPUT.under(doc, PublicVariables.page, PublicVariables.gfx, "Required development length for " & MainForm.ComboBox8.Text & " bars (ACI 318 Sections " & regio & "):")
@@ -600,9 +600,9 @@ Module heel_design
         End If
 
         ' The transverse minimum reuses Mpd from the minimum flexural reinforcement block, so that
-        ' block must run first on every code path. SVP divides by foottrnsspcg and footT, so both
-        ' must be nonzero.
-        SVP = Mpd / (PublicVariables.foottrnsspcg * PublicVariables.footT * 12)
+        ' block must run first on every code path. Mpd is per foot, so SVP divides it by the 12 in.
+        ' strip and footT, which must be nonzero.
+        SVP = Mpd / (12 * PublicVariables.footT * 12)
         If MoreInfo_ >= SVP Then
             OUTPUT.reg(doc, PublicVariables.page, PublicVariables.gfx, "  ")
             OUTPUT.under(doc, PublicVariables.page, PublicVariables.gfx, ">")

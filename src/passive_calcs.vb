@@ -319,7 +319,7 @@ Module passive_calcs
                                 sigma_z = k_passive * (z_stem(i) - stemH + passD - passignrD - footT) * passgamma
 
                             If passanalysis = "Rankine" Then _
-                                sigma_z = Max(0, k_passive * (z_stem(i) - stemH + passD - passignrD - footT) * passgamma - 2 * passc * k_passive ^ 0.5)
+                                sigma_z = Max(0, k_passive * (z_stem(i) - stemH + passD - passignrD - footT) * passgamma + 2 * passc * k_passive ^ 0.5)
                         End If
 
                         ' Triangle resultant down to this point, negative like F_passive_H. The

@@ -302,7 +302,7 @@ Module seismic_calcs
                 Output.regsubreg(doc, PublicVariables.page, PublicVariables.gfx, "- P", "a")
                 Output.reg(doc, PublicVariables.page, PublicVariables.gfx, " = " + Format(seismicV, "##0.00") + " - " + Format(staticV, "##0.00") + " = " & Format(netV, "##0.00") & " plf @ 0.6H = 0.6(" & Format(theta_w, "##0.00") & ") = " & Format(0.6 * theta_w, "##0.00") & " ft")
                 Output.NewLine(doc, PublicVariables.page, PublicVariables.gfx, 1)
-                Output.symbsubreg(doc, PublicVariables.page, PublicVariables.gfx, "α", "result.")
+                Output.symbsubreg(doc, PublicVariables.page, PublicVariables.gfx, "a", "result.")
                 Output.reg(doc, PublicVariables.page, PublicVariables.gfx, " = 90° - ")
                 Output.symb(doc, PublicVariables.page, PublicVariables.gfx, "q")
                 Output.reg(doc, PublicVariables.page, PublicVariables.gfx, " + ")
@@ -386,8 +386,9 @@ Module seismic_calcs
                         xSBH = seismicLBH + (seismicLTH - seismicLBH) * ySBH / theta_w
                         ' Trapezoid area of the strip, where 0.08335 is half of the 0.1667 ft
                         ' strip height. For edge pressures of 100 and 98 psf, load = 0.08335 × 198
-                        ' = 16.50 plf.
-                        PublicVariables.two_in_incrmnt(j, 1) = 0.08335 * (xSTH + xSBH)
+                        ' = 16.50 plf. As on the stem above, only the horizontal component
+                        ' cos(theta_seismic) loads it (theta_seismic is 0 outside Mononobe-Okabe).
+                        PublicVariables.two_in_incrmnt(j, 1) = 0.08335 * (xSTH + xSBH) * Math.Cos(theta_seismic * Math.PI / 180)
                     End If
                 Next
                 ' Runs only after every strip load is written. The strip loads use seismicLTH,

@@ -754,12 +754,12 @@ Module stability_calcs
         'resisting sliding sum
         Output.NewLine(doc, page, gfx, 1)
         ' When combineSLresF is False and passive pressure is not neglected, the larger of
-        ' friction and the factored passive force is taken. Otherwise the resisting horizontal
-        ' forces and friction are added.
+        ' friction and the resisting horizontal forces is taken. Otherwise the resisting
+        ' horizontal forces and friction are added.
         If PublicVariables.combineSLresF = False And Not PublicVariables.passanalysis = "Neglect" Then
             Output.regsubreg(doc, page, gfx, "F", "resisting")
             Output.reg(doc, page, gfx, " = max(" + Str(Format(hsum, "##0.0")) + " , " + Str(Format(PublicVariables.footsoilfric * PublicVariables.P_BR, "##0.0")) + ")")
-            hsum = Math.Max(PublicVariables.footsoilfric * PublicVariables.P_BR, Math.Abs(gamg * PublicVariables.F_passive_H))
+            hsum = Math.Max(PublicVariables.footsoilfric * PublicVariables.P_BR, hsum)
         Else
             Output.regsubreg(doc, page, gfx, "F", "resisting")
             Output.reg(doc, page, gfx, " = " + Str(Format(hsum, "##0.0")) + " + " + Str(Format(PublicVariables.footsoilfric * PublicVariables.P_BR, "##0.0")))

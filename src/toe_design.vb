@@ -257,7 +257,7 @@ Public Module toe_design
             '	 Straight embedment (25.4.2.3a)
             strtextension = Math.Max(12, PublicVariables.toelong_db * (3 * PublicVariables.rebarfy / 144 / 40 / PublicVariables.lambda / Math.Sqrt(PublicVariables.concfc / 144)) * (largebar * lambda * Math.Min(1.7, psi_t * coating) / Math.Min(2.5, (cover_spacing + c_min) / PublicVariables.toelong_db))) / 12
             'Hooked embedment
-            hookedextension = Math.Max(Math.Max(8 * PublicVariables.toelong_db, 6), PublicVariables.toelong_db * 0.0182 * coating * A_tr * n_b * shelterzone * (PublicVariables.rebarfy / 144) / PublicVariables.lambda / Math.Sqrt(PublicVariables.concfc / 144)) / 12
+            hookedextension = Math.Max(Math.Max(8 * PublicVariables.toelong_db, 6), PublicVariables.toelong_db ^ 1.5 * 0.0182 * coating * A_tr * n_b * shelterzone * (PublicVariables.rebarfy / 144) / PublicVariables.lambda / Math.Sqrt(PublicVariables.concfc / 144)) / 12
         End If
         Call Output.under(doc, PublicVariables.page, PublicVariables.gfx, "Required development length for " & MainForm.ComboBox11.Text & " bars (ACI 318 Sections")
         If PublicVariables.code = "2012 IBC" Or PublicVariables.code = "2009 IBC" Then
@@ -578,9 +578,9 @@ Public Module toe_design
             n_b = 0
         End If
         ' The required ratio divides M_toe, the minimum area per foot from the flexure checks, by
-        ' spacing × thickness. With 12 in. spacing it reduces to the coefficient used there, e.g.
+        ' the 12 in. strip × thickness. It reduces to the coefficient used there, e.g.
         ' 0.389 / (12 × 18) = 0.0018.
-        comproductvalue = M_toe / (PublicVariables.foottrnsspcg * PublicVariables.footT * 12)
+        comproductvalue = M_toe / (12 * PublicVariables.footT * 12)
         If n_b >= comproductvalue Then
             Call Output.reg(doc, PublicVariables.page, PublicVariables.gfx, "  ")
             Call Output.under(doc, PublicVariables.page, PublicVariables.gfx, ">")

@@ -86,6 +86,12 @@ Public Class AnalysisTests
                 ' Line load, m = 5/10 > 0.4: integral of 4Q m^2 n / (pi H (m^2 + n^2)^2) = 2Q / (pi (1 + m^2)) = 509.3 lb.
                 Assert.Equal(509.3, F_adjacent_H, 0)
                 Assert.Equal(2205 / (1750 + 700 + 509.3), CDbl(f.SL_Label.Text), 2)
+                ' The line load 2 ft from the stem bears on the heel; with its vertical component left
+                ' out of the stability checks (CheckBox9 off), its moment is left out as well.
+                f.CheckBox19.Checked = False : f.TextBox4.Text = "2"
+                Check(f)
+                Assert.NotEqual(0, F_adjacent_V)
+                Assert.Equal(37350 / (1750 * 10 / 3 + F_adjacent_H * dF_adjacent_H), CDbl(f.OT_Label.Text), 2)
             End Sub)
     End Sub
 
@@ -103,6 +109,14 @@ Public Class AnalysisTests
                 Assert.Equal(6, dF_seismic_H, 3)
                 ' Sliding with 0.7E: 2205 / (1750 + 0.7 x 699.7).
                 Assert.Equal(2205 / (1750 + 0.7 * 699.7), CDbl(f.SL_Label.Text), 2)
+                ' Propped at the top, the seismic reaction follows the horizontal force alone: wall
+                ' friction 20 degrees inclines the same-shaped pressure without changing its reach.
+                f.CheckBox6.Checked = True
+                Check(f)
+                Dim ratio = restdR(6, 0) / F_seismic_H
+                f.TextBox8.Text = "20"
+                Check(f)
+                Assert.Equal(ratio, restdR(6, 0) / F_seismic_H, 4)
             End Sub)
     End Sub
 
@@ -137,6 +151,22 @@ Public Class AnalysisTests
                 ' Propped cantilever, triangle w = 35 x 9 = 315 psf at the fixed end: R = wL/10 = 283.5 lb, M = wL^2/15 = 1701.
                 Assert.Equal(-283.5, restdR(0, 0), 3.0)
                 Assert.Equal(1.6 * 1701, factored_M(50), 30.0)
+                ' Water 4 ft over the base: strips below it carry the dry 175 psf plus 20.16 psf/ft, and
+                ' R = integral of w x^2 (3L - x) / (2 L^3) = 278.2 lb.
+                f.CheckBox16.Checked = True : f.TextBox21.Text = "4" : f.TextBox18.Text = "120"
+                Check(f)
+                Assert.Equal(-278.2, restdR(0, 0), 1.0)
+                ' Passive not combined with friction: the larger of friction 0.35 x 7100 and passive
+                ' 600 x 3^2 / 2 plus the restraint reaction resists sliding.
+                f.CheckBox16.Checked = False
+                f.CheckBox5.Checked = True : f.ComboBox5.Text = "EFP" : f.TextBox16.Text = "600" : f.TextBox26.Text = "2"
+                Check(f)
+                Assert.Equal((2700 + Math.Abs(restdR(0, 0) + restdR(2, 0))) / 1750, CDbl(f.SL_Label.Text), 2)
+                ' Two restraints, at the top and 4 ft down: each reaction at its own height above the footing base.
+                f.CheckBox5.Checked = False : f.TextBox26.Text = "0" : f.ComboBox5.Text = "Neglect"
+                App.Forms.Restraints.ComboBox1.Text = "2" : App.Forms.Restraints.TextBox2.Text = "4"
+                Check(f)
+                Assert.Equal((37350 + Math.Abs(10 * restdR(0, 1) + 6 * restdR(0, 0))) / (1750 * 10 / 3), CDbl(f.OT_Label.Text), 2)
             End Sub)
     End Sub
 
@@ -155,6 +185,25 @@ Public Class AnalysisTests
                 Assert.Equal(4252.5 / 1366.7, CDbl(f.S_M_Label.Text), 2)
                 ' Fv = 1.125 sqrt(1500) x 7.625 x 12 = 3987 lb.
                 Assert.Equal(1417.5 / 3986.8, CDbl(f.S_V_Label.Text), 2)
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Analysis_SymmetricStem_ReportsTheGoverningNegativeMoment()
+        RunProgram(
+            Sub(f, said)
+                ' Centered bars serve both faces: a 6000 plf push at the top toward the backfill
+                ' governs, and its negative moment and shear are the ones reported, in concrete and
+                ' in masonry.
+                SimpleWall(f)
+                f.TextBox70.Text = "-6000"
+                Check(f)
+                Assert.Equal(factored_M_Neg(M_ratio_i), factored_M(M_ratio_i))
+                Assert.Equal(factored_V_Neg(V_ratio_i), factored_V(V_ratio_i))
+                f.ComboBox1.Text = "Reinforced Masonry" : f.ComboBox16.Text = "ASD" : f.TextBox57.Text = "2"
+                Check(f)
+                Assert.Equal(factored_M_Neg(M_ratio_i), factored_M(M_ratio_i))
+                Assert.Equal(factored_V_Neg(V_ratio_i), factored_V(V_ratio_i))
             End Sub)
     End Sub
 
@@ -188,6 +237,28 @@ Public Class AnalysisTests
                 ' 0.2973 x 100 x 10^2 / 2 x cos 20 = 1396.9 lb; passive 3 x 100 x 3^2 / 2 = 1350 lb.
                 Assert.Equal(1396.9, F_backfill_H, 0)
                 Assert.Equal(-1350, F_passive_H, 0)
+                ' Rankine with cohesion: c = 500 psf cracks the backfill through the 5 ft under water, so
+                ' nothing loads it; passive c = 100 psf adds 2c sqrt(Kp): 3 x 100 x 2 + 346.4 psf at the stem base.
+                f.ComboBox4.Text = "Rankine" : f.TextBox15.Text = "500" : f.TextBox8.Text = "0"
+                f.CheckBox16.Checked = True : f.TextBox21.Text = "4" : f.TextBox18.Text = "120"
+                f.TextBox10.Text = "100"
+                Check(f)
+                Assert.Equal(0, F_backfill_H)
+                Assert.Equal(0, dF_backfill_H)
+                Assert.Equal(-946.4, passive_V(50), 1)
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Analysis_FootingTransverseBars_MeetTheMinimumRatioAtAnySpacing()
+        RunProgram(
+            Sub(f, said)
+                ' #3 @ 6 in. top and bottom in the 12 in. footing: 2 x 0.11 / (6 x 12) = 0.0031 > 0.0018.
+                SimpleWall(f)
+                f.CheckBox25.Checked = True : f.ComboBox12.Text = "#3" : f.TextBox58.Text = "6"
+                Check(f)
+                Assert.Equal("OK", f.H_O_Label.Text)
+                Assert.Equal("OK", f.T_O_Label.Text)
             End Sub)
     End Sub
 
