@@ -350,8 +350,8 @@ Partial Public Class Output
             Dim szx = gfx.MeasureString(text1, regFont_BL)
             Dim szy = gfx.MeasureString(text2, regSPFont)
             Dim szz = gfx.MeasureString(text3, regFont_BL)
-            Dim xmarker As Integer
-            Dim ymarker As Integer
+            Dim xmarker As Single
+            Dim ymarker As Single
 
             ' The cursor is saved after this clamp, so the restored Y can be lower than it was on
             ' entry.
@@ -385,6 +385,7 @@ Partial Public Class Output
         nbm.SetResolution(440, 440)
         Dim logo As New System.IO.MemoryStream : nbm.Save(logo, Imaging.ImageFormat.Png)
         headergraph.DrawImage(XImage.FromStream(logo), LeftMarg + allowedL + 5 - 90, TopMarg - 104, nbm.Width * 72 / nbm.HorizontalResolution, nbm.Height * 72 / nbm.VerticalResolution)
+        nbm.Dispose()
         
         If Lic_Type = "Trial" Then
             headergraph.DrawString("RTWall Trial Version Output", HFFont, blackBrush, LeftMarg, TopMarg - 123, XStringFormats.TopLeft)

@@ -28,8 +28,8 @@ Partial Public Class Output
       ' The label is right-aligned: its measured width is subtracted from bodyright, so its right
       ' edge sits at bodyright at any digit count.
       gfx.DrawString(pageText, regFont, PdfSharp.Drawing.XBrushes.Black, bodyright - textSize.Width, dispTopMarg + dispallowedH + 0.26 * inch)
+      gfx.Dispose()
     Next
-    gfx.Dispose()
   End Sub
   Private Sub FooterDisplay(ByVal footergraph As PdfSharp.Drawing.XGraphics, ByVal number As Integer)
     Dim offSet As Integer

@@ -403,7 +403,7 @@ Partial Public Class Output
 
         ' drawD is measured up from the footing bottom.
         fy1 = YLOC0 + (stemH + footT - drawD) * SCALER
-        fx1 = XLOC0 + (toeW + stemTtoe + stemT) * SCALER + stemTtoe / stemH * (stemH + footT - drawD) * SCALER
+        fx1 = XLOC0 + (toeW + stemTtoe + stemT) * SCALER + stemTheel / stemH * (stemH + footT - drawD) * SCALER
         fy0 = fy1
         fx0 = fx1 + 50
         draw_arrow(gfx, Pen_force, fx0, fy0, fx1, fy1, "filled", "large")

@@ -277,7 +277,7 @@ Partial Public Class Output
         x2 = XLOC0 + (toeW + stemTtoe + stemT + stemTheel + heelW) * SCALER + 75
         ' x1 and y2 still hold the heel-end point at the force height set above. The resultant
         ' ends there whether or not the components were drawn.
-        y1 = y2 + (50) / F_seismic_H * F_seismic_V
+        y1 = y2 + (75) / F_seismic_H * F_seismic_V
         draw_arrow(gfx, Pen_force, x2, y1, x1, y2, "filled", "")
         ' This is the resultant magnitude, for example sqrt(300^2 + 400^2) = 500 lb/ft.
         gfx.DrawString(Format(((F_seismic_H ^ 2 + F_seismic_V ^ 2) ^ 0.5), "##0.0") & " lb/ft", regFont, XBrushes.Red, x2 - 35, y1 - 5)  'draw lateral seismic total force

@@ -10,8 +10,8 @@ Partial Public Class Output
 
     ''' <summary>
     ''' Draws the frame, height grid, peak labels and horizontal scale. Action 1 is moment, 2 is
-    ''' shear, and 3 uses fixed quarter-height gridlines. It sets XLOC0, YLOC0, SCALERX and SCALERY,
-    ''' which draw_moment_graph reads, so it must run first.
+    ''' shear, and 3 and 4 are moment and shear with fixed quarter-height gridlines. It sets XLOC0,
+    ''' YLOC0, SCALERX and SCALERY, which draw_moment_graph reads, so it must run first.
     ''' </summary>
     Public Sub draw_graph_frame(ByVal action As Integer, ByRef doc As Object, ByRef page As Object, ByVal gfx As XGraphics, ByVal x As Single, ByVal y As Single, ByVal XL0 As Single, ByVal YL0 As Single)
 
@@ -25,7 +25,7 @@ Partial Public Class Output
         ' special line types
         DashedLine.DashPattern = New Double() {3, 3, 3, 3} '  dashed line
 
-        If action = 1 Then
+        If action = 1 Or action = 3 Then
             Mmax = max_M_pos / 1000
             Mmin = max_M_neg / 1000
         Else
@@ -105,9 +105,10 @@ Partial Public Class Output
         ymid = y + 0.5 * YL0
         ySTR = ymid
         ' draw horrizontal grid lines and show Z height locations   
-        'sf.FormatFlags = CType(StringFormatFlags.DirectionVertical, XStringFormatFlags) ' PDFsharp 1.50 has no FormatFlags; its PDF text was never vertical
+        Dim state As XGraphicsState = gfx.Save() : gfx.RotateAtTransform(90, New XPoint(xmid + 35, ymid - 50)) ' PDFsharp 1.50 has no vertical string format, so the title is turned a quarter turn
 
         gfx.DrawString("Stem Height (ft)", regFont, XBrushes.Black, xmid + 35, ymid - 50, sf) ' This section draws stem height vertically on the right hand side of the graph
+        gfx.Restore(state)
 
         ' draw top of stem "0.0"
         ymid = y
@@ -186,9 +187,10 @@ Partial Public Class Output
             ymid = y + 0.5 * YL0
             ySTR = ymid
             gfx.DrawString(Format(0.5 * stemH, "##0.0"), regFont, XBrushes.Black, xmid + 5, ymid + 4)
-            'sf.FormatFlags = CType(StringFormatFlags.DirectionVertical, XStringFormatFlags) ' PDFsharp 1.50 has no FormatFlags; its PDF text was never vertical
+            state = gfx.Save() : gfx.RotateAtTransform(90, New XPoint(xmid + 35, ymid - 50))
 
             gfx.DrawString("Stem Height (ft)", regFont, XBrushes.Black, xmid + 35, ymid - 50, sf)
+            gfx.Restore(state)
             gfx.DrawLine(DashedLine, xgr, ymid, xmid, ySTR)
 
             ymid = y + 0.75 * YL0
@@ -204,7 +206,7 @@ Partial Public Class Output
             gfx.DrawString("Moment (kip-ft/ft)", regFont, XBrushes.Black, xgr, ymid + 30)
         End If
 
-        If action = 3 Then               't = 0 for top of stem on graphs
+        If action = 4 Then               't = 0 for top of stem on graphs
             xgr = x : xmid = x + XL0
             ymid = y
             ySTR = ymid
@@ -220,7 +222,9 @@ Partial Public Class Output
             gfx.DrawString(Format(0.5 * stemH, "##0.0"), regFont, XBrushes.Black, xmid + 7, ymid + 4)
             gfx.DrawLine(DashedLine, xgr, ymid, xmid, ySTR)
 
+            state = gfx.Save() : gfx.RotateAtTransform(90, New XPoint(xmid + 35, ymid - 50))
             gfx.DrawString("Stem Height (ft)", regFont, XBrushes.Black, xmid + 35, ymid - 50, sf)
+            gfx.Restore(state)
             ymid = y + 0.75 * YL0
             ySTR = ymid
             gfx.DrawString(Format(0.75 * stemH, "##0.0"), regFont, XBrushes.Black, xmid + 7, ymid + 4)

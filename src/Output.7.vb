@@ -429,7 +429,6 @@ Partial Public Class Output
             y_appldBR = appldBRpres - 12 * (toeW + stemTtoe + stemT + stemTheel) * P_BR * e_BR / B_foot ^ 3
             y_gross_qa = appldBRpres - 12 * P_BR * e_BR / B_foot ^ 2
 
-            y_gross_qa = 700
             If y_appldBR > 0 And y_gross_qa >= 0 Then
                 For arrowi = 0 To 8
                     arrowx = x + 35 + 17.5 * arrowi

@@ -207,6 +207,10 @@ Partial Public Class Output
         If dispXLOC + sq_offset + sql.Width > dispallowedL + dispLeftMarg Then
             dispXLOC = dispLeftMarg
             dispYLOC = dispYLOC + dY
+            If dispYLOC > dispallowedH + dispTopMarg - 15 Then
+                Addpage(doc, page, gfx)
+                dispYLOC = dispTopMarg + 15
+            End If
         End If
 
         gfx.DrawString(prnttext, regFont, XBrushes.Black, dispXLOC + sq_offset + spspsize.Width, dispYLOC)

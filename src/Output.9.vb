@@ -93,6 +93,19 @@ Partial Public Class Output
 			' The extra dot width leaves a gap before the next term.
 			dispXLOC = dispXLOC + (prntSBhght.Width + prntdot.Width)
 		Else
+			' When the pair does not fit, it moves to a new line at the left margin, adding a page
+			' if that line falls past the printable height. The base is then drawn whole, with no
+			' symbol-font substitution.
+			dispYLOC = dispYLOC + dY
+			If dispYLOC > dispallowedH + dispTopMarg - 15 Then
+				Call Addpage(doc, page, gfx)
+				dispYLOC = dispTopMarg + 15
+			End If
+			dispXLOC = dispLeftMarg + 0.062 * inch
+			gfx.DrawString(prnttext, regFont, XBrushes.Black, dispXLOC, dispYLOC)
+			dispXLOC = dispXLOC + prnthght.Width
+			gfx.DrawString(prntSBtext, regSPFont, XBrushes.Black, dispXLOC, dispYLOC + CInt(prnthght.Height / 5))
+			dispXLOC = dispXLOC + (prntSBhght.Width + prntdot.Width)
 		End If
 	End Sub
 
@@ -156,6 +169,19 @@ Partial Public Class Output
 			gfx.DrawString(prntSBtext, regSPFont, XBrushes.Black, dispXLOC, dispYLOC + CInt(prnthght.Height / 5))
 			dispXLOC = dispXLOC + (prntSBhght.Width + prntdot.Width)
 		Else
+			' When the pair does not fit, it moves to a new line at the left margin, adding a page
+			' if that line falls past the printable height. The base is then drawn whole, with no
+			' symbol-font substitution.
+			dispYLOC = dispYLOC + dY
+			If dispYLOC > dispallowedH + dispTopMarg - 15 Then
+				Call Addpage(doc, page, gfx)
+				dispYLOC = dispTopMarg + 15
+			End If
+			dispXLOC = dispLeftMarg + 0.062 * inch
+			gfx.DrawString(prnttext, regFont_BL, XBrushes.Black, dispXLOC, dispYLOC)
+			dispXLOC = dispXLOC + prnthght.Width
+			gfx.DrawString(prntSBtext, regSPFont, XBrushes.Black, dispXLOC, dispYLOC + CInt(prnthght.Height / 5))
+			dispXLOC = dispXLOC + (prntSBhght.Width + prntdot.Width)
 		End If
 	End Sub
 
@@ -168,7 +194,7 @@ Partial Public Class Output
 		Dim prntdot As XSize
 		Dim prntindice As XSize
 		prnthght = gfx.MeasureString(prnttext, regFont_BL)
-		prntSBhght = gfx.MeasureString(prntSBtext, regFont_BL)
+		prntSBhght = gfx.MeasureString(prntSBtext, regSPFont)
 		prntdot = gfx.MeasureString(".", regFont)
 		' The raise comes from the height of "Test" in regFont, so it does not depend on the base
 		' text. A height of 15 lifts it CInt(5) = 5 units.
@@ -223,6 +249,19 @@ Partial Public Class Output
 			gfx.DrawString(prntSBtext, regSPFont, XBrushes.Black, dispXLOC, dispYLOC - CInt(prntindice.Height / 3))
 			dispXLOC = dispXLOC + (prntSBhght.Width + prntdot.Width)
 		Else
+			' When the pair does not fit, it moves to a new line at the left margin, adding a page
+			' if that line falls past the printable height. The base is then drawn whole, with no
+			' symbol-font substitution.
+			dispYLOC = dispYLOC + dY
+			If dispYLOC > dispallowedH + dispTopMarg - 15 Then
+				Call Addpage(doc, page, gfx)
+				dispYLOC = dispTopMarg + 15
+			End If
+			dispXLOC = dispLeftMarg + 0.062 * inch
+			gfx.DrawString(prnttext, regFont_BL, XBrushes.Black, dispXLOC, dispYLOC)
+			dispXLOC = dispXLOC + prnthght.Width
+			gfx.DrawString(prntSBtext, regSPFont, XBrushes.Black, dispXLOC, dispYLOC - CInt(prntindice.Height / 3))
+			dispXLOC = dispXLOC + (prntSBhght.Width + prntdot.Width)
 		End If
 	End Sub
 
@@ -253,7 +292,7 @@ Partial Public Class Output
 					dispXLOC = dispXLOC + prnlen.Width
 				Else
 					gfx.DrawString(chr(m), regFont_BL, XBrushes.Black, dispXLOC, dispYLOC)
-					prnlen = gfx.MeasureString(chr(m), regFont)
+					prnlen = gfx.MeasureString(chr(m), regFont_BL)
 					dispXLOC = dispXLOC + prnlen.Width
 				End If
 			Next
@@ -279,7 +318,7 @@ Partial Public Class Output
 					dispXLOC = dispXLOC + prnlen.Width
 				Else
 					gfx.DrawString(chr(m), regFont_BL, XBrushes.Black, dispXLOC, dispYLOC)
-					prnlen = gfx.MeasureString(chr(m), regFont)
+					prnlen = gfx.MeasureString(chr(m), regFont_BL)
 					dispXLOC = dispXLOC + prnlen.Width
 				End If
 			Next
@@ -311,6 +350,10 @@ Partial Public Class Output
 		If dispXLOC + sq_offset + prnthght.Width > dispallowedL + dispLeftMarg Then
 			dispXLOC = dispLeftMarg + 0.062 * inch
 			dispYLOC = dispYLOC + dY
+			If dispYLOC > dispallowedH + dispTopMarg - 15 Then
+				Call Addpage(doc, page, gfx)
+				dispYLOC = dispTopMarg + 15
+			End If
 		End If
 		Dim x_start As Single = dispXLOC
 		Dim y_start As Single = dispYLOC
@@ -367,6 +410,10 @@ Partial Public Class Output
 		If dispXLOC + sq_offset + prnthght.Width > dispallowedL + dispLeftMarg Then
 			dispXLOC = dispLeftMarg + 0.062 * inch
 			dispYLOC = dispYLOC + dY
+			If dispYLOC > dispallowedH + dispTopMarg - 15 Then
+				Call Addpage(doc, page, gfx)
+				dispYLOC = dispTopMarg + 15
+			End If
 		End If
 		Dim x_start As Single = dispXLOC
 		Dim y_start As Single = dispYLOC

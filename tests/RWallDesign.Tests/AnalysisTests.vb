@@ -51,7 +51,30 @@ Public Class AnalysisTests
             End Sub)
         Assert.True(File.Exists(pdf))
         Assert.True(PdfSharp.Pdf.IO.PdfReader.Open(pdf, PdfSharp.Pdf.IO.PdfDocumentOpenMode.Import).PageCount > 5)
+        ' The heel sketch shows 1.4 x the heel-end pressure 700 (1 - 6 x 0.503 / 9) = 465.4 psf.
+        Assert.Contains("651.6 psf - soil bearing pressure", PdfText(pdf))
     End Sub
+
+    ''' <summary>
+    ''' The strings drawn on the pages of a PDF, one a line, read back through each font's
+    ''' ToUnicode map (PDFsharp writes glyph numbers).
+    ''' </summary>
+    Private Shared Function PdfText(file As String) As String
+        Dim found As New Text.StringBuilder
+        For Each page In PdfSharp.Pdf.IO.PdfReader.Open(file, PdfSharp.Pdf.IO.PdfDocumentOpenMode.Import).Pages
+            Dim map As Dictionary(Of Integer, Char) = Nothing
+            For Each op In PdfSharp.Pdf.Content.ContentReader.ReadContent(page).OfType(Of PdfSharp.Pdf.Content.Objects.COperator)()
+                If op.OpCode.Name = "Tf" Then
+                    Dim cmap = page.Resources.Elements.GetDictionary("/Font").Elements.GetDictionary(CType(op.Operands(0), PdfSharp.Pdf.Content.Objects.CName).Name).Elements.GetDictionary("/ToUnicode").Stream.UnfilteredValue
+                    map = Text.RegularExpressions.Regex.Matches(Text.Encoding.ASCII.GetString(cmap), "<(\w{4})><\w{4}><(\w{4})>").Cast(Of Text.RegularExpressions.Match).ToDictionary(Function(m) Convert.ToInt32(m.Groups(1).Value, 16), Function(m) ChrW(Convert.ToInt32(m.Groups(2).Value, 16)))
+                ElseIf op.OpCode.Name = "Tj" Then
+                    Dim s = CType(op.Operands(0), PdfSharp.Pdf.Content.Objects.CString).Value
+                    found.AppendLine(String.Concat(Enumerable.Range(0, s.Length \ 2).Select(Function(i) map(AscW(s(2 * i)) * 256 + AscW(s(2 * i + 1))))))
+                End If
+            Next
+        Next
+        Return found.ToString()
+    End Function
 
     ' ---- The rules the job rests on, one branch each: SimpleWall plus the branch's inputs. ----
 
@@ -215,6 +238,38 @@ Public Class AnalysisTests
                 f.QuickButton.PerformClick()
                 Assert.True(f.Panel2.Visible)
             End Sub)
+    End Sub
+
+    ' ---- The report's drawing routines, on a fresh document after a run has set the page. ----
+
+    <Fact>
+    Public Sub Report_DrawingOnAFreshDocument_WrapsTermsDrawsOneFrameTitleAndReleasesPages()
+        RunProgram(
+            Sub(f, said)
+                Check(f)
+                Dim doc As New PdfSharp.Pdf.PdfDocument, page As Object = Nothing, gfx As PdfSharp.Drawing.XGraphics = Nothing
+                Dim o = App.Forms.Output
+                o.Addpage(doc, page, gfx)
+                For Each term As Action In {Sub() o.regsubreg(doc, page, gfx, "M", "u"), Sub() o.boldsubbold(doc, page, gfx, "M", "u"), Sub() o.boldsupbold(doc, page, gfx, "in.", "2")}
+                    dispYLOC = dispTopMarg + 100 : dispXLOC = dispLeftMarg + dispallowedL - 5
+                    term()
+                    ' A term past the line end goes one line (dY = 15) down, drawn from the left margin.
+                    Assert.Equal(dispTopMarg + 115, dispYLOC)
+                    Assert.InRange(dispXLOC, dispLeftMarg + 0.062 * inch + 5, dispLeftMarg + 0.062 * inch + 40)
+                Next
+                o.draw_graph_frame(3, doc, page, gfx, 110, 200, 324, 200)
+                o.Addpage(doc, page, gfx)
+                o.writePageNo(doc, page, gfx)
+                ' Each page's graphics is disposed, so a page can be drawn on again.
+                For Each p In doc.Pages
+                    PdfSharp.Drawing.XGraphics.FromPdfPage(p).Dispose()
+                Next
+                doc.Save(pdf)
+            End Sub)
+        Dim text = PdfText(pdf)
+        Assert.Contains("Moment (kip-ft/ft)", text)
+        Assert.DoesNotContain("Shear (kip/ft)", text)
+        Assert.Contains("Page 2 of 2", text)
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
