@@ -51,8 +51,11 @@ Public Class AnalysisTests
             End Sub)
         Assert.True(File.Exists(pdf))
         Assert.True(PdfSharp.Pdf.IO.PdfReader.Open(pdf, PdfSharp.Pdf.IO.PdfDocumentOpenMode.Import).PageCount > 5)
+        Dim text = PdfText(pdf)
         ' The heel sketch shows 1.4 x the heel-end pressure 700 (1 - 6 x 0.503 / 9) = 465.4 psf.
-        Assert.Contains("651.6 psf - soil bearing pressure", PdfText(pdf))
+        Assert.Contains("651.6 psf - soil bearing pressure", text)
+        ' #5 heel and toe bars hooked (2021): 60000 x 1.6 x 0.8 / (55 sqrt 3000) x 0.625^1.5 = 12.6 in.
+        Assert.Equal(3, text.Split({String.Join(Environment.NewLine, {"dh", "=", "1.05", "ft"})}, StringSplitOptions.None).Length)
     End Sub
 
     ''' <summary>
