@@ -908,7 +908,7 @@ Partial Public Class MainForm
                     g.DrawString(reinfTxt, textfont, flo1, tempXLOC + 45, tempYLOC + 60)
                 End If
                 '2. short by bars-------------------------------------------------
-                If CheckBox23.Checked = True Then
+                If CheckBox23.Checked = True And gstemtrnsspcg > 0 Then
 
                     ' One transverse bar is drawn per full spacing of stem height, each centred in
                     ' its spacing. Example: 9 ft stem at 12 in gives 9 dots at 0.5, 1.5 ... 8.5 ft
@@ -941,7 +941,7 @@ Partial Public Class MainForm
 
                 g.DrawLine(reinfpen, XLOC, YLOC, tempXLOC, tempYLOC)
                 '2. short by bars-------------------------------------------------
-                If CheckBox23.Checked = True Then
+                If CheckBox23.Checked = True And gstemtrnsspcg > 0 Then
                     ' The count uses the sloped length of the heel face, sqrt(H² + batter²),
                     ' instead of the vertical height.
                     NoBars = Math.Floor(Math.Sqrt(Math.Pow(gstemH, 2) + Math.Pow(gstemTheel, 2)) / gstemtrnsspcg)
@@ -998,7 +998,7 @@ Partial Public Class MainForm
                     End If
 
                     'Short bars
-                    If CheckBox23.Checked = True Then
+                    If CheckBox23.Checked = True And gstemtrnsspcg > 0 Then
                         NoBars = Math.Floor(Math.Sqrt(Math.Pow(gstemH, 2) + Math.Pow(gstemTtoe, 2)) / gstemtrnsspcg)
 
                         For i = 1 To NoBars
@@ -1046,7 +1046,7 @@ Partial Public Class MainForm
             End If
 
             'Short bars for footing
-            If CheckBox25.Checked = True Then
+            If CheckBox25.Checked = True And gfoottrnsspcg > 0 Then
                 ' The number of footing transverse bars is the footing length divided by the
                 ' spacing, rounded down. Each bar gets a dot at both the top (heel) and bottom
                 ' (toe) bar levels.
@@ -1131,10 +1131,13 @@ Partial Public Class MainForm
             End If
 
 
+            flo1.Dispose()
         End If
 
         '----------------------------------------------------------------------
         '----------------------------------------------------------------------
+        g.Dispose()
+        If PictureBox1.Image IsNot Nothing Then PictureBox1.Image.Dispose()
         PictureBox1.Image = pic
 
     End Sub

@@ -503,10 +503,10 @@ Partial Public Class MainForm
             TextBox30.ForeColor = Color.Black
         End If
 
-        ' Upper bound in feet: toe + heel + stem thickness/12 - key width/12. For example, toe 3,
-        ' heel 5, stem 12 in and key 12 in give 8. This check runs after the negative correction,
-        ' so a value reset to 0 is tested too.
-        If Val(TextBox30.Text) > Val(TextBox31.Text) + Val(TextBox32.Text) + Val(TextBox24.Text) / 12 - Val(TextBox35.Text) / 12 Then
+        ' Upper bound in feet: toe + heel + (stem thickness + both extra thicknesses)/12 - key
+        ' width/12. For example, toe 3, heel 5, stem 12 in and key 12 in give 8. This check runs
+        ' after the negative correction, so a value reset to 0 is tested too.
+        If Val(TextBox30.Text) > Val(TextBox31.Text) + Val(TextBox32.Text) + (Val(TextBox24.Text) + Val(TextBox28.Text) + Val(TextBox29.Text)) / 12 - Val(TextBox35.Text) / 12 Then
             PublicVariables.errmess = "Key location cannot be beyond the heel end!"
             PublicVariables.errmessx = Me.Left + TabControl1.Left + GroupBox13.Left + TextBox30.Left + 10
             PublicVariables.errmessy = Me.Top + TabControl1.Top + GroupBox13.Top + TextBox30.Top + 70

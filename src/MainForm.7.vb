@@ -221,9 +221,12 @@ Partial Public Class MainForm
         saveas = 0
         If open_file = True Then
             Dim DelFileName = open_file_path
-            If DelFileName.Length > 0 Then File.Delete(DelFileName)
-            filepath = open_file_path
+            ' The inputs are written beside the open file first, and replace it only once written.
+            filepath = open_file_path & ".new"
             filesave(1)
+            If DelFileName.Length > 0 Then File.Delete(DelFileName)
+            File.Move(filepath, DelFileName)
+            filepath = open_file_path
             SaveToolStripMenuItem.Enabled = False
         Else
             If filepath = appPath & "\DefaultInput.txt" Then filepath = ""

@@ -16,14 +16,15 @@ Public Class SaveAlert
 
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
         MainForm.TabControl1.SelectedIndex = 0
-        ' From here on any failing step is skipped, so both forms still close even if the delete
-        ' or save fails.
-        On Error Resume Next
+        ' From here on a failing step ends the save with a message, and both forms stay open.
+        On Error GoTo errhandle
         If open_file = True Then
-            ' The open file is removed first, then rewritten at the same path.
-            IO.File.Delete(open_file_path)
-            filepath = open_file_path
+            ' The inputs are written beside the open file first, and replace it only once written.
+            filepath = open_file_path & ".new"
             filesave(5)
+            IO.File.Delete(open_file_path)
+            IO.File.Move(filepath, open_file_path)
+            filepath = open_file_path
         Else
             SaveFileDialog1.InitialDirectory = "C:\"
             If dirpath <> "" Then
@@ -43,5 +44,9 @@ Public Class SaveAlert
         Me.Close()
         ' Posted, as in Button2_Click.
         MainForm.BeginInvoke(New MethodInvoker(AddressOf MainForm.Close))
+        Exit Sub
+
+errhandle:
+        MessageBox.Show("The file could not be saved: " & Err.Description, "RTWall Save Error")
     End Sub
 End Class

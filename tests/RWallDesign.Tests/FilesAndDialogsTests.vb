@@ -120,6 +120,48 @@ Public Class FilesAndDialogsTests
     End Sub
 
     <Fact>
+    Public Sub Dialogs_KeyLocationBeyondTheHeelEnd_TakesTheHeelEndOfABatteredStem()
+        RunProgram(
+            Sub(f, said)
+                Dim popup = App.Forms.ErrorMessage
+                ' 4 ft toe, 12 in stem with 6 in heel-side batter, 4 ft heel: a 12 in key starts at
+                ' most 8.5 ft from the toe end.
+                f.TextBox28.Text = "6"
+                f.TextBox30.Text = "8.3"
+                Validate(f.TextBox30)
+                Assert.False(popup.Visible)
+                Assert.Equal("8.3", f.TextBox30.Text)
+                f.TextBox30.Text = "9"
+                Validate(f.TextBox30)
+                Assert.True(popup.Visible)
+                Assert.Equal("Key location cannot be beyond the heel end!", popup.Label1.Text)
+                Assert.Equal(" 8.5", f.TextBox30.Text)
+                ' The value put in stands when the box is left again.
+                Validate(f.TextBox30)
+                Assert.Equal(Color.Black, f.TextBox30.ForeColor)
+                popup.Close()
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Dialogs_ExitPromptSaveThatFails_SaysSoAndKeepsTheChanges()
+        RunProgram(
+            Sub(f, said)
+                direct_exit = False
+                f.TextBox1.Text = "1.6"
+                ' The open file's folder has gone since it was opened.
+                open_file = True : open_file_path = Path.Combine(work, "gone", "wall.txt")
+                ' Save is pressed once; once it has run, the prompt is cancelled.
+                said.Press = "Save"
+                AddHandler App.Forms.SaveAlert.Button1.Click, Sub() said.Press = "Cancel"
+                f.ExitToolStripMenuItem1.PerformClick()
+                Assert.True(said.Said("MessageBoxForm|RTWall Save Error|The file could not be saved:"), String.Join(vbLf, said.Seen))
+                Assert.Equal(1, indexchange)
+                Assert.True(f.Visible)
+            End Sub)
+    End Sub
+
+    <Fact>
     Public Sub Dialogs_ExitOrCloseWithUnsavedChanges_AsksWithSaveAlert_DontSaveEnds()
         RunProgram(
             Sub(f, said)

@@ -37,6 +37,22 @@ Public Class MainWindowTests
             End Sub)
     End Sub
 
+    <Fact>
+    Public Sub MainWindow_ZeroTransverseBarSpacing_DrawsTheSketchWithoutShortBars()
+        RunProgram(
+            Sub(f, said)
+                f.CheckBox23.Checked = True
+                f.CheckBox25.Checked = True
+                ' Typed, and not yet left, so no check has corrected them.
+                f.TextBox50.Text = "0"
+                f.TextBox58.Text = "0"
+                Dim before = f.PictureBox1.Image
+                f.TabControl1.SelectedIndex = 4
+                Assert.NotSame(before, f.PictureBox1.Image)
+                Assert.True(Inked(f) > 1000)
+            End Sub)
+    End Sub
+
     Public Sub Dispose() Implements IDisposable.Dispose
         File.Delete(Path.Combine(ExeDir, "License.txt"))
     End Sub
