@@ -10,6 +10,8 @@ Partial Public Class MainForm
         temp_active_efp = TextBox11.Text
         temp_stop = ComboBox5.Text
         Temp_stop_efp = TextBox16.Text
+        ' The stem bar placements are kept too: clearing a list blanks its choice.
+        Dim temp_pos As String = ComboBox14.Text, temp_pos_cmu As String = ComboBox20.Text
 
         ComboBox4.Items.Clear()
         ComboBox5.Items.Clear()
@@ -31,14 +33,14 @@ Partial Public Class MainForm
             If PublicVariables.indexchange = 1 Then index_change()
             LinkLabel2.Enabled = 1
 
-            ' The text is forced to a value the reduced EFP list offers before the items are
-            ' added. One curtain is not available in EFP mode.
-            If ComboBox14.Text <> "Centered layer" And ComboBox14.Text <> "Two curtains" Then ComboBox14.Text = "Centered layer"
-            ComboBox14.Items.Add("Centered layer") : ComboBox14.Items.Add("Two curtains")
+            ' The kept placement is forced to a value the reduced EFP list offers, and chosen once
+            ' the items are added. One curtain is not available in EFP mode.
+            If temp_pos <> "Centered layer" And temp_pos <> "Two curtains" Then temp_pos = "Centered layer"
+            ComboBox14.Items.Add("Centered layer") : ComboBox14.Items.Add("Two curtains") : ComboBox14.Text = temp_pos
             ' The edge and cover placements are dropped in EFP mode as well, leaving Centered as
             ' the fallback.
-            If ComboBox20.Text <> "Centered" And ComboBox20.Text <> "Two layers" Then ComboBox20.Text = "Centered"
-            ComboBox20.Items.Add("Centered") : ComboBox20.Items.Add("Two layers")
+            If temp_pos_cmu <> "Centered" And temp_pos_cmu <> "Two layers" Then temp_pos_cmu = "Centered"
+            ComboBox20.Items.Add("Centered") : ComboBox20.Items.Add("Two layers") : ComboBox20.Text = temp_pos_cmu
 
 
         Else ' not EFP
@@ -55,8 +57,8 @@ Partial Public Class MainForm
 
             LinkLabel2.Enabled = False
 
-            ComboBox14.Items.Add("One curtain") : ComboBox14.Items.Add("Centered layer") : ComboBox14.Items.Add("Two curtains")
-            ComboBox20.Items.Add("Inner (backfill) edge") : ComboBox20.Items.Add("Outer edge") : ComboBox20.Items.Add("Specified cover") : ComboBox20.Items.Add("Centered") : ComboBox20.Items.Add("Two layers")
+            ComboBox14.Items.Add("One curtain") : ComboBox14.Items.Add("Centered layer") : ComboBox14.Items.Add("Two curtains") : ComboBox14.Text = temp_pos
+            ComboBox20.Items.Add("Inner (backfill) edge") : ComboBox20.Items.Add("Outer edge") : ComboBox20.Items.Add("Specified cover") : ComboBox20.Items.Add("Centered") : ComboBox20.Items.Add("Two layers") : ComboBox20.Text = temp_pos_cmu
 
         End If
 

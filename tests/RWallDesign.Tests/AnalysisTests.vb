@@ -170,7 +170,9 @@ Public Class AnalysisTests
         RunProgram(
             Sub(f, said)
                 ' The Restraints dialog opens and closes with its values: one restraint 0.0 ft below the top, fixed base.
+                ' The stem bars keep their placement through the lists' change.
                 f.CheckBox6.Checked = True
+                Assert.Equal("Centered layer", f.ComboBox14.Text)
                 SimpleWall(f)
                 Check(f)
                 Assert.Contains(said.Seen, Function(s) s.StartsWith("Restraints|"))

@@ -80,6 +80,7 @@ Friend Module TestProgram
     Public Function RunProgram(Optional steps As Action(Of MainForm, DialogCloser) = Nothing, Optional closes As Boolean = True) As DialogCloser
         Dim closer As DialogCloser = Nothing
         Dim err As Exception = Nothing
+        Dim ran As Boolean = False
         Dim t As New Threading.Thread(
             Sub()
                 Try
@@ -89,6 +90,7 @@ Friend Module TestProgram
                     AddHandler f.Shown, Sub() If Not f.IsDisposed Then f.BeginInvoke(
                         Sub()
                             Try
+                                ran = True
                                 If steps IsNot Nothing Then steps(f, closer)
                             Catch ex As Exception
                                 err = ex
@@ -106,6 +108,7 @@ Friend Module TestProgram
         t.Start()
         Assert.True(t.Join(120000), "the program did not close")
         If err IsNot Nothing Then Throw New Exception("in the program run", err)
+        Assert.True(steps Is Nothing Or ran, "the window closed before the steps ran")
         Return closer
     End Function
 End Module
