@@ -3,7 +3,7 @@
 ''' font lookup calls Windows GDI (GetDC), which fails under Mono. Times New Roman is served as
 ''' Liberation Serif (fonts-liberation, metric-compatible with it) and Symbol as fonts-wine's
 ''' symbol.ttf, which puts the Greek letters on the Latin letters as the Windows Symbol font does.
-''' Registered once in MainForm's Form1_Load, before any XFont is made.
+''' Registered once in MainForm's MainForm_Load, before any XFont is made.
 ''' </summary>
 Public Class FontResolver
     Implements PdfSharp.Fonts.IFontResolver

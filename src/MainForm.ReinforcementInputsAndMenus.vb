@@ -203,7 +203,7 @@ Partial Public Class MainForm
             Main_Image()
         End If
     End Sub
-    Private Sub Form1_Resize(sender As Object, e As EventArgs) Handles Me.Resize
+    Private Sub MainForm_Resize(sender As Object, e As EventArgs) Handles Me.Resize
         If draw_mode = 1 Then
             Main_Image()
         End If
