@@ -885,7 +885,7 @@ Partial Public Class MainForm
         '----LOAD FIGURES INDICATING REINFORCING IN STEM AND FOOTING, WITH SPACING & SIZE------------------------
         '--------------------------------------------------------------------------
         If TabControl1.SelectedIndex = 0 Or TabControl1.SelectedIndex = 4 Then
-            Dim flo1 As New SolidBrush(Color.Blue)
+            Dim reinfBrush As New SolidBrush(Color.Blue)
             Dim reinfTxt As String
             'do longitudinal reinf first, for stem then heel and then toe
             Dim longcvr As Double = gtoelongcvr
@@ -905,7 +905,7 @@ Partial Public Class MainForm
 
                     reinfTxt = ComboBox15.Text & " @ " & TextBox51.Text & " in."
                     g.DrawLine(reinfarrow, tempXLOC, tempYLOC, tempXLOC + 65, tempYLOC + 55)
-                    g.DrawString(reinfTxt, textfont, flo1, tempXLOC + 45, tempYLOC + 60)
+                    g.DrawString(reinfTxt, textfont, reinfBrush, tempXLOC + 45, tempYLOC + 60)
                 End If
                 '2. short by bars-------------------------------------------------
                 If CheckBox23.Checked = True And gstemtrnsspcg > 0 Then
@@ -924,7 +924,7 @@ Partial Public Class MainForm
                             g.DrawEllipse(Pens.Blue, tempXLOC - 8, tempYLOC - 8, 10, 10)
                             reinfTxt = ComboBox13.Text & " @ " & TextBox50.Text & " in."
                             g.DrawLine(reinfarrow, tempXLOC - 8, tempYLOC - 4, tempXLOC - 75, tempYLOC + 55)
-                            g.DrawString(reinfTxt, textfont, flo1, tempXLOC - 125, tempYLOC + 60)
+                            g.DrawString(reinfTxt, textfont, reinfBrush, tempXLOC - 125, tempYLOC + 60)
                         End If
                     Next i
 
@@ -956,7 +956,7 @@ Partial Public Class MainForm
                             g.DrawEllipse(Pens.Blue, tempXLOC - 8, tempYLOC - 8, 10, 10)
                             reinfTxt = ComboBox13.Text & " @ " & TextBox50.Text & " in."
                             g.DrawLine(reinfarrow, tempXLOC - 8, tempYLOC - 4, tempXLOC - 75, tempYLOC + 55)
-                            g.DrawString(reinfTxt, textfont, flo1, tempXLOC - 125, tempYLOC + 60)
+                            g.DrawString(reinfTxt, textfont, reinfBrush, tempXLOC - 125, tempYLOC + 60)
                         End If
                     Next i
                 End If
@@ -971,7 +971,7 @@ Partial Public Class MainForm
 
                     reinfTxt = ComboBox15.Text & " @ " & TextBox51.Text & " in."
                     g.DrawLine(reinfarrow, tempXLOC2, tempYLOC2, tempXLOC2 + 65, tempYLOC2 + 55)
-                    g.DrawString(reinfTxt, textfont, flo1, tempXLOC2 + 45, tempYLOC2 + 60)
+                    g.DrawString(reinfTxt, textfont, reinfBrush, tempXLOC2 + 45, tempYLOC2 + 60)
 
                 End If
 
@@ -994,7 +994,7 @@ Partial Public Class MainForm
 
                         reinfTxt = ComboBox17.Text & " @ " & TextBox63.Text & " in."
                         g.DrawLine(reinfarrow, tempXLOC2, tempYLOC2, tempXLOC2 - 65, tempYLOC2 - 55)
-                        g.DrawString(reinfTxt, textfont, flo1, tempXLOC2 - 110, tempYLOC2 - 70)
+                        g.DrawString(reinfTxt, textfont, reinfBrush, tempXLOC2 - 110, tempYLOC2 - 70)
                     End If
 
                     'Short bars
@@ -1026,7 +1026,7 @@ Partial Public Class MainForm
 
                 reinfTxt = ComboBox8.Text & " @ " & TextBox61.Text & " in."
                 g.DrawLine(reinfarrow, tempXLOC2, tempYLOC2, tempXLOC2 - 65, tempYLOC2 - 55)
-                g.DrawString(reinfTxt, textfont, flo1, tempXLOC2 - 110, tempYLOC2 - 70)
+                g.DrawString(reinfTxt, textfont, reinfBrush, tempXLOC2 - 110, tempYLOC2 - 70)
             End If
 
             ' The toe bar sits at the toe cover above the footing bottom and has the same 0.25 ft
@@ -1042,7 +1042,7 @@ Partial Public Class MainForm
 
                 reinfTxt = ComboBox11.Text & " @ " & TextBox55.Text & " in."
                 g.DrawLine(reinfarrow, tempXLOC2, tempYLOC2, tempXLOC2 - 65, tempYLOC2 + 55)
-                g.DrawString(reinfTxt, textfont, flo1, tempXLOC2 - 110, tempYLOC2 + 60)
+                g.DrawString(reinfTxt, textfont, reinfBrush, tempXLOC2 - 110, tempYLOC2 + 60)
             End If
 
             'Short bars for footing
@@ -1066,7 +1066,7 @@ Partial Public Class MainForm
                     If i = Math.Floor((gtoeW + gstemTtoe + gstemT + gstemTheel + gheelW) / gfoottrnsspcg) - 1 And TabControl1.SelectedIndex = 4 Then
                         g.DrawEllipse(Pens.Blue, tempXLOC - 3, tempYLOC - 3, 10, 10)
                         g.DrawLine(reinfarrow, tempXLOC + 2, tempYLOC, tempXLOC + 2, tempYLOC - 45)
-                        g.DrawString(ComboBox12.Text & " @ " & TextBox58.Text & " in.", textfont, flo1, tempXLOC - 25, tempYLOC - 60)
+                        g.DrawString(ComboBox12.Text & " @ " & TextBox58.Text & " in.", textfont, reinfBrush, tempXLOC - 25, tempYLOC - 60)
                     End If
                 Next i
             End If
@@ -1088,50 +1088,50 @@ Partial Public Class MainForm
                 g.DrawRectangle(Pens.Black, XLOC0, YLOC0, XL0, YL0)
                 XLOC = XLOC0 + 10
                 YLOC = YLOC0 + 10
-                g.DrawString("Reinforcement:", textfont, flo1, XLOC - 5, YLOC)
+                g.DrawString("Reinforcement:", textfont, reinfBrush, XLOC - 5, YLOC)
 
                 YLOC += 30
-                g.DrawString("Stem:", textfont, flo1, XLOC, YLOC)
+                g.DrawString("Stem:", textfont, reinfBrush, XLOC, YLOC)
                 YLOC += 20
-                g.DrawString("- main layer:", textfont, flo1, XLOC, YLOC)
+                g.DrawString("- main layer:", textfont, reinfBrush, XLOC, YLOC)
                 YLOC += 15
-                g.DrawString(ComboBox15.Text & " @ " & TextBox51.Text & " in.", textfont, flo1, XLOC + 10, YLOC)
+                g.DrawString(ComboBox15.Text & " @ " & TextBox51.Text & " in.", textfont, reinfBrush, XLOC + 10, YLOC)
 
                 ' The second layer is listed only for the concrete "Two curtains" text.
                 If ComboBox14.Text = "Two curtains" Then
                     YLOC += 20
-                    g.DrawString("- 2nd layer:", textfont, flo1, XLOC, YLOC)
+                    g.DrawString("- 2nd layer:", textfont, reinfBrush, XLOC, YLOC)
                     YLOC += 15
-                    g.DrawString(ComboBox17.Text & " @ " & TextBox63.Text & " in.", textfont, flo1, XLOC + 10, YLOC)
+                    g.DrawString(ComboBox17.Text & " @ " & TextBox63.Text & " in.", textfont, reinfBrush, XLOC + 10, YLOC)
                 End If
 
                 If CheckBox23.Checked Then
                     YLOC += 20
-                    g.DrawString("- S & T:", textfont, flo1, XLOC, YLOC)
+                    g.DrawString("- S & T:", textfont, reinfBrush, XLOC, YLOC)
                     YLOC += 15
-                    g.DrawString(ComboBox13.Text & " @ " & TextBox50.Text & " in.", textfont, flo1, XLOC + 10, YLOC)
+                    g.DrawString(ComboBox13.Text & " @ " & TextBox50.Text & " in.", textfont, reinfBrush, XLOC + 10, YLOC)
                 End If
 
                 YLOC += 25
-                g.DrawString("Heel:", textfont, flo1, XLOC, YLOC)
+                g.DrawString("Heel:", textfont, reinfBrush, XLOC, YLOC)
                 YLOC += 15
-                g.DrawString(ComboBox8.Text & " @ " & TextBox61.Text & " in.", textfont, flo1, XLOC + 10, YLOC)
+                g.DrawString(ComboBox8.Text & " @ " & TextBox61.Text & " in.", textfont, reinfBrush, XLOC + 10, YLOC)
 
                 YLOC += 25
-                g.DrawString("Toe:", textfont, flo1, XLOC, YLOC)
+                g.DrawString("Toe:", textfont, reinfBrush, XLOC, YLOC)
                 YLOC += 15
-                g.DrawString(ComboBox11.Text & " @ " & TextBox55.Text & " in.", textfont, flo1, XLOC + 10, YLOC)
+                g.DrawString(ComboBox11.Text & " @ " & TextBox55.Text & " in.", textfont, reinfBrush, XLOC + 10, YLOC)
 
                 If CheckBox25.Checked Then
                     YLOC += 25
-                    g.DrawString("Footing S & T:", textfont, flo1, XLOC, YLOC)
+                    g.DrawString("Footing S & T:", textfont, reinfBrush, XLOC, YLOC)
                     YLOC += 15
-                    g.DrawString(ComboBox12.Text & " @ " & TextBox58.Text & " in.", textfont, flo1, XLOC + 10, YLOC)
+                    g.DrawString(ComboBox12.Text & " @ " & TextBox58.Text & " in.", textfont, reinfBrush, XLOC + 10, YLOC)
                 End If
             End If
 
 
-            flo1.Dispose()
+            reinfBrush.Dispose()
         End If
 
         '----------------------------------------------------------------------
