@@ -824,20 +824,20 @@ Partial Public Class MainForm
                 YLOC = YLOC0 - 30
 
                 Dim r As New Rectangle(XLOC, YLOC, 50, 50)
-                Dim arcdummy, arcdummy2 As Single
+                Dim startAngle, sweepAngle As Single
                 ' Both cases draw the upper half of a 50 px circle. The sweep sign sets the
                 ' direction, so the arrowhead ends on the left for a positive moment and on the
                 ' right for a negative one.
                 If Val(TextBox71.Text) > 0 Then
-                    arcdummy = 0
-                    arcdummy2 = -180
+                    startAngle = 0
+                    sweepAngle = -180
                 Else
-                    arcdummy = 180
-                    arcdummy2 = 180
+                    startAngle = 180
+                    sweepAngle = 180
 
                 End If
 
-                g.DrawArc(loadarrow2, r, arcdummy, arcdummy2)
+                g.DrawArc(loadarrow2, r, startAngle, sweepAngle)
                 g.DrawString("M = " & TextBox71.Text & " lbs-ft/ft", textfont, Brushes.Red, XLOC + 30, YLOC - 15)
             End If
             'seismic lateral pressure
