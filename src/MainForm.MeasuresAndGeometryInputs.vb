@@ -11,14 +11,14 @@ Partial Public Class MainForm
         measarrow.CustomEndCap = arrowcap
         measarrow.CustomStartCap = arrowcap
         ' Only half of this size is used, as a 15-pixel shift for the horizontal label.
-        Dim ang As New SizeF
-        ang.Height = 30
-        ang.Width = 30
+        Dim labelSize As New SizeF
+        labelSize.Height = 30
+        labelSize.Width = 30
         If vertical = "no" Then 'horizontal
             g.DrawLine(measarrow, x, y, x + length, y)
             ' The label is centred on the line and raised 15 px above it. Example: x = 100 and
             ' length = 200 put the text at x = 185, y - 15.
-            g.DrawString(txt, textfont, Brushes.Green, x + length / 2 - ang.Width / 2, y - ang.Width / 2)
+            g.DrawString(txt, textfont, Brushes.Green, x + length / 2 - labelSize.Width / 2, y - labelSize.Width / 2)
         ElseIf vertical = "yes" Then 'vertical
             g.DrawLine(measarrow, x, y, x, y + length)
             ' The vertical label sits 4 px left of the line and 10 px above its midpoint.
