@@ -419,10 +419,7 @@ Partial Public Class MainForm
         End If
     End Sub
     Private Sub ManualToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ManualToolStripMenuItem.Click
-        Dim url As System.String
-
-        url = "http://licensing.example/product/download.php?isbn=520080625M"
-        shell_open(url) 'open the author webpage
+        shell_open("http://licensing.example/product/download.php?isbn=520080625M") 'open the author webpage
 
     End Sub
     Private Sub CheckForUpdatesToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles CheckForUpdatesToolStripMenuItem.Click
@@ -432,10 +429,7 @@ Partial Public Class MainForm
 
     'ABOUT STRIP
     Private Sub LinkLabel1_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs)
-        Dim url As System.String
-
-        url = "http://licensing.example/product/download.php?isbn=520080625"
-        shell_open(url) 'open the author webpage
+        shell_open("http://licensing.example/product/download.php?isbn=520080625") 'open the author webpage
     End Sub
     Private Sub AboutToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles AboutToolStripMenuItem.Click
 

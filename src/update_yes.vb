@@ -1,10 +1,8 @@
 Public Class update_yes
     Private Sub LinkLabel1_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles LinkLabel1.LinkClicked
-        Dim url As String
-        url = "http://secure.vendor.example/product/download.php?isbn=520080625"
         ' .NET Framework starts processes through the shell by default, so a web address opens in
         ' the default browser.
-        shell_open(url)
+        shell_open("http://secure.vendor.example/product/download.php?isbn=520080625")
     End Sub
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
