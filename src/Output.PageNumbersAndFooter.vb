@@ -13,16 +13,16 @@ Partial Public Class Output
     ' Because the parameters are ByRef, the caller's page and gfx are replaced.
     gfx.Dispose()
     ' The total is read once and reused as Y on every page.
-    Dim text As String = doc.Pages.Count.ToString()
+    Dim pageCount As String = doc.Pages.Count.ToString()
     For i = 0 To doc.Pages.Count - 1
       gfx = PdfSharp.Drawing.XGraphics.FromPdfPage(page)
       page = doc.Pages(i)
-      Dim temp As String
-      temp = i.ToString
+      Dim pageNo As String
+      pageNo = i.ToString
       If i = 0 Then
-        temp = doc.Pages.Count.ToString
+        pageNo = doc.Pages.Count.ToString
       End If
-      Dim pageText As String = "Page " & temp & " of " & text
+      Dim pageText As String = "Page " & pageNo & " of " & pageCount
       Dim textSize As PdfSharp.Drawing.XSize
       textSize = gfx.MeasureString(pageText, regFont)
       ' The label is right-aligned: its measured width is subtracted from bodyright, so its right
