@@ -274,7 +274,6 @@ Partial Public Class Output
         Dim rect2 As New XRect(62, 465, 465, 66)
         gfx.DrawRectangle(XPens.YellowGreen, rect2)
 
-        Dim i, j, k, n As Integer
 
 
     End Sub
