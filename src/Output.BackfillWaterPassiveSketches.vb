@@ -10,13 +10,13 @@ Partial Public Class Output
         ' This is the horizontal offset of the battered heel face at the backfill surface. The
         ' face leans stemTheel over stemH, and the surface lies stemH - backH below the stem top.
         ' For example, stemTheel = 0.5, stemH = 10 and backH = 8 give 0.5 / 10 * 2 = 0.1 ft.
-        Dim tmp As Single = PublicVariables.stemTheel / PublicVariables.stemH * (PublicVariables.stemH - PublicVariables.backH)
+        Dim backStillL As Single = PublicVariables.stemTheel / PublicVariables.stemH * (PublicVariables.stemH - PublicVariables.backH)
 
         '----------draw wall
-        Dim PS_backfill_topR As New Point(XLOC0 + (PublicVariables.toeW + PublicVariables.stemTtoe + PublicVariables.stemT + tmp) * SCALER, YLOC0 + (PublicVariables.stemH - PublicVariables.backH) * SCALER)
+        Dim PS_backfill_topR As New Point(XLOC0 + (PublicVariables.toeW + PublicVariables.stemTtoe + PublicVariables.stemT + backStillL) * SCALER, YLOC0 + (PublicVariables.stemH - PublicVariables.backH) * SCALER)
         ' The backfill surface rises at alpha degrees from the stem face to the heel end. Screen y
         ' grows downward, so the rise is subtracted.
-        Dim PS_backfill_botR As New Point(XLOC0 + (PublicVariables.toeW + PublicVariables.stemTtoe + PublicVariables.stemT + PublicVariables.stemTheel + PublicVariables.heelW) * SCALER, YLOC0 + (PublicVariables.stemH - PublicVariables.backH - Tan(PublicVariables.alpha * PI / 180) * (PublicVariables.stemTheel + PublicVariables.heelW - tmp)) * SCALER)
+        Dim PS_backfill_botR As New Point(XLOC0 + (PublicVariables.toeW + PublicVariables.stemTtoe + PublicVariables.stemT + PublicVariables.stemTheel + PublicVariables.heelW) * SCALER, YLOC0 + (PublicVariables.stemH - PublicVariables.backH - Tan(PublicVariables.alpha * PI / 180) * (PublicVariables.stemTheel + PublicVariables.heelW - backStillL)) * SCALER)
         ' A vertical line drops from the sloped surface to the footing top at the heel end. The
         ' backfill pressures and forces are drawn against this line.
         Dim PS_backfill_botR_1 As New Point(XLOC0 + (PublicVariables.toeW + PublicVariables.stemTtoe + PublicVariables.stemT + PublicVariables.stemTheel + PublicVariables.heelW) * SCALER, YLOC0 + PublicVariables.stemH * SCALER)
@@ -29,7 +29,7 @@ Partial Public Class Output
         Dim x, y As Single
 
         x0 = XLOC0 + (PublicVariables.toeW + PublicVariables.stemTtoe + PublicVariables.stemT + PublicVariables.stemTheel + PublicVariables.heelW) * SCALER
-        y0 = YLOC0 + (PublicVariables.stemH - PublicVariables.backH - Tan(PublicVariables.alpha * PI / 180) * (PublicVariables.stemTheel + PublicVariables.heelW - tmp)) * SCALER
+        y0 = YLOC0 + (PublicVariables.stemH - PublicVariables.backH - Tan(PublicVariables.alpha * PI / 180) * (PublicVariables.stemTheel + PublicVariables.heelW - backStillL)) * SCALER
 
         For i = 1 To 8
             ' y0 is stepped before drawing, so no arrow is drawn at the zero-pressure surface and
@@ -47,7 +47,7 @@ Partial Public Class Output
         Next
         ' The loop advanced y0, so it is reset to the surface to draw the envelope from the last
         ' arrow tail back to the top.
-        y0 = YLOC0 + (PublicVariables.stemH - PublicVariables.backH - Tan(PublicVariables.alpha * PI / 180) * (PublicVariables.stemTheel + PublicVariables.heelW - tmp)) * SCALER
+        y0 = YLOC0 + (PublicVariables.stemH - PublicVariables.backH - Tan(PublicVariables.alpha * PI / 180) * (PublicVariables.stemTheel + PublicVariables.heelW - backStillL)) * SCALER
         gfx.DrawLine(Pen_sigma, x, y, x0, y0)
         gfx.DrawString(Format(drawbackfill(1, 3), "##0.0") + " psf", regFont, XBrushes.Red, x + 5, y)
         ' y0 is moved to the bottom of the upper segment so the lower loop continues from there.
@@ -120,11 +120,11 @@ Partial Public Class Output
 
     End Sub
     Sub draw_backfill_sigma2(ByRef doc As Object, ByRef page As Object, ByVal gfx As XGraphics)
-        Dim tmp As Single = PublicVariables.stemTheel / PublicVariables.stemH * (PublicVariables.stemH - PublicVariables.backH)
+        Dim backStillL As Single = PublicVariables.stemTheel / PublicVariables.stemH * (PublicVariables.stemH - PublicVariables.backH)
 
         '----------draw wall
-        Dim PS_backfill_topR As New Point(XLOC0 + (PublicVariables.toeW + PublicVariables.stemTtoe + PublicVariables.stemT + tmp) * SCALER, YLOC0 + (PublicVariables.stemH - PublicVariables.backH) * SCALER)
-        Dim PS_backfill_botR As New Point(XLOC0 + (PublicVariables.toeW + PublicVariables.stemTtoe + PublicVariables.stemT + PublicVariables.stemTheel + PublicVariables.heelW) * SCALER, YLOC0 + (PublicVariables.stemH - PublicVariables.backH - Tan(PublicVariables.alpha * PI / 180) * (PublicVariables.stemTheel + PublicVariables.heelW - tmp)) * SCALER)
+        Dim PS_backfill_topR As New Point(XLOC0 + (PublicVariables.toeW + PublicVariables.stemTtoe + PublicVariables.stemT + backStillL) * SCALER, YLOC0 + (PublicVariables.stemH - PublicVariables.backH) * SCALER)
+        Dim PS_backfill_botR As New Point(XLOC0 + (PublicVariables.toeW + PublicVariables.stemTtoe + PublicVariables.stemT + PublicVariables.stemTheel + PublicVariables.heelW) * SCALER, YLOC0 + (PublicVariables.stemH - PublicVariables.backH - Tan(PublicVariables.alpha * PI / 180) * (PublicVariables.stemTheel + PublicVariables.heelW - backStillL)) * SCALER)
         Dim PS_backfill_botR_1 As New Point(XLOC0 + (PublicVariables.toeW + PublicVariables.stemTtoe + PublicVariables.stemT + PublicVariables.stemTheel + PublicVariables.heelW) * SCALER, YLOC0 + PublicVariables.stemH * SCALER)
 
         gfx.DrawLine(Pen_backfill, PS_backfill_topR.X, PS_backfill_topR.Y, PS_backfill_botR.X, PS_backfill_botR.Y)
@@ -138,7 +138,7 @@ Partial Public Class Output
         ' The second layer starts drawbackfill(1, 1) below the surface. Its heights are indices 2
         ' and 3 and its pressures are indices 4 and 5, one index further than in
         ' draw_backfill_sigma.
-        y0 = YLOC0 + (PublicVariables.stemH - PublicVariables.backH - Tan(PublicVariables.alpha * PI / 180) * (PublicVariables.stemTheel + PublicVariables.heelW - tmp)) * SCALER + drawbackfill(1, 1) * SCALER
+        y0 = YLOC0 + (PublicVariables.stemH - PublicVariables.backH - Tan(PublicVariables.alpha * PI / 180) * (PublicVariables.stemTheel + PublicVariables.heelW - backStillL)) * SCALER + drawbackfill(1, 1) * SCALER
         For i = 1 To 8
             y0 += drawbackfill(1, 2) * SCALER / 8
             x = x0 + i * drawbackfill(1, 4) * (50 / (drawbackfill(1, 4) + drawbackfill(1, 5))) / 8
@@ -147,7 +147,7 @@ Partial Public Class Output
         Next
         ' y0 is reset to the top of this layer, not the ground surface, before the envelope is
         ' drawn.
-        y0 = YLOC0 + (PublicVariables.stemH - PublicVariables.backH - Tan(PublicVariables.alpha * PI / 180) * (PublicVariables.stemTheel + PublicVariables.heelW - tmp)) * SCALER + drawbackfill(1, 1) * SCALER
+        y0 = YLOC0 + (PublicVariables.stemH - PublicVariables.backH - Tan(PublicVariables.alpha * PI / 180) * (PublicVariables.stemTheel + PublicVariables.heelW - backStillL)) * SCALER + drawbackfill(1, 1) * SCALER
         gfx.DrawLine(Pen_sigma, x, y, x0, y0)
         gfx.DrawString(Format(drawbackfill(1, 4), "##0.0") + " psf", regFont, XBrushes.Red, x + 5, y)
         y0 += drawbackfill(1, 2) * SCALER
@@ -205,11 +205,11 @@ Partial Public Class Output
 
     End Sub
     Sub draw_backfill_force(ByRef doc As Object, ByRef page As Object, ByVal gfx As XGraphics)
-        Dim tmp As Single = PublicVariables.stemTheel / PublicVariables.stemH * (PublicVariables.stemH - PublicVariables.backH)
+        Dim backStillL As Single = PublicVariables.stemTheel / PublicVariables.stemH * (PublicVariables.stemH - PublicVariables.backH)
 
         '----------draw wall
-        Dim PS_backfill_topR As New Point(XLOC0 + (PublicVariables.toeW + PublicVariables.stemTtoe + PublicVariables.stemT + tmp) * SCALER, YLOC0 + (PublicVariables.stemH - PublicVariables.backH) * SCALER)
-        Dim PS_backfill_botR As New Point(XLOC0 + (PublicVariables.toeW + PublicVariables.stemTtoe + PublicVariables.stemT + PublicVariables.stemTheel + PublicVariables.heelW) * SCALER, YLOC0 + (PublicVariables.stemH - PublicVariables.backH - Tan(PublicVariables.alpha * PI / 180) * (PublicVariables.stemTheel + PublicVariables.heelW - tmp)) * SCALER)
+        Dim PS_backfill_topR As New Point(XLOC0 + (PublicVariables.toeW + PublicVariables.stemTtoe + PublicVariables.stemT + backStillL) * SCALER, YLOC0 + (PublicVariables.stemH - PublicVariables.backH) * SCALER)
+        Dim PS_backfill_botR As New Point(XLOC0 + (PublicVariables.toeW + PublicVariables.stemTtoe + PublicVariables.stemT + PublicVariables.stemTheel + PublicVariables.heelW) * SCALER, YLOC0 + (PublicVariables.stemH - PublicVariables.backH - Tan(PublicVariables.alpha * PI / 180) * (PublicVariables.stemTheel + PublicVariables.heelW - backStillL)) * SCALER)
         Dim PS_backfill_botR_1 As New Point(XLOC0 + (PublicVariables.toeW + PublicVariables.stemTtoe + PublicVariables.stemT + PublicVariables.stemTheel + PublicVariables.heelW) * SCALER, YLOC0 + PublicVariables.stemH * SCALER)
         gfx.DrawLine(Pen_backfill, PS_backfill_topR.X, PS_backfill_topR.Y, PS_backfill_botR.X, PS_backfill_botR.Y)
         gfx.DrawLine(Pen_backfill, PS_backfill_botR.X, PS_backfill_botR.Y, PS_backfill_botR_1.X, PS_backfill_botR_1.Y)
@@ -262,11 +262,11 @@ Partial Public Class Output
 
     End Sub
     Sub draw_water_sigma(ByRef doc As Object, ByRef page As Object, ByVal gfx As XGraphics)
-        Dim tmp As Single = PublicVariables.stemTheel / PublicVariables.stemH * (PublicVariables.stemH - PublicVariables.backH)
+        Dim backStillL As Single = PublicVariables.stemTheel / PublicVariables.stemH * (PublicVariables.stemH - PublicVariables.backH)
 
         '----------draw wall
-        Dim PS_backfill_topR As New Point(XLOC0 + (PublicVariables.toeW + PublicVariables.stemTtoe + PublicVariables.stemT + tmp) * SCALER, YLOC0 + (PublicVariables.stemH - PublicVariables.backH) * SCALER)
-        Dim PS_backfill_botR As New Point(XLOC0 + (PublicVariables.toeW + PublicVariables.stemTtoe + PublicVariables.stemT + PublicVariables.stemTheel + PublicVariables.heelW) * SCALER, YLOC0 + (PublicVariables.stemH - PublicVariables.backH - Tan(PublicVariables.alpha * PI / 180) * (PublicVariables.stemTheel + PublicVariables.heelW - tmp)) * SCALER)
+        Dim PS_backfill_topR As New Point(XLOC0 + (PublicVariables.toeW + PublicVariables.stemTtoe + PublicVariables.stemT + backStillL) * SCALER, YLOC0 + (PublicVariables.stemH - PublicVariables.backH) * SCALER)
+        Dim PS_backfill_botR As New Point(XLOC0 + (PublicVariables.toeW + PublicVariables.stemTtoe + PublicVariables.stemT + PublicVariables.stemTheel + PublicVariables.heelW) * SCALER, YLOC0 + (PublicVariables.stemH - PublicVariables.backH - Tan(PublicVariables.alpha * PI / 180) * (PublicVariables.stemTheel + PublicVariables.heelW - backStillL)) * SCALER)
         Dim PS_backfill_botR_1 As New Point(XLOC0 + (PublicVariables.toeW + PublicVariables.stemTtoe + PublicVariables.stemT + PublicVariables.stemTheel + PublicVariables.heelW) * SCALER, YLOC0 + PublicVariables.stemH * SCALER)
         gfx.DrawLine(Pen_backfill, PS_backfill_topR.X, PS_backfill_topR.Y, PS_backfill_botR.X, PS_backfill_botR.Y)
         gfx.DrawLine(Pen_backfill, PS_backfill_botR.X, PS_backfill_botR.Y, PS_backfill_botR_1.X, PS_backfill_botR_1.Y)
@@ -303,11 +303,11 @@ Partial Public Class Output
 
     End Sub
     Sub draw_water_force(ByRef doc As Object, ByRef page As Object, ByVal gfx As XGraphics)
-        Dim tmp As Single = PublicVariables.stemTheel / PublicVariables.stemH * (PublicVariables.stemH - PublicVariables.backH)
+        Dim backStillL As Single = PublicVariables.stemTheel / PublicVariables.stemH * (PublicVariables.stemH - PublicVariables.backH)
 
         '----------draw wall
-        Dim PS_backfill_topR As New Point(XLOC0 + (PublicVariables.toeW + PublicVariables.stemTtoe + PublicVariables.stemT + tmp) * SCALER, YLOC0 + (PublicVariables.stemH - PublicVariables.backH) * SCALER)
-        Dim PS_backfill_botR As New Point(XLOC0 + (PublicVariables.toeW + PublicVariables.stemTtoe + PublicVariables.stemT + PublicVariables.stemTheel + PublicVariables.heelW) * SCALER, YLOC0 + (PublicVariables.stemH - PublicVariables.backH - Tan(PublicVariables.alpha * PI / 180) * (PublicVariables.stemTheel + PublicVariables.heelW - tmp)) * SCALER)
+        Dim PS_backfill_topR As New Point(XLOC0 + (PublicVariables.toeW + PublicVariables.stemTtoe + PublicVariables.stemT + backStillL) * SCALER, YLOC0 + (PublicVariables.stemH - PublicVariables.backH) * SCALER)
+        Dim PS_backfill_botR As New Point(XLOC0 + (PublicVariables.toeW + PublicVariables.stemTtoe + PublicVariables.stemT + PublicVariables.stemTheel + PublicVariables.heelW) * SCALER, YLOC0 + (PublicVariables.stemH - PublicVariables.backH - Tan(PublicVariables.alpha * PI / 180) * (PublicVariables.stemTheel + PublicVariables.heelW - backStillL)) * SCALER)
         Dim PS_backfill_botR_1 As New Point(XLOC0 + (PublicVariables.toeW + PublicVariables.stemTtoe + PublicVariables.stemT + PublicVariables.stemTheel + PublicVariables.heelW) * SCALER, YLOC0 + PublicVariables.stemH * SCALER)
         gfx.DrawLine(Pen_backfill, PS_backfill_topR.X, PS_backfill_topR.Y, PS_backfill_botR.X, PS_backfill_botR.Y)
         gfx.DrawLine(Pen_backfill, PS_backfill_botR.X, PS_backfill_botR.Y, PS_backfill_botR_1.X, PS_backfill_botR_1.Y)
