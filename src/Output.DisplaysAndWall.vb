@@ -28,18 +28,18 @@ Partial Public Class Output
         draw_wall(doc, page, gfx, dispLeftMarg + 3.75 * inch, y + 0.2 * inch, 1.75 * inch, 2.5 * inch) 'to estimate scale
         draw_adjacent_horizontal_force(doc, page, gfx, kk)
 
-        ' Any other kk leaves last at 0, so the vertical row is skipped.
-        Dim last As Single
+        ' Any other kk leaves fv at 0, so the vertical row is skipped.
+        Dim fv As Single
         If kk = 1 Then
-            last = F_adjcstrip_V
+            fv = F_adjcstrip_V
         ElseIf kk = 2 Then
-            last = F_adjcline_V
+            fv = F_adjcline_V
         ElseIf kk = 3 Then
-            last = F_adjcpoint_V
+            fv = F_adjcpoint_V
         End If
         ' The vertical row goes 3 inches below the horizontal one and is drawn only when the
         ' vertical component is non-zero.
-        If last <> 0 Then    'rectangle around wall, sigma and force
+        If fv <> 0 Then    'rectangle around wall, sigma and force
             draw_wall(doc, page, gfx, dispLeftMarg + 0.25 * inch, y + 3.2 * inch, 1.75 * inch, 2.5 * inch) 'to estimate scale
             draw_adjacent_vertical_sigma(doc, page, gfx, kk)
             draw_wall(doc, page, gfx, dispLeftMarg + 3.75 * inch, y + 3.2 * inch, 1.75 * inch, 2.5 * inch) 'to estimate scale
