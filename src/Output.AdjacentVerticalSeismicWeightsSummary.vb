@@ -22,14 +22,14 @@ Partial Public Class Output
         H1 = 2 / 3
 
         Dim x1, x2, x3, y1, y2, y3, xfill2, xfill3, xfill2last, yfill2, ycomp1 As Single
-        Dim keytext As String
+        Dim loadkind As String
         Dim loc, D, W, mag As Single
         If kk = 1 Then
-            loc = adjcstriploc : D = adjcstripD : W = adjcstripW : mag = adjcstripmag : keytext = "Strip"
+            loc = adjcstriploc : D = adjcstripD : W = adjcstripW : mag = adjcstripmag : loadkind = "Strip"
         ElseIf kk = 2 Then
-            loc = adjclineloc : D = adjclineD : W = 0 : mag = adjclinemag : keytext = "Line"
+            loc = adjclineloc : D = adjclineD : W = 0 : mag = adjclinemag : loadkind = "Line"
         ElseIf kk = 3 Then
-            loc = adjcpointloc : D = adjcpointD : W = 0 : mag = adjcpointmag : keytext = "Point"
+            loc = adjcpointloc : D = adjcpointD : W = 0 : mag = adjcpointmag : loadkind = "Point"
         End If
 
         x1 = XLOC0 + (toeW + stemTtoe + stemT + loc) * SCALER
@@ -46,11 +46,11 @@ Partial Public Class Output
         'draw dash arrow
         x1 = XLOC0 + (toeW + stemTtoe + stemT + loc) * SCALER
         y1 = YLOC0 + (stemH - backH + D) * SCALER
-        If keytext = "Strip" Then
+        If loadkind = "Strip" Then
             gfx.DrawString(Format(Abs(mag), "##0.0") & " psf", regFont, XBrushes.Red, x1 + 0.5 * W * SCALER - 30, y1 - 40)
-        ElseIf keytext = "Line" Then
+        ElseIf loadkind = "Line" Then
             gfx.DrawString(Format(Abs(mag), "##0.0") & " plf", regFont, XBrushes.Red, x1 + 0.5 * W * SCALER - 30, y1 - 40)
-        ElseIf keytext = "Point" Then
+        ElseIf loadkind = "Point" Then
             gfx.DrawString(Format(Abs(mag), "##0.0") & " lbs", regFont, XBrushes.Red, x1 + 0.5 * W * SCALER - 30, y1 - 40)
         End If
         xdist = loc : xfill2 = H1 * (backH - D + footT)
@@ -106,15 +106,15 @@ Partial Public Class Output
 
         ycomp1 = ycomp1 + xfill2last
         If y2 < (YLOC0 + (stemH + footT) * SCALER) Then y2 = (YLOC0 + (stemH + footT) * SCALER) 'below footing means, y2 should be corrected
-        If keytext = "Strip" Then
+        If loadkind = "Strip" Then
             ' For a strip, the load spreads over W plus xfill2 on each side, so the pressure is
             ' mag*W/(W + 2*xfill2). For example, 200 psf over 4 ft with xfill2 = 4 ft gives
             ' 200*4/12 = 66.7 psf. Line and point loads spread over 2*xfill2 only, so an xfill2 of
             ' zero gives an infinite value rather than an exception.
             gfx.DrawString(Format(Abs(mag * W / (2 * xfill2 + W)), "##0.0") & " psf", regFont, XBrushes.Red, x2 + 0.5 * ycomp1 * SCALER - 20, y2 - 18)
-        ElseIf keytext = "Line" Then
+        ElseIf loadkind = "Line" Then
             gfx.DrawString(Format(Abs(mag / (2 * xfill2)), "##0.0") & " psf", regFont, XBrushes.Red, x2 + 0.5 * ycomp1 * SCALER - 20, y2 - 18) 'effective strip width for line should be zero
-        ElseIf keytext = "Point" Then
+        ElseIf loadkind = "Point" Then
             gfx.DrawString(Format(Abs(mag / (2 * xfill2)), "##0.0") & " plf", regFont, XBrushes.Red, x2 + 0.5 * ycomp1 * SCALER - 20, y2 - 18)
         End If
         draw_dblarrow(gfx, Pen_dimension, x2, y2 + 25, x2 + ycomp1 * SCALER, y2 + 25, "open", "small")
