@@ -35,7 +35,7 @@ Partial Public Class Output
         Dim Vpts_smoothened As New List(Of Point)
         Dim Vpts_neg As New List(Of Point)
 
-        Dim Mptsx As Single
+        Dim Vptsx As Single
 
         Dim MR1pts As New List(Of Point)
         Dim MR2pts As New List(Of Point)
@@ -56,7 +56,7 @@ Partial Public Class Output
         Dim flagMR1neg = False
 #End Region
 
-        Dim M_array(50) As Single
+        Dim Vu_array(50) As Single
         ' Adding maxV shifts every shear right, so a value of -maxV lands at XLOC0 + 14 and zero
         ' shear lands maxV / 1000 * SCALERX past that.
         Dim maxV As Single = Math.Max(max_V_pos, max_V_neg)
@@ -71,9 +71,9 @@ Partial Public Class Output
         ' Each station keeps the positive shear, or the negative shear with its sign flipped when
         ' that one is larger, so one signed curve shows the governing value.
         For j = 0 To 50
-            M_array(j) = factored_V(j)
+            Vu_array(j) = factored_V(j)
             If factored_V_Neg(j) > factored_V(j) Then
-                M_array(j) = -factored_V_Neg(j)
+                Vu_array(j) = -factored_V_Neg(j)
             End If
         Next j
 
@@ -102,91 +102,91 @@ Partial Public Class Output
                     Case restdstart_2(0)
                         ' Reads station i + 2, so a restraint station must be 48 or less, and
                         ' z_stem(i + 2) must differ from z_stem(i + 1) for slope to stay finite.
-                        deltaV = M_array(i + 1) - M_array(i + 2)
+                        deltaV = Vu_array(i + 1) - Vu_array(i + 2)
                         deltaz = z_stem(i + 2) - z_stem(i + 1)
                         deltaY = z_stem(i + 2) - z_stem(i)
-                        ' For evenly spaced stations deltaY is twice deltaz, so M_array(i + 1) +
-                        ' slope - deltaV equals 2 * M_array(i + 1) - M_array(i + 2). That is the
+                        ' For evenly spaced stations deltaY is twice deltaz, so Vu_array(i + 1) +
+                        ' slope - deltaV equals 2 * Vu_array(i + 1) - Vu_array(i + 2). That is the
                         ' line through stations i + 1 and i + 2 carried back to station i; 5000
-                        ' and 4000 give 6000. The jump runs from M_array(i) to that point.
+                        ' and 4000 give 6000. The jump runs from Vu_array(i) to that point.
                         slope = deltaV * deltaY / deltaz
 
-                        gfx.DrawLine(RedPen, XLOC0 + (maxV + M_array(i - 1)) / 1000 * SCALERX + 14, YLOC0 + z_stem(i - 1) * SCALERY, _
-                                     XLOC0 + (maxV + M_array(i)) / 1000 * SCALERX + 14, YLOC0 + z_stem(i) * SCALERY)
+                        gfx.DrawLine(RedPen, XLOC0 + (maxV + Vu_array(i - 1)) / 1000 * SCALERX + 14, YLOC0 + z_stem(i - 1) * SCALERY, _
+                                     XLOC0 + (maxV + Vu_array(i)) / 1000 * SCALERX + 14, YLOC0 + z_stem(i) * SCALERY)
 
-                        gfx.DrawLine(RedPen, XLOC0 + (maxV + M_array(i)) / 1000 * SCALERX + 14, YLOC0 + z_stem(i) * SCALERY, _
-                                 XLOC0 + (maxV + M_array(i + 1) + (slope - deltaV)) / 1000 * SCALERX + 14, YLOC0 + z_stem(i) * SCALERY)
+                        gfx.DrawLine(RedPen, XLOC0 + (maxV + Vu_array(i)) / 1000 * SCALERX + 14, YLOC0 + z_stem(i) * SCALERY, _
+                                 XLOC0 + (maxV + Vu_array(i + 1) + (slope - deltaV)) / 1000 * SCALERX + 14, YLOC0 + z_stem(i) * SCALERY)
 
-                        gfx.DrawLine(RedPen, XLOC0 + (maxV + M_array(i + 1) + (slope - deltaV)) / 1000 * SCALERX + 14, YLOC0 + z_stem(i) * SCALERY, _
-                                     XLOC0 + (maxV + M_array(i + 1)) / 1000 * SCALERX + 14, YLOC0 + z_stem(i + 1) * SCALERY)
+                        gfx.DrawLine(RedPen, XLOC0 + (maxV + Vu_array(i + 1) + (slope - deltaV)) / 1000 * SCALERX + 14, YLOC0 + z_stem(i) * SCALERY, _
+                                     XLOC0 + (maxV + Vu_array(i + 1)) / 1000 * SCALERX + 14, YLOC0 + z_stem(i + 1) * SCALERY)
 
                         ' The third segment above already reaches station i + 1, so Case Else
                         ' skips that station and does not draw segment i to i + 1 a second time.
                         renewnum = i + 1
                     Case restdstart_2(1)
-                        deltaV = M_array(i + 1) - M_array(i + 2)
+                        deltaV = Vu_array(i + 1) - Vu_array(i + 2)
                         deltaz = z_stem(i + 2) - z_stem(i + 1)
                         deltaY = z_stem(i + 2) - z_stem(i)
                         slope = deltaV * deltaY / deltaz
 
-                        gfx.DrawLine(RedPen, XLOC0 + (maxV + M_array(i - 1)) / 1000 * SCALERX + 14, YLOC0 + z_stem(i - 1) * SCALERY, _
-                                     XLOC0 + (maxV + M_array(i)) / 1000 * SCALERX + 14, YLOC0 + z_stem(i) * SCALERY)
+                        gfx.DrawLine(RedPen, XLOC0 + (maxV + Vu_array(i - 1)) / 1000 * SCALERX + 14, YLOC0 + z_stem(i - 1) * SCALERY, _
+                                     XLOC0 + (maxV + Vu_array(i)) / 1000 * SCALERX + 14, YLOC0 + z_stem(i) * SCALERY)
 
-                        gfx.DrawLine(RedPen, XLOC0 + (maxV + M_array(i)) / 1000 * SCALERX + 14, YLOC0 + z_stem(i) * SCALERY, _
-                                 XLOC0 + (maxV + M_array(i + 1) + (slope - deltaV)) / 1000 * SCALERX + 14, YLOC0 + z_stem(i) * SCALERY)
+                        gfx.DrawLine(RedPen, XLOC0 + (maxV + Vu_array(i)) / 1000 * SCALERX + 14, YLOC0 + z_stem(i) * SCALERY, _
+                                 XLOC0 + (maxV + Vu_array(i + 1) + (slope - deltaV)) / 1000 * SCALERX + 14, YLOC0 + z_stem(i) * SCALERY)
 
-                        gfx.DrawLine(RedPen, XLOC0 + (maxV + M_array(i + 1) + (slope - deltaV)) / 1000 * SCALERX + 14, YLOC0 + z_stem(i) * SCALERY, _
-                                     XLOC0 + (maxV + M_array(i + 1)) / 1000 * SCALERX + 14, YLOC0 + z_stem(i + 1) * SCALERY)
+                        gfx.DrawLine(RedPen, XLOC0 + (maxV + Vu_array(i + 1) + (slope - deltaV)) / 1000 * SCALERX + 14, YLOC0 + z_stem(i) * SCALERY, _
+                                     XLOC0 + (maxV + Vu_array(i + 1)) / 1000 * SCALERX + 14, YLOC0 + z_stem(i + 1) * SCALERY)
                         renewnum = i + 1
                     Case restdstart_2(2)
-                        deltaV = M_array(i + 1) - M_array(i + 2)
+                        deltaV = Vu_array(i + 1) - Vu_array(i + 2)
                         deltaz = z_stem(i + 2) - z_stem(i + 1)
                         deltaY = z_stem(i + 2) - z_stem(i)
                         slope = deltaV * deltaY / deltaz
 
-                        gfx.DrawLine(RedPen, XLOC0 + (maxV + M_array(i - 1)) / 1000 * SCALERX + 14, YLOC0 + z_stem(i - 1) * SCALERY, _
-                                     XLOC0 + (maxV + M_array(i)) / 1000 * SCALERX + 14, YLOC0 + z_stem(i) * SCALERY)
+                        gfx.DrawLine(RedPen, XLOC0 + (maxV + Vu_array(i - 1)) / 1000 * SCALERX + 14, YLOC0 + z_stem(i - 1) * SCALERY, _
+                                     XLOC0 + (maxV + Vu_array(i)) / 1000 * SCALERX + 14, YLOC0 + z_stem(i) * SCALERY)
 
-                        gfx.DrawLine(RedPen, XLOC0 + (maxV + M_array(i)) / 1000 * SCALERX + 14, YLOC0 + z_stem(i) * SCALERY, _
-                                 XLOC0 + (maxV + M_array(i + 1) + (slope - deltaV)) / 1000 * SCALERX + 14, YLOC0 + z_stem(i) * SCALERY)
+                        gfx.DrawLine(RedPen, XLOC0 + (maxV + Vu_array(i)) / 1000 * SCALERX + 14, YLOC0 + z_stem(i) * SCALERY, _
+                                 XLOC0 + (maxV + Vu_array(i + 1) + (slope - deltaV)) / 1000 * SCALERX + 14, YLOC0 + z_stem(i) * SCALERY)
 
-                        gfx.DrawLine(RedPen, XLOC0 + (maxV + M_array(i + 1) + (slope - deltaV)) / 1000 * SCALERX + 14, YLOC0 + z_stem(i) * SCALERY, _
-                                     XLOC0 + (maxV + M_array(i + 1)) / 1000 * SCALERX + 14, YLOC0 + z_stem(i + 1) * SCALERY)
+                        gfx.DrawLine(RedPen, XLOC0 + (maxV + Vu_array(i + 1) + (slope - deltaV)) / 1000 * SCALERX + 14, YLOC0 + z_stem(i) * SCALERY, _
+                                     XLOC0 + (maxV + Vu_array(i + 1)) / 1000 * SCALERX + 14, YLOC0 + z_stem(i + 1) * SCALERY)
                         renewnum = i + 1
                     Case restdstart_2(3)
-                        deltaV = M_array(i + 1) - M_array(i + 2)
+                        deltaV = Vu_array(i + 1) - Vu_array(i + 2)
                         deltaz = z_stem(i + 2) - z_stem(i + 1)
                         deltaY = z_stem(i + 2) - z_stem(i)
                         slope = deltaV * deltaY / deltaz
 
-                        gfx.DrawLine(RedPen, XLOC0 + (maxV + M_array(i - 1)) / 1000 * SCALERX + 14, YLOC0 + z_stem(i - 1) * SCALERY, _
-                                     XLOC0 + (maxV + M_array(i)) / 1000 * SCALERX + 14, YLOC0 + z_stem(i) * SCALERY)
+                        gfx.DrawLine(RedPen, XLOC0 + (maxV + Vu_array(i - 1)) / 1000 * SCALERX + 14, YLOC0 + z_stem(i - 1) * SCALERY, _
+                                     XLOC0 + (maxV + Vu_array(i)) / 1000 * SCALERX + 14, YLOC0 + z_stem(i) * SCALERY)
 
-                        gfx.DrawLine(RedPen, XLOC0 + (maxV + M_array(i)) / 1000 * SCALERX + 14, YLOC0 + z_stem(i) * SCALERY, _
-                                 XLOC0 + (maxV + M_array(i + 1) + (slope - deltaV)) / 1000 * SCALERX + 14, YLOC0 + z_stem(i) * SCALERY)
+                        gfx.DrawLine(RedPen, XLOC0 + (maxV + Vu_array(i)) / 1000 * SCALERX + 14, YLOC0 + z_stem(i) * SCALERY, _
+                                 XLOC0 + (maxV + Vu_array(i + 1) + (slope - deltaV)) / 1000 * SCALERX + 14, YLOC0 + z_stem(i) * SCALERY)
 
-                        gfx.DrawLine(RedPen, XLOC0 + (maxV + M_array(i + 1) + (slope - deltaV)) / 1000 * SCALERX + 14, YLOC0 + z_stem(i) * SCALERY, _
-                                     XLOC0 + (maxV + M_array(i + 1)) / 1000 * SCALERX + 14, YLOC0 + z_stem(i + 1) * SCALERY)
+                        gfx.DrawLine(RedPen, XLOC0 + (maxV + Vu_array(i + 1) + (slope - deltaV)) / 1000 * SCALERX + 14, YLOC0 + z_stem(i) * SCALERY, _
+                                     XLOC0 + (maxV + Vu_array(i + 1)) / 1000 * SCALERX + 14, YLOC0 + z_stem(i + 1) * SCALERY)
                         renewnum = i + 1
                     Case restdstart_2(4)
-                        deltaV = M_array(i + 1) - M_array(i + 2)
+                        deltaV = Vu_array(i + 1) - Vu_array(i + 2)
                         deltaz = z_stem(i + 2) - z_stem(i + 1)
                         deltaY = z_stem(i + 2) - z_stem(i)
                         slope = deltaV * deltaY / deltaz
 
-                        gfx.DrawLine(RedPen, XLOC0 + (maxV + M_array(i - 1)) / 1000 * SCALERX + 14, YLOC0 + z_stem(i - 1) * SCALERY, _
-                                     XLOC0 + (maxV + M_array(i)) / 1000 * SCALERX + 14, YLOC0 + z_stem(i) * SCALERY)
+                        gfx.DrawLine(RedPen, XLOC0 + (maxV + Vu_array(i - 1)) / 1000 * SCALERX + 14, YLOC0 + z_stem(i - 1) * SCALERY, _
+                                     XLOC0 + (maxV + Vu_array(i)) / 1000 * SCALERX + 14, YLOC0 + z_stem(i) * SCALERY)
 
-                        gfx.DrawLine(RedPen, XLOC0 + (maxV + M_array(i)) / 1000 * SCALERX + 14, YLOC0 + z_stem(i) * SCALERY, _
-                                 XLOC0 + (maxV + M_array(i + 1) + (slope - deltaV)) / 1000 * SCALERX + 14, YLOC0 + z_stem(i) * SCALERY)
+                        gfx.DrawLine(RedPen, XLOC0 + (maxV + Vu_array(i)) / 1000 * SCALERX + 14, YLOC0 + z_stem(i) * SCALERY, _
+                                 XLOC0 + (maxV + Vu_array(i + 1) + (slope - deltaV)) / 1000 * SCALERX + 14, YLOC0 + z_stem(i) * SCALERY)
 
-                        gfx.DrawLine(RedPen, XLOC0 + (maxV + M_array(i + 1) + (slope - deltaV)) / 1000 * SCALERX + 14, YLOC0 + z_stem(i) * SCALERY, _
-                                     XLOC0 + (maxV + M_array(i + 1)) / 1000 * SCALERX + 14, YLOC0 + z_stem(i + 1) * SCALERY)
+                        gfx.DrawLine(RedPen, XLOC0 + (maxV + Vu_array(i + 1) + (slope - deltaV)) / 1000 * SCALERX + 14, YLOC0 + z_stem(i) * SCALERY, _
+                                     XLOC0 + (maxV + Vu_array(i + 1)) / 1000 * SCALERX + 14, YLOC0 + z_stem(i + 1) * SCALERY)
                         renewnum = i + 1
                     Case Else
                         If i <> renewnum Then
-                            gfx.DrawLine(RedPen, XLOC0 + (maxV + M_array(i - 1)) / 1000 * SCALERX + 14, YLOC0 + z_stem(i - 1) * SCALERY, _
-                        XLOC0 + (maxV + M_array(i)) / 1000 * SCALERX + 14, YLOC0 + z_stem(i) * SCALERY)
+                            gfx.DrawLine(RedPen, XLOC0 + (maxV + Vu_array(i - 1)) / 1000 * SCALERX + 14, YLOC0 + z_stem(i - 1) * SCALERY, _
+                        XLOC0 + (maxV + Vu_array(i)) / 1000 * SCALERX + 14, YLOC0 + z_stem(i) * SCALERY)
                         End If
                 End Select
             Next i
@@ -195,8 +195,8 @@ Partial Public Class Output
         If Not ifrestd Then
             Dim Mj As Integer
             For Mj = 1 To 50 'calculate points for V
-                gfx.DrawLine(RedPen, XLOC0 + (maxV + M_array(Mj - 1)) / 1000 * SCALERX + 14, YLOC0 + z_stem(Mj - 1) * SCALERY, _
-                             XLOC0 + (maxV + M_array(Mj)) / 1000 * SCALERX + 14, YLOC0 + z_stem(Mj) * SCALERY)
+                gfx.DrawLine(RedPen, XLOC0 + (maxV + Vu_array(Mj - 1)) / 1000 * SCALERX + 14, YLOC0 + z_stem(Mj - 1) * SCALERY, _
+                             XLOC0 + (maxV + Vu_array(Mj)) / 1000 * SCALERX + 14, YLOC0 + z_stem(Mj) * SCALERY)
             Next
         End If
 
@@ -227,8 +227,8 @@ Partial Public Class Output
             y0 = YLOC0 + z_stem(i) * SCALERY
             ' Subtracting places Stem_Vn_neg on the opposite side of the zero-shear axis from
             ' Stem_Vn.
-            Mptsx = XLOC0 + 14 + (maxV - Stem_Vn_neg(i)) / 1000 * SCALERX
-            Vpts_neg.Add(New Point(Math.Round(Mptsx), Math.Round(y0)))
+            Vptsx = XLOC0 + 14 + (maxV - Stem_Vn_neg(i)) / 1000 * SCALERX
+            Vpts_neg.Add(New Point(Math.Round(Vptsx), Math.Round(y0)))
         Next
         gfx.DrawLines(BluePen, Vpts_neg.Select(Function(p) New XPoint(p.X, p.Y)).ToArray())
 
