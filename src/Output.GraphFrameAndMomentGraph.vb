@@ -307,10 +307,10 @@ Partial Public Class Output
 
         Dim ListCurve As New List(Of Point)
         Dim ListCurve2 As New List(Of Point)
-        Dim ListLoad As New List(Of Point)
-        Dim ListLoad_neg As New List(Of Point)
-        Dim ListResist As New List(Of Point)
-        Dim ListResist_neg As New List(Of Point)
+        Dim ListStraight As New List(Of Point)
+        Dim ListStraight_neg As New List(Of Point)
+        Dim ListHooked_neg As New List(Of Point)
+        Dim ListHooked As New List(Of Point)
         Dim y, x As Single
         Dim MAX As Single
         Dim M As Single
@@ -344,45 +344,45 @@ Partial Public Class Output
         ' stations.
         y = YLOC0
         x = XLOC0 + MAX / 1000 * SCALERX + 14
-        ListResist_neg.Add(New Point(CInt(x), CInt(y)))
+        ListHooked.Add(New Point(CInt(x), CInt(y)))
         For i As Integer = 0 To 50
             y = YLOC0 + z_stem(i) * SCALERY
             ' stem_Mh is plotted right of zero. stem_Mh_neg and stem_M_neg are mirrored to the
             ' left.
             x = XLOC0 + (MAX + stem_Mh(i)) / 1000 * SCALERX + 14
-            ListResist_neg.Add(New Point(CInt(x), CInt(y)))
+            ListHooked.Add(New Point(CInt(x), CInt(y)))
         Next
-        gfx.DrawLines(DashBluePen, ListResist_neg.Select(Function(p) New XPoint(p.X, p.Y)).ToArray())                    ' short dashes
+        gfx.DrawLines(DashBluePen, ListHooked.Select(Function(p) New XPoint(p.X, p.Y)).ToArray())                    ' short dashes
 
         y = YLOC0
         x = XLOC0 + MAX / 1000 * SCALERX + 14
-        ListResist.Add(New Point(CInt(x), CInt(y)))
+        ListHooked_neg.Add(New Point(CInt(x), CInt(y)))
         For i As Integer = 0 To 50
             y = YLOC0 + z_stem(i) * SCALERY
             x = XLOC0 + (MAX - stem_Mh_neg(i)) / 1000 * SCALERX + 14
-            ListResist.Add(New Point(CInt(x), CInt(y)))
+            ListHooked_neg.Add(New Point(CInt(x), CInt(y)))
         Next
-        gfx.DrawLines(DashBluePen, ListResist.Select(Function(p) New XPoint(p.X, p.Y)).ToArray())
+        gfx.DrawLines(DashBluePen, ListHooked_neg.Select(Function(p) New XPoint(p.X, p.Y)).ToArray())
 
         y = YLOC0
         x = XLOC0 + MAX / 1000 * SCALERX + 14
-        ListLoad.Add(New Point(CInt(x), CInt(y)))
+        ListStraight.Add(New Point(CInt(x), CInt(y)))
         For i As Integer = 0 To 50
             y = YLOC0 + z_stem(i) * SCALERY
             x = XLOC0 + (MAX + stem_M(i)) / 1000 * SCALERX + 14
-            ListLoad.Add(New Point(CInt(x), CInt(y)))
+            ListStraight.Add(New Point(CInt(x), CInt(y)))
         Next
-        gfx.DrawLines(BluePen, ListLoad.Select(Function(p) New XPoint(p.X, p.Y)).ToArray())
+        gfx.DrawLines(BluePen, ListStraight.Select(Function(p) New XPoint(p.X, p.Y)).ToArray())
 
         y = YLOC0
         x = XLOC0 + MAX / 1000 * SCALERX + 14
-        ListLoad_neg.Add(New Point(CInt(x), CInt(y)))
+        ListStraight_neg.Add(New Point(CInt(x), CInt(y)))
         For i As Integer = 0 To 50
             y = YLOC0 + z_stem(i) * SCALERY
             x = XLOC0 + (MAX - stem_M_neg(i)) / 1000 * SCALERX + 14
-            ListLoad_neg.Add(New Point(CInt(x), CInt(y)))
+            ListStraight_neg.Add(New Point(CInt(x), CInt(y)))
         Next
-        gfx.DrawLines(BluePen, ListLoad_neg.Select(Function(p) New XPoint(p.X, p.Y)).ToArray())
+        gfx.DrawLines(BluePen, ListStraight_neg.Select(Function(p) New XPoint(p.X, p.Y)).ToArray())
 
     End Sub
 
