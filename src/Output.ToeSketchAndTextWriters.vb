@@ -13,8 +13,8 @@ Partial Public Class Output
     Public Sub draw_toe(ByRef doc As Object, ByRef page As Object, gfx As XGraphics, x As Single, y As Single)
         'X and Y are the point from which the sketch starts
         Dim xbase, ybase As Single
-        Dim points(8) As Single
-        Dim diff As Single
+        Dim pressures(8) As Single
+        Dim labelW As Single
         Dim BR_rect As New XPen(XColors.Red, 0.5), BR_arrow As New XPen(XColors.Blue, 0.5), OTM_line As New XPen(XColors.Blue, 1.0)
         OTM_line.DashPattern = New Double() {3, 3, 3, 3}
         ' Sets the slab top 2*dY below y, so the stem, 2*dY+35 tall, starts at y.
@@ -52,8 +52,8 @@ Partial Public Class Output
         draw_arrow(gfx, BR_arrow, xbase - 80, ybase + dY, xbase - 65, ybase + dY, "open", "small")
         gfx.DrawString("d", regFont, XBrushes.Blue, xbase - 90, ybase + dY + 3)
         ' The label is right-aligned so it ends 3 units past the shear section line.
-        diff = gfx.MeasureString("Critical Section for:   Shear", regFont).Width
-        gfx.DrawString("Critical Section for:   Shear", regFont, XBrushes.Blue, xbase - 65 - diff + 3, ybase + 90)
+        labelW = gfx.MeasureString("Critical Section for:   Shear", regFont).Width
+        gfx.DrawString("Critical Section for:   Shear", regFont, XBrushes.Blue, xbase - 65 - labelW + 3, ybase + 90)
         gfx.DrawString("Moment", regFont, XBrushes.Blue, xbase - 40, ybase + 90)
 
 
@@ -90,16 +90,16 @@ Partial Public Class Output
             ' Linear pressure across the toe: the applied pressure minus 12·P·e·x/B³, with x
             ' stepping from 0 to toeW in eighths. Example: appldBRpres=2000, P=10000, e=1, B=10,
             ' toeW=4 gives a slope of 120 per unit and 2000 − 480 = 1520 at i = 8.
-            points(i) = appldBRpres - 12 * ((toeW * i / 8)) * P_BR * e_BR / B_foot ^ 3
+            pressures(i) = appldBRpres - 12 * ((toeW * i / 8)) * P_BR * e_BR / B_foot ^ 3
         Next
-        Dim maxallowpress As Single
+        Dim maxpress As Single
         ' Because the pressure is linear, the largest magnitude is at one of the two ends. The
         ' sign is kept, so the arrow at that end is exactly 35 units long and every other arrow is
         ' scaled against it.
-        If Math.Abs(points(0)) > Math.Abs(points(8)) Then maxallowpress = points(0) Else maxallowpress = points(8)
+        If Math.Abs(pressures(0)) > Math.Abs(pressures(8)) Then maxpress = pressures(0) Else maxpress = pressures(8)
         For i As Integer = 0 To 8
             xbase = x + dispallowedL - 275 + 17.5 * i
-            draw_arrow(gfx, Pen_sigma, xbase, ybase + points(i) * 35 / maxallowpress, xbase, ybase, "filled", "small")
+            draw_arrow(gfx, Pen_sigma, xbase, ybase + pressures(i) * 35 / maxpress, xbase, ybase, "filled", "small")
             If i = 0 Then
                 ' The labels show 1.4 times the values the arrows are scaled from. The arrow
                 ' lengths depend only on ratios, so the factor does not change them.
@@ -107,13 +107,13 @@ Partial Public Class Output
             End If
 
             If i = 8 Then
-                gfx.DrawString(Format(1.4 * points(i), "##0.0") & " psf", regFont, XBrushes.Red, xbase + 5, ybase + 12)
+                gfx.DrawString(Format(1.4 * pressures(i), "##0.0") & " psf", regFont, XBrushes.Red, xbase + 5, ybase + 12)
             End If
         Next
         xbase = x + dispallowedL - 275
         ' The pressure is linear, so this straight red line through the two end arrow tails also
         ' passes through every tail between them.
-        gfx.DrawLine(BR_rect, xbase, ybase + points(0) * 35 / maxallowpress, xbase + 17.5 * 8, ybase + points(8) * 35 / maxallowpress)
+        gfx.DrawLine(BR_rect, xbase, ybase + pressures(0) * 35 / maxpress, xbase + 17.5 * 8, ybase + pressures(8) * 35 / maxpress)
 
     End Sub
     ''' <summary>
