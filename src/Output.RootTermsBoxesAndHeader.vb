@@ -384,7 +384,7 @@ Partial Public Class Output
         Dim nbm As New Bitmap(My.Resources.PrintLogo)
         nbm.SetResolution(440, 440)
         Dim logo As New System.IO.MemoryStream : nbm.Save(logo, Imaging.ImageFormat.Png)
-        headergraph.DrawImage(XImage.FromStream(logo), LeftMarg + allowedL + 5 - 90, TopMarg - 104, nbm.Width * 72 / nbm.HorizontalResolution, nbm.Height * 72 / nbm.VerticalResolution)
+        headergraph.DrawImage(XImage.FromStream(logo), LeftMarg + allowedL + 5 - 90, TopMarg - 104, nbm.Width * inch / nbm.HorizontalResolution, nbm.Height * inch / nbm.VerticalResolution)
         nbm.Dispose()
         
         If Lic_Type = "Trial" Then
