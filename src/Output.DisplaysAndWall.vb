@@ -28,18 +28,18 @@ Partial Public Class Output
         draw_wall(doc, page, gfx, dispLeftMarg + 3.75 * inch, y + 0.2 * inch, 1.75 * inch, 2.5 * inch) 'to estimate scale
         draw_adjacent_horizontal_force(doc, page, gfx, kk)
 
-        ' Any other kk leaves last at 0, so the vertical row is skipped.
-        Dim last As Single
+        ' Any other kk leaves fv at 0, so the vertical row is skipped.
+        Dim fv As Single
         If kk = 1 Then
-            last = F_adjcstrip_V
+            fv = F_adjcstrip_V
         ElseIf kk = 2 Then
-            last = F_adjcline_V
+            fv = F_adjcline_V
         ElseIf kk = 3 Then
-            last = F_adjcpoint_V
+            fv = F_adjcpoint_V
         End If
         ' The vertical row goes 3 inches below the horizontal one and is drawn only when the
         ' vertical component is non-zero.
-        If last <> 0 Then    'rectangle around wall, sigma and force
+        If fv <> 0 Then    'rectangle around wall, sigma and force
             draw_wall(doc, page, gfx, dispLeftMarg + 0.25 * inch, y + 3.2 * inch, 1.75 * inch, 2.5 * inch) 'to estimate scale
             draw_adjacent_vertical_sigma(doc, page, gfx, kk)
             draw_wall(doc, page, gfx, dispLeftMarg + 3.75 * inch, y + 3.2 * inch, 1.75 * inch, 2.5 * inch) 'to estimate scale
@@ -78,26 +78,26 @@ Partial Public Class Output
 
     Public Sub summary_disp(ByRef doc As Object, ByRef page As Object, ByRef gfx As XGraphics)
 
-        ' Column positions are offsets from the left margin; x2, x31 and x41 are also kept in
+        ' Column positions are offsets from the left margin; x2, xVcomp and xHcomp are also kept in
         ' drawsummary before draw_summary runs.
         Dim x1 As Single = dispLeftMarg + 5 + 13 'x1 of force
         Dim x2 As Single = dispLeftMarg + 5 + 142 'x2 of type
         drawsummary(1, 1) = x2
-        Dim x31 As Single = dispLeftMarg + 5 + 185 'x31 of V_force
-        drawsummary(1, 2) = x31
+        Dim xVcomp As Single = dispLeftMarg + 5 + 185 'xVcomp of V_force
+        drawsummary(1, 2) = xVcomp
         Dim x3 As Single = dispLeftMarg + 5 + 263 'x3 of M_arm
-        Dim x41 As Single = dispLeftMarg + 5 + 334
-        drawsummary(1, 3) = x41
+        Dim xHcomp As Single = dispLeftMarg + 5 + 334
+        drawsummary(1, 3) = xHcomp
         Dim x4 As Single = dispLeftMarg + 5 + 408 'x4 of H_force
 
         ' The header labels sit left of their columns so the wider words centre over the values.
         shift_x(x2 - 10)
         italic(doc, page, gfx, "Load")
-        shift_x(x31 - 10)
+        shift_x(xVcomp - 10)
         italic(doc, page, gfx, "Vert. Comp.")
         shift_x(x3 - 20)
         italic(doc, page, gfx, "Moment Arm")
-        shift_x(x41 - 15)
+        shift_x(xHcomp - 15)
         italic(doc, page, gfx, "Horiz. Comp.")
         shift_x(x4 - 20)
         italic(doc, page, gfx, "Moment Arm")
@@ -106,11 +106,11 @@ Partial Public Class Output
         italic(doc, page, gfx, "Force")
         shift_x(x2 - 10)
         italic(doc, page, gfx, "Type")
-        shift_x(x31)
+        shift_x(xVcomp)
         italic(doc, page, gfx, "(lb/ft)")
         shift_x(x3 + 10)
         italic(doc, page, gfx, "(ft)")
-        shift_x(x41)
+        shift_x(xHcomp)
         italic(doc, page, gfx, "(lb/ft)")
         shift_x(x4 + 10)
         italic(doc, page, gfx, "(ft)")
@@ -122,12 +122,12 @@ Partial Public Class Output
         reg(doc, page, gfx, "Active Pressure")
         shift_x(x2)
         reg(doc, page, gfx, "H")
-        shift_x(x31)
+        shift_x(xVcomp)
         ' Forces print with one decimal, moment arms with two.
         reg(doc, page, gfx, Format(F_backfill_V, "##0.0"))
         shift_x(x3)
         reg(doc, page, gfx, Format(dF_backfill_V, "##0.00"))
-        shift_x(x41)
+        shift_x(xHcomp)
         reg(doc, page, gfx, Format(F_backfill_H, "##0.0"))
         shift_x(x4)
         reg(doc, page, gfx, Format(dF_backfill_H, "##0.00"))
@@ -137,11 +137,11 @@ Partial Public Class Output
         reg(doc, page, gfx, "Water Pressure")
         shift_x(x2)
         reg(doc, page, gfx, "F")
-        shift_x(x31)
+        shift_x(xVcomp)
         reg(doc, page, gfx, "---")
         shift_x(x3)
         reg(doc, page, gfx, "---")
-        shift_x(x41)
+        shift_x(xHcomp)
         reg(doc, page, gfx, Format(F_water_H, "##0.0"))
         shift_x(x4)
         reg(doc, page, gfx, Format(dF_water_H, "##0.00"))
@@ -151,11 +151,11 @@ Partial Public Class Output
         reg(doc, page, gfx, "Passive Pressure")
         shift_x(x2)
         reg(doc, page, gfx, "H")
-        shift_x(x31)
+        shift_x(xVcomp)
         reg(doc, page, gfx, "---")
         shift_x(x3)
         reg(doc, page, gfx, "---")
-        shift_x(x41)
+        shift_x(xHcomp)
         reg(doc, page, gfx, Format(F_passive_H, "##0.0"))
         shift_x(x4)
         reg(doc, page, gfx, Format(dF_passive_H, "##0.00"))
@@ -165,11 +165,11 @@ Partial Public Class Output
         reg(doc, page, gfx, "Uniform Surcharge")
         shift_x(x2)
         reg(doc, page, gfx, "L")
-        shift_x(x31)
+        shift_x(xVcomp)
         reg(doc, page, gfx, Format(F_surcharge_V, "##0.0"))
         shift_x(x3)
         reg(doc, page, gfx, Format(dF_surcharge_V, "##0.00"))
-        shift_x(x41)
+        shift_x(xHcomp)
         reg(doc, page, gfx, Format(F_surcharge_H, "##0.0"))
         shift_x(x4)
         reg(doc, page, gfx, Format(dF_surcharge_H, "##0.00"))
@@ -188,11 +188,11 @@ Partial Public Class Output
         ElseIf MainForm.ComboBox7.Text = "Wind" Then
             reg(doc, page, gfx, "W")
         End If
-        shift_x(x31)
+        shift_x(xVcomp)
         reg(doc, page, gfx, "---")
         shift_x(x3)
         reg(doc, page, gfx, "---")
-        shift_x(x41)
+        shift_x(xHcomp)
         reg(doc, page, gfx, Format(F_lateral_H, "##0.0"))
         shift_x(x4)
         reg(doc, page, gfx, Format(dF_lateral_H, "##0.00"))
@@ -202,11 +202,11 @@ Partial Public Class Output
         reg(doc, page, gfx, "Axial Dead Load")
         shift_x(x2)
         reg(doc, page, gfx, "D")
-        shift_x(x31)
+        shift_x(xVcomp)
         reg(doc, page, gfx, Format(F_axialDL_V, "##0.0"))
         shift_x(x3)
         reg(doc, page, gfx, Format(dF_axial_V, "##0.00"))
-        shift_x(x41)
+        shift_x(xHcomp)
         reg(doc, page, gfx, "---")
         shift_x(x4)
         reg(doc, page, gfx, "---")
@@ -216,12 +216,12 @@ Partial Public Class Output
         reg(doc, page, gfx, "Axial Live Load")
         shift_x(x2)
         reg(doc, page, gfx, "L")
-        shift_x(x31)
+        shift_x(xVcomp)
         reg(doc, page, gfx, Format(F_axialLL_V, "##0.0"))
         shift_x(x3)
         ' The live axial load uses the same arm as the dead axial load.
         reg(doc, page, gfx, Format(dF_axial_V, "##0.00"))
-        shift_x(x41)
+        shift_x(xHcomp)
         reg(doc, page, gfx, "---")
         shift_x(x4)
         reg(doc, page, gfx, "---")
@@ -236,11 +236,11 @@ Partial Public Class Output
         Else
             reg(doc, page, gfx, "E")
         End If
-        shift_x(x31)
+        shift_x(xVcomp)
         reg(doc, page, gfx, "---")
         shift_x(x3)
         reg(doc, page, gfx, "---")
-        shift_x(x41)
+        shift_x(xHcomp)
         reg(doc, page, gfx, Format(topshear, "##0.0"))
         shift_x(x4)
         ' The arm of the top shear is measured from the footing bottom, so it is the stem height
@@ -257,9 +257,9 @@ Partial Public Class Output
             reg(doc, page, gfx, "E")
         End If
         ' This row has no arm; the moment and its units take a wider slot shifted right.
-        shift_x(x31 + 35)
+        shift_x(xVcomp + 35)
         reg(doc, page, gfx, Format(topmoment, "##0.0") & " lb-ft/ft")
-        shift_x(x41 + 45)
+        shift_x(xHcomp + 45)
         reg(doc, page, gfx, "------")
         NewLine(doc, page, gfx, 1)
 
@@ -267,11 +267,11 @@ Partial Public Class Output
         reg(doc, page, gfx, "Adjacent Footing")
         shift_x(x2)
         reg(doc, page, gfx, "L")
-        shift_x(x31)
+        shift_x(xVcomp)
         reg(doc, page, gfx, Format(F_adjacent_V, "##0.0"))
         shift_x(x3)
         reg(doc, page, gfx, Format(dF_adjacent_V, "##0.00"))
-        shift_x(x41)
+        shift_x(xHcomp)
         reg(doc, page, gfx, Format(F_adjacent_H, "##0.0"))
         shift_x(x4)
         reg(doc, page, gfx, Format(dF_adjacent_H, "##0.00"))
@@ -281,11 +281,11 @@ Partial Public Class Output
         reg(doc, page, gfx, "Seismic")
         shift_x(x2)
         reg(doc, page, gfx, "E")
-        shift_x(x31)
+        shift_x(xVcomp)
         reg(doc, page, gfx, Format(F_seismic_V, "##0.0"))
         shift_x(x3)
         reg(doc, page, gfx, Format(dF_seismic_V, "##0.00"))
-        shift_x(x41)
+        shift_x(xHcomp)
         reg(doc, page, gfx, Format(F_seismic_H, "##0.0"))
         shift_x(x4)
         reg(doc, page, gfx, Format(dF_seismic_H, "##0.00"))
@@ -296,11 +296,11 @@ Partial Public Class Output
         reg(doc, page, gfx, "Stem Weight")
         shift_x(x2)
         reg(doc, page, gfx, "D")
-        shift_x(x31)
+        shift_x(xVcomp)
         reg(doc, page, gfx, Format(W_stem, "##0.0"))
         shift_x(x3)
         reg(doc, page, gfx, Format(dW_stem, "##0.00"))
-        shift_x(x41)
+        shift_x(xHcomp)
         reg(doc, page, gfx, "---")
         shift_x(x4)
         reg(doc, page, gfx, "---")
@@ -310,11 +310,11 @@ Partial Public Class Output
         reg(doc, page, gfx, "Footing Weight")
         shift_x(x2)
         reg(doc, page, gfx, "D")
-        shift_x(x31)
+        shift_x(xVcomp)
         reg(doc, page, gfx, Format(W_footing, "##0.0"))
         shift_x(x3)
         reg(doc, page, gfx, Format(dW_footing, "##0.00"))
-        shift_x(x41)
+        shift_x(xHcomp)
         reg(doc, page, gfx, "---")
         shift_x(x4)
         reg(doc, page, gfx, "---")
@@ -324,11 +324,11 @@ Partial Public Class Output
         reg(doc, page, gfx, "Shear Key Weight")
         shift_x(x2)
         reg(doc, page, gfx, "D")
-        shift_x(x31)
+        shift_x(xVcomp)
         reg(doc, page, gfx, Format(W_key, "##0.0"))
         shift_x(x3)
         reg(doc, page, gfx, Format(dW_key, "##0.00"))
-        shift_x(x41)
+        shift_x(xHcomp)
         reg(doc, page, gfx, "---")
         shift_x(x4)
         reg(doc, page, gfx, "---")
@@ -343,11 +343,11 @@ Partial Public Class Output
         Else
             reg(doc, page, gfx, "H")
         End If
-        shift_x(x31)
+        shift_x(xVcomp)
         reg(doc, page, gfx, Format(W_backfill, "##0.0"))
         shift_x(x3)
         reg(doc, page, gfx, Format(dW_backfill, "##0.00"))
-        shift_x(x41)
+        shift_x(xHcomp)
         reg(doc, page, gfx, "---")
         shift_x(x4)
         reg(doc, page, gfx, "---")
@@ -361,11 +361,11 @@ Partial Public Class Output
         Else
             reg(doc, page, gfx, "H")
         End If
-        shift_x(x31)
+        shift_x(xVcomp)
         reg(doc, page, gfx, Format(W_passive, "##0.0"))
         shift_x(x3)
         reg(doc, page, gfx, Format(dW_passive, "##0.00"))
-        shift_x(x41)
+        shift_x(xHcomp)
         reg(doc, page, gfx, "---")
         shift_x(x4)
         reg(doc, page, gfx, "---")
