@@ -17,9 +17,9 @@ Module heel_design
         Dim j As Integer
         Dim d, A, phiMn, phiVn, Vue, Vc_max, beta1 As Single
         Dim psi_S, psi_E, psi_T, psi_R, psi_C, Omega_A, psi_V, Rho_w As Single
-        Dim Mue, Mpd, vnmax, Av_min As Single
-        Dim fVc, fVs As Single
-        Dim MoreInfo_, SVP As Single
+        Dim c_min, Mpd, e_t_min, cover_spacing As Single
+        Dim L_d, L_dh As Single
+        Dim rho_t, rho_t_min As Single
         Dim regio As String
 
         OUTPUT.addpage(doc, PublicVariables.page, PublicVariables.gfx)
@@ -132,14 +132,14 @@ Module heel_design
             OUTPUT.reg(doc, PublicVariables.page, PublicVariables.gfx, "(Bearing pressure is simply factored by an average value of 1.4.)")
         End If
 
-        Dim temp As Single
+        Dim y As Single
 
         ' The current y position is saved before advancing 14 lines, and that saved position is
         ' what is passed to heel_disp.
-        temp = PublicVariables.dispYLOC
+        y = PublicVariables.dispYLOC
         OUTPUT.NewLine(doc, PublicVariables.page, PublicVariables.gfx, 14)
 
-        OUTPUT.heel_disp(doc, PublicVariables.page, PublicVariables.gfx, temp)
+        OUTPUT.heel_disp(doc, PublicVariables.page, PublicVariables.gfx, y)
         OUTPUT.bold(doc, PublicVariables.page, PublicVariables.gfx, "Check for Flexure")
         OUTPUT.NewLine(doc, PublicVariables.page, PublicVariables.gfx, 1.25)
         OUTPUT.under(doc, PublicVariables.page, PublicVariables.gfx, "Flexural Strength:")
@@ -232,10 +232,10 @@ Module heel_design
         Else : psi_T = (1)
         End If
 
-        ' Av_min is the lesser of half the bar spacing and the cover plus half a bar diameter, in
-        ' inches. Mue is added to it and kept at 0.
-        Av_min = System.Math.Min(PublicVariables.heellongspcg / 2, PublicVariables.heellongcvr + 0.5 * PublicVariables.heellong_db)
-        Mue = 0
+        ' cover_spacing is the lesser of half the bar spacing and the cover plus half a bar
+        ' diameter, in inches. c_min is added to it and kept at 0.
+        cover_spacing = System.Math.Min(PublicVariables.heellongspcg / 2, PublicVariables.heellongcvr + 0.5 * PublicVariables.heellong_db)
+        c_min = 0
         If Not PublicVariables.code = "2021 IBC" Then
             lod = 1
             If PublicVariables.heellong_db <= 1.375 And PublicVariables.heellongspcg >= 5 Then
@@ -243,13 +243,13 @@ Module heel_design
             Else : psi_C = 1
             End If
 
-            ' Straight length in feet. The inner term is in inches, with (Av_min+Mue)/db capped at
-            ' 2.5 and psi_S·psi_E capped at 1.7. It is floored at 12 in. before dividing by 12.
-            ' Dividing by 144 converts fy and f'c to psi.
-            fVc = System.Math.Max(12, PublicVariables.heellong_db * (3 * PublicVariables.rebarfy / 144 / 40 / PublicVariables.lambda / System.Math.Sqrt(PublicVariables.concfc / 144)) * (psi_T * System.Math.Min(1.7, psi_S * psi_E) / System.Math.Min(2.5, (Av_min + Mue) / PublicVariables.heellong_db))) / 12
+            ' Straight length in feet. The inner term is in inches, with (cover_spacing+c_min)/db
+            ' capped at 2.5 and psi_S·psi_E capped at 1.7. It is floored at 12 in. before dividing by
+            ' 12. Dividing by 144 converts fy and f'c to psi.
+            L_d = System.Math.Max(12, PublicVariables.heellong_db * (3 * PublicVariables.rebarfy / 144 / 40 / PublicVariables.lambda / System.Math.Sqrt(PublicVariables.concfc / 144)) * (psi_T * System.Math.Min(1.7, psi_S * psi_E) / System.Math.Min(2.5, (cover_spacing + c_min) / PublicVariables.heellong_db))) / 12
             ' Hooked length is the greatest of 8db, 6 in. and the fy term, then divided by 12 to
             ' give feet. These editions use psi_C and lod = 1.
-            fVs = System.Math.Max(System.Math.Max(8 * PublicVariables.heellong_db, 6), PublicVariables.heellong_db * 0.02 * psi_E * psi_C * lod * PublicVariables.rebarfy / 144 / PublicVariables.lambda / System.Math.Sqrt(PublicVariables.concfc / 144)) / 12
+            L_dh = System.Math.Max(System.Math.Max(8 * PublicVariables.heellong_db, 6), PublicVariables.heellong_db * 0.02 * psi_E * psi_C * lod * PublicVariables.rebarfy / 144 / PublicVariables.lambda / System.Math.Sqrt(PublicVariables.concfc / 144)) / 12
         End If
 
         If PublicVariables.code = "2021 IBC" Then
@@ -278,17 +278,17 @@ Module heel_design
             End If
 
 
-            fVc = System.Math.Max(12, PublicVariables.heellong_db * (3 * PublicVariables.rebarfy / 144 / 40 / PublicVariables.lambda / System.Math.Sqrt(PublicVariables.concfc / 144)) * (psi_T * psi_R * System.Math.Min(1.7, psi_S * psi_E) / System.Math.Min(2.5, (Av_min + Mue) / PublicVariables.heellong_db))) / 12
-            fVs = System.Math.Max(System.Math.Max(8 * PublicVariables.heellong_db, 6), PublicVariables.heellong_db ^ 1.5 * 0.0182 * psi_E * lod * psi_C * Omega_A * (PublicVariables.rebarfy / 144) / PublicVariables.lambda / System.Math.Sqrt(PublicVariables.concfc / 144)) / 12
+            L_d = System.Math.Max(12, PublicVariables.heellong_db * (3 * PublicVariables.rebarfy / 144 / 40 / PublicVariables.lambda / System.Math.Sqrt(PublicVariables.concfc / 144)) * (psi_T * psi_R * System.Math.Min(1.7, psi_S * psi_E) / System.Math.Min(2.5, (cover_spacing + c_min) / PublicVariables.heellong_db))) / 12
+            L_dh = System.Math.Max(System.Math.Max(8 * PublicVariables.heellong_db, 6), PublicVariables.heellong_db ^ 1.5 * 0.0182 * psi_E * lod * psi_C * Omega_A * (PublicVariables.rebarfy / 144) / PublicVariables.lambda / System.Math.Sqrt(PublicVariables.concfc / 144)) / 12
         End If
 
         OUTPUT.under(doc, PublicVariables.page, PublicVariables.gfx, "Required development length for " & MainForm.ComboBox8.Text & " bars (ACI 318 Sections " & regio & "):")
         OUTPUT.NewLine(doc, PublicVariables.page, PublicVariables.gfx, 1.25)
         OUTPUT.reg(doc, PublicVariables.page, PublicVariables.gfx, "Straight embedment: ")
         OUTPUT.regsubreg(doc, PublicVariables.page, PublicVariables.gfx, "L", "d")
-        OUTPUT.reg(doc, PublicVariables.page, PublicVariables.gfx, "= " & Format(fVc, "##0.00") & " ft          Hooked embedment: ")
+        OUTPUT.reg(doc, PublicVariables.page, PublicVariables.gfx, "= " & Format(L_d, "##0.00") & " ft          Hooked embedment: ")
         OUTPUT.regsubreg(doc, PublicVariables.page, PublicVariables.gfx, "L", "dh")
-        OUTPUT.reg(doc, PublicVariables.page, PublicVariables.gfx, "= " & Format(fVs, "##0.00") & " ft")
+        OUTPUT.reg(doc, PublicVariables.page, PublicVariables.gfx, "= " & Format(L_dh, "##0.00") & " ft")
 
         If PublicVariables.code = "2009 IBC" Or PublicVariables.code = ("2012 IBC") Then
             regio = "10.3.5"
@@ -320,22 +320,22 @@ Module heel_design
         ' The 2021 limit is fy/Es + 0.003, with fy in ksi and Es at 29,000 ksi, so 60 ksi gives
         ' 0.00507. Earlier editions use 0.004.
         If PublicVariables.code = "2021 IBC" Then
-            vnmax = PublicVariables.rebarfy / 144000 / 29000 + 0.003
-        Else : vnmax = 0.004
+            e_t_min = PublicVariables.rebarfy / 144000 / 29000 + 0.003
+        Else : e_t_min = 0.004
         End If
 
         ' This is the only check that sets H_O_Label to "OK". The minimum steel, bar spacing and
         ' transverse checks after it can only turn it to "NG". If this block moved below them, a
         ' pass here would hide their failures.
-        If 0.003 * (d / (A / beta1) - 1) >= vnmax Then
+        If 0.003 * (d / (A / beta1) - 1) >= e_t_min Then
             MainForm.H_O_Label.Text = "OK"
             MainForm.H_O_Label.ForeColor = Color.Green
             OUTPUT.under(doc, PublicVariables.page, PublicVariables.gfx, ">")
-            OUTPUT.reg(doc, PublicVariables.page, PublicVariables.gfx, " " & Format(vnmax, "##0.0000") & " ...OK")
+            OUTPUT.reg(doc, PublicVariables.page, PublicVariables.gfx, " " & Format(e_t_min, "##0.0000") & " ...OK")
         Else
             MainForm.H_O_Label.Text = "NG"
             MainForm.H_O_Label.ForeColor = Color.Red
-            OUTPUT.reg(doc, PublicVariables.page, PublicVariables.gfx, " < " & Format(vnmax, "##0.0000") & " ...")
+            OUTPUT.reg(doc, PublicVariables.page, PublicVariables.gfx, " < " & Format(e_t_min, "##0.0000") & " ...")
             OUTPUT.bold(doc, PublicVariables.page, PublicVariables.gfx, "NG")
         End If
 
@@ -586,34 +586,34 @@ Module heel_design
         OUTPUT.regsubreg(doc, PublicVariables.page, PublicVariables.gfx, "/ s", "t")
         OUTPUT.reg(doc, PublicVariables.page, PublicVariables.gfx, "t =")
 
-        ' Without transverse bars the ratio is 0, so the check fails whenever SVP is positive.
+        ' Without transverse bars the ratio is 0, so the check fails whenever rho_t_min is positive.
         If PublicVariables.iffoottrns Then
             OUTPUT.reg(doc, PublicVariables.page, PublicVariables.gfx, "(" & Format(2 * PublicVariables.foottrns_As, ("##0.00")))
             ' Twice foottrns_As over spacing times thickness, both in inches. 0.2 in² at 12 in. in
             ' a 12 in. footing gives 0.00278.
-            MoreInfo_ = 2 * PublicVariables.foottrns_As / PublicVariables.foottrnsspcg / (PublicVariables.footT * 12)
+            rho_t = 2 * PublicVariables.foottrns_As / PublicVariables.foottrnsspcg / (PublicVariables.footT * 12)
             OUTPUT.regsupreg(doc, PublicVariables.page, PublicVariables.gfx, " in.", "2")
-            OUTPUT.reg(doc, PublicVariables.page, PublicVariables.gfx, ") / (" & PublicVariables.foottrnsspcg & " in.)(" & Format(PublicVariables.footT * 12, ("##0.00")) & " in.) = " & Format(MoreInfo_, ("##0.0000")))
+            OUTPUT.reg(doc, PublicVariables.page, PublicVariables.gfx, ") / (" & PublicVariables.foottrnsspcg & " in.)(" & Format(PublicVariables.footT * 12, ("##0.00")) & " in.) = " & Format(rho_t, ("##0.0000")))
         Else
             OUTPUT.reg(doc, PublicVariables.page, PublicVariables.gfx, "0.0")
-            MoreInfo_ = 0
+            rho_t = 0
         End If
 
         ' The transverse minimum reuses Mpd from the minimum flexural reinforcement block, so that
-        ' block must run first on every code path. Mpd is per foot, so SVP divides it by the 12 in.
-        ' strip and footT, which must be nonzero.
-        SVP = Mpd / (12 * PublicVariables.footT * 12)
-        If MoreInfo_ >= SVP Then
+        ' block must run first on every code path. Mpd is per foot, so rho_t_min divides it by the
+        ' 12 in. strip and footT, which must be nonzero.
+        rho_t_min = Mpd / (12 * PublicVariables.footT * 12)
+        If rho_t >= rho_t_min Then
             OUTPUT.reg(doc, PublicVariables.page, PublicVariables.gfx, "  ")
             OUTPUT.under(doc, PublicVariables.page, PublicVariables.gfx, ">")
             OUTPUT.symbsubreg(doc, PublicVariables.page, PublicVariables.gfx, " r", "t,min")
-            OUTPUT.reg(doc, PublicVariables.page, PublicVariables.gfx, "(= " & Format(SVP, "##0.0000") & ") ...OK")
+            OUTPUT.reg(doc, PublicVariables.page, PublicVariables.gfx, "(= " & Format(rho_t_min, "##0.0000") & ") ...OK")
         Else
             MainForm.H_O_Label.Text = "NG"
             MainForm.H_O_Label.ForeColor = Color.Red
             OUTPUT.reg(doc, PublicVariables.page, PublicVariables.gfx, "  <")
             OUTPUT.symbsubreg(doc, PublicVariables.page, PublicVariables.gfx, " r", "t,min")
-            OUTPUT.reg(doc, PublicVariables.page, PublicVariables.gfx, "(= " & Format(SVP, "##0.0000") & ") ...")
+            OUTPUT.reg(doc, PublicVariables.page, PublicVariables.gfx, "(= " & Format(rho_t_min, "##0.0000") & ") ...")
             OUTPUT.bold(doc, PublicVariables.page, PublicVariables.gfx, "NG")
         End If
 
