@@ -11,7 +11,7 @@ Public Module toe_design
     ''' </summary>
     Sub toe(ByRef doc)
         Dim i As Integer
-        Dim appldBRMoment As Single
+        Dim BRpres_x As Single
         Dim totalmoment_footingNOdmgcase(8), totalmoment_backfilldmgcase(8), Shear_footingdmgcase(8), M_toe As Single
         Dim hookedextension As Single
         Dim strtextension As Single
@@ -51,21 +51,21 @@ Public Module toe_design
                 totalmoment_footingNOdmgcase(i) = totalmoment_footingNOdmgcase(i) + PublicVariables.gammaD(1, i) * PublicVariables.passgamma * (PublicVariables.passD - PublicVariables.footT) * PublicVariables.toeW ^ 2 / 2
                 Shear_footingdmgcase(i) = Shear_footingdmgcase(i) + PublicVariables.gammaD(1, i) * PublicVariables.passgamma * (PublicVariables.passD - PublicVariables.footT) * (PublicVariables.toeW - S2)
             End If
-            ' appldBRMoment holds a pressure, not a moment. It is the linear bearing pressure at
-            ' distance toeW from the toe edge: appldBRpres falls by 12·P_BR·e_BR/B_foot³ for each
-            ' foot. It does not depend on i, so every combination gets the same value.
-            appldBRMoment = PublicVariables.appldBRpres - 12 * PublicVariables.toeW * PublicVariables.P_BR * PublicVariables.e_BR / PublicVariables.B_foot ^ 3
+            ' BRpres_x is the linear bearing pressure at distance toeW from the toe edge:
+            ' appldBRpres falls by 12·P_BR·e_BR/B_foot³ for each foot. It does not depend on i, so
+            ' every combination gets the same value.
+            BRpres_x = PublicVariables.appldBRpres - 12 * PublicVariables.toeW * PublicVariables.P_BR * PublicVariables.e_BR / PublicVariables.B_foot ^ 3
             ' Bearing under the toe is a trapezoid from appldBRpres at the toe edge to
-            ' appldBRMoment at the face. It is factored by a fixed 1.4 whatever the combination.
+            ' BRpres_x at the face. It is factored by a fixed 1.4 whatever the combination.
             ' The lever arm is toeW less the trapezoid centroid measured from the toe edge.
             ' Example, 3000 and 2000 psf over 4 ft: resultant 1.4 × 5000 × 4 / 2 = 14,000 lb/ft,
             ' centroid 4 × 7000 / 15000 = 1.867 ft, arm 2.133 ft, moment 29,867 lb-ft/ft
             ' subtracted.
-            totalmoment_footingNOdmgcase(i) = totalmoment_footingNOdmgcase(i) - 1.4 * (PublicVariables.appldBRpres + appldBRMoment) * PublicVariables.toeW / 2 * (PublicVariables.toeW - PublicVariables.toeW * (PublicVariables.appldBRpres + 2 * appldBRMoment) / 3 / (PublicVariables.appldBRpres + appldBRMoment))
+            totalmoment_footingNOdmgcase(i) = totalmoment_footingNOdmgcase(i) - 1.4 * (PublicVariables.appldBRpres + BRpres_x) * PublicVariables.toeW / 2 * (PublicVariables.toeW - PublicVariables.toeW * (PublicVariables.appldBRpres + 2 * BRpres_x) / 3 / (PublicVariables.appldBRpres + BRpres_x))
             ' The variable is reused for the pressure at the shear section, toeW − S2 from the toe
             ' edge. The moment line above must read it before this overwrite.
-            appldBRMoment = PublicVariables.appldBRpres - 12 * (PublicVariables.toeW - S2) * PublicVariables.P_BR * PublicVariables.e_BR / PublicVariables.B_foot ^ 3
-            Shear_footingdmgcase(i) = Shear_footingdmgcase(i) - 1.4 * (PublicVariables.appldBRpres + appldBRMoment) * (PublicVariables.toeW - S2) / 2
+            BRpres_x = PublicVariables.appldBRpres - 12 * (PublicVariables.toeW - S2) * PublicVariables.P_BR * PublicVariables.e_BR / PublicVariables.B_foot ^ 3
+            Shear_footingdmgcase(i) = Shear_footingdmgcase(i) - 1.4 * (PublicVariables.appldBRpres + BRpres_x) * (PublicVariables.toeW - S2) / 2
             ' Factored stem moment for combination i, built from element 50 of each load moment
             ' array, each scaled by the factor set for its load type.
             totalmoment_backfilldmgcase(i) = PublicVariables.gammaH(1, i) * (PublicVariables.backfill_M(50) + PublicVariables.passive_M(50)) + PublicVariables.gammaF(1, i) * PublicVariables.water_M(50) + PublicVariables.gammaL(1, i) * (PublicVariables.surcharge_M(50) + PublicVariables.adjacent_M(50) + PublicVariables.axialLL_M(50)) + PublicVariables.gammaD(1, i) * PublicVariables.axialDL_M(50) + PublicVariables.gamma_temp2(1, i) * (PublicVariables.topshear_M(50) + PublicVariables.topmoment_M(50)) + PublicVariables.gamma_temp(1, i) * PublicVariables.lateral_M(50) + PublicVariables.gammaE(1, i) * PublicVariables.seismic_M(50)
@@ -114,9 +114,9 @@ Public Module toe_design
         '***********************************************************************
         '************   Checking Toe Structural DESIGN for design Section 1
         '***********************************************************************
-        Dim Displ2 As Single = PublicVariables.dispYLOC
+        Dim y As Single = PublicVariables.dispYLOC
         Call Output.NewLine(doc, PublicVariables.page, PublicVariables.gfx, 13)
-        Call Output.toe_disp(doc, PublicVariables.page, PublicVariables.gfx, Displ2)
+        Call Output.toe_disp(doc, PublicVariables.page, PublicVariables.gfx, y)
         Call Output.bold(doc, PublicVariables.page, PublicVariables.gfx, "Check for Flexure")
         Call Output.NewLine(doc, PublicVariables.page, PublicVariables.gfx, 1.25)
 
@@ -198,7 +198,7 @@ Public Module toe_design
         Else
             largebar = 1
         End If
-        Dim shelterzone As Single
+        Dim psi_c As Single
         Dim cover_spacing As Single
         Dim c_min As Single
         Dim A_tr As Single
@@ -217,14 +217,14 @@ Public Module toe_design
             ' The 0.7 hook factor applies only to bars up to 1.375 in. at spacing of at least 5
             ' in.; every other case uses 1.0.
             If PublicVariables.toelong_db <= 1.375 And PublicVariables.toelongspcg >= 5 Then
-                shelterzone = 0.7
+                psi_c = 0.7
             Else
-                shelterzone = 1
+                psi_c = 1
             End If
             '	 Straight embedment
             strtextension = Math.Max(12, PublicVariables.toelong_db * (3 * PublicVariables.rebarfy / 144 / 40 / PublicVariables.lambda / Math.Sqrt(PublicVariables.concfc / 144)) * (largebar * Math.Min(1.7, psi_t * coating) / Math.Min(2.5, (cover_spacing + c_min) / PublicVariables.toelong_db))) / 12
             'Hooked embedment
-            hookedextension = Math.Max(Math.Max(8 * PublicVariables.toelong_db, 6), PublicVariables.toelong_db * 0.02 * coating * shelterzone * A_tr * PublicVariables.rebarfy / 144 / PublicVariables.lambda / Math.Sqrt(PublicVariables.concfc / 144)) / 12
+            hookedextension = Math.Max(Math.Max(8 * PublicVariables.toelong_db, 6), PublicVariables.toelong_db * 0.02 * coating * psi_c * A_tr * PublicVariables.rebarfy / 144 / PublicVariables.lambda / Math.Sqrt(PublicVariables.concfc / 144)) / 12
         End If
         '  IBC 2021: ACI 318-19: section 25.4.3 :Hooked embedmennt
         'dth = ( fy db ) / ( 50 λ √'f c ) (25.4.3.1c)
@@ -250,14 +250,14 @@ Public Module toe_design
             ' Below 6000 psi this factor grows with strength, e.g. 4000/15000 + 0.6 = 0.867. From
             ' 6000 psi up it is 1.0.
             If PublicVariables.concfc / 144 < 6000 Then
-                shelterzone = PublicVariables.concfc / 144 / 15000 + 0.6
+                psi_c = PublicVariables.concfc / 144 / 15000 + 0.6
             Else
-                shelterzone = 1
+                psi_c = 1
             End If
             '	 Straight embedment (25.4.2.3a)
             strtextension = Math.Max(12, PublicVariables.toelong_db * (3 * PublicVariables.rebarfy / 144 / 40 / PublicVariables.lambda / Math.Sqrt(PublicVariables.concfc / 144)) * (largebar * lambda * Math.Min(1.7, psi_t * coating) / Math.Min(2.5, (cover_spacing + c_min) / PublicVariables.toelong_db))) / 12
             'Hooked embedment
-            hookedextension = Math.Max(Math.Max(8 * PublicVariables.toelong_db, 6), PublicVariables.toelong_db ^ 1.5 * 0.0182 * coating * A_tr * n_b * shelterzone * (PublicVariables.rebarfy / 144) / PublicVariables.lambda / Math.Sqrt(PublicVariables.concfc / 144)) / 12
+            hookedextension = Math.Max(Math.Max(8 * PublicVariables.toelong_db, 6), PublicVariables.toelong_db ^ 1.5 * 0.0182 * coating * A_tr * n_b * psi_c * (PublicVariables.rebarfy / 144) / PublicVariables.lambda / Math.Sqrt(PublicVariables.concfc / 144)) / 12
         End If
         Call Output.under(doc, PublicVariables.page, PublicVariables.gfx, "Required development length for " & MainForm.ComboBox11.Text & " bars (ACI 318 Sections")
         If PublicVariables.code = "2012 IBC" Or PublicVariables.code = "2009 IBC" Then
