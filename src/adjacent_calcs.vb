@@ -5,7 +5,7 @@ Module adjacent_calcs
     Dim doc As New PdfDocument() 'document
 
     Public Sub adjacent(ByRef doc)
-        Dim increment As Single, X As Single, Y As Single, Z As Single, a As Single, a_t As Single, b As Single, b_t As Single, phi As Single, adjustment As Single, adjustment_V As Single, adjustment_M As Single, ad_base As Single, ad_stem As Single, D As Single, H As Single, pressure As Single, last_pressure As Single, calc_load_loc As Single, area As Single, two_tier_stem(50) As Single, two_tier_stem_V_inc As Single, two_tier_stem_M_inc As Single, stemH_look_up As Single, stemH_look_up_V_inc As Single, stemH_look_up_M_inc As Single
+        Dim increment As Single, X As Single, a As Single, a_t As Single, b As Single, b_t As Single, M_top As Single, ad_stem As Single, D As Single, H As Single, pressure As Single, last_pressure As Single, disp_y As Single, two_tier_stem(50) As Single, stemH_look_up As Single, stemH_look_up_V_inc As Single, stemH_look_up_M_inc As Single
         Dim c As Single, last_calc_load_loc As Integer, last_calc_fordisp As Integer
         ' Every total and peak is cleared first, so a run with no adjacent footings leaves zeros
         ' and nothing from a previous run.
@@ -76,7 +76,7 @@ Module adjacent_calcs
                 Call Output.bold(doc, page, gfx, "ADJACENT STRIP FOOTING PRESSURE")
                 ' The page position is kept so that adjacent_disp can place the pressure diagram
                 ' beside this footing's text later.
-                area = dispYLOC
+                disp_y = dispYLOC
                 ' This uses the same far-distance test as the note printed further down, so the
                 ' spacing matches whether or not that note appears.
                 If adjcstriploc - stemTheel - heelW >= ad_stem Then
@@ -125,7 +125,7 @@ Module adjacent_calcs
             If i = 2 Then
                 Call Output.Addpage(doc, page, gfx)
                 Call Output.bold(doc, page, gfx, "ADJACENT LINEAR FOOTING PRESSURE")
-                area = dispYLOC
+                disp_y = dispYLOC
                 If adjclineloc - stemTheel - heelW >= ad_stem Then
                     Call Output.NewLine(doc, page, gfx, 15)
                 Else
@@ -177,7 +177,7 @@ Module adjacent_calcs
             If i = 3 Then
                 Call Output.Addpage(doc, page, gfx)
                 Call Output.bold(doc, page, gfx, "ADJACENT POINT (SINGLE) FOOTING PRESSURE")
-                area = dispYLOC
+                disp_y = dispYLOC
                 If adjcpointloc - stemTheel - heelW >= ad_stem Then
                     Call Output.NewLine(doc, page, gfx, 15)
                 Else
@@ -234,9 +234,9 @@ Module adjacent_calcs
             Increment = D / 100 'increments of Y (footing pressure monograph).
             ' The first trapezoid takes the pressure at depth zero as 0.
             last_pressure = 0
-            ' phi and the counters are reset for each footing type, so one type's moments never
+            ' M_top and the counters are reset for each footing type, so one type's moments never
             ' mix into another's.
-            phi = 0
+            M_top = 0
             last_calc_load_loc = 1
             last_calc_fordisp = 1
             For j = 1 To 100
@@ -284,7 +284,7 @@ Module adjacent_calcs
                 ElseIf i = 3 Then
                     F_adjcpoint_H = F_adjcpoint_H + a_t
                 End If
-                phi = phi + b_t
+                M_top = M_top + b_t
                 last_pressure = pressure
 
                 ' A point is stored for the diagram only every 5th step, at steps 5, 10, … 100.
@@ -309,15 +309,15 @@ Module adjacent_calcs
 
             'Vertical Calcs
             If i = 1 Then
-                ' phi / F is the depth of the resultant measured down from the top, and
+                ' M_top / F is the depth of the resultant measured down from the top, and
                 ' subtracting it from H turns it into a height. For example, uniform pressure over
                 ' H = 9 has its resultant at depth 4.5, so dF = 4.5.
-                dF_adjcstrip_H = H - (phi / F_adjcstrip_H)
+                dF_adjcstrip_H = H - (M_top / F_adjcstrip_H)
 
                 If adjcstriploc - stemTheel - heelW >= ad_stem Then
                     F_adjcstrip_V = 0
                     dF_adjcstrip_V = 0
-                    Call Output.adjacent_disp(doc, page, gfx, area, 1)
+                    Call Output.adjacent_disp(doc, page, gfx, disp_y, 1)
                 Else
                     ' a, b and c are the parts of the spread load width that land on the heel. a
                     ' runs on the wall side of the footing, b under the footing itself and c
@@ -352,15 +352,15 @@ Module adjacent_calcs
                     ' The arm is measured from the toe: full base width, less half the loaded
                     ' length on the heel, less any heel beyond the spread zone.
                     dF_adjcstrip_V = toeW + stemTtoe + stemT + stemTheel + heelW - (a + b + c) / 2 - Math.Max(0, (stemTheel + heelW - (adjcstriploc + adjcstripW)) - ad_stem) 'Moment arm
-                    Call Output.adjacent_disp(doc, page, gfx, area, 1)
+                    Call Output.adjacent_disp(doc, page, gfx, disp_y, 1)
                 End If
             ElseIf i = 2 Then
-                dF_adjcline_H = H - (phi / F_adjcline_H)
+                dF_adjcline_H = H - (M_top / F_adjcline_H)
 
                 If adjclineloc - stemTheel - heelW >= ad_stem Then
                     F_adjcline_V = 0
                     dF_adjcline_V = 0
-                    Call Output.adjacent_disp(doc, page, gfx, area, 2)
+                    Call Output.adjacent_disp(doc, page, gfx, disp_y, 2)
                 Else
                     If adjclineloc >= ad_stem Then
                         a = ad_stem - Math.Max(0, adjclineloc - stemTheel - heelW)
@@ -387,15 +387,15 @@ Module adjacent_calcs
                     ' A line load has no width, so it is shared over 2·ad_stem only.
                     F_adjcline_V = -adjclinemag * ((a + c) / (2 * ad_stem)) 'Force
                     dF_adjcline_V = toeW + stemTtoe + stemT + stemTheel + heelW - (a + b + c) / 2 - Math.Max(0, (stemTheel + heelW - adjclineloc) - ad_stem) 'Moment arm
-                    Call Output.adjacent_disp(doc, page, gfx, area, 2)
+                    Call Output.adjacent_disp(doc, page, gfx, disp_y, 2)
                 End If
             ElseIf i = 3 Then
-                dF_adjcpoint_H = H - (phi / F_adjcpoint_H)
+                dF_adjcpoint_H = H - (M_top / F_adjcpoint_H)
 
                 If adjcpointloc - stemTheel - heelW >= ad_stem Then
                     F_adjcpoint_V = 0
                     dF_adjcpoint_V = 0
-                    Call Output.adjacent_disp(doc, page, gfx, area, 3)
+                    Call Output.adjacent_disp(doc, page, gfx, disp_y, 3)
                 Else
                     If adjcpointloc >= ad_stem Then
                         a = ad_stem - Math.Max(0, adjcpointloc - stemTheel - heelW)
@@ -423,7 +423,7 @@ Module adjacent_calcs
                     ' width.
                     F_adjcpoint_V = -adjcpointmag * ((a + c) / (2 * ad_stem)) 'Force
                     dF_adjcpoint_V = toeW + stemTtoe + stemT + stemTheel + heelW - (a + b + c) / 2 - Math.Max(0, (stemTheel + heelW - adjcpointloc) - ad_stem) 'Moment arm
-                    Call Output.adjacent_disp(doc, page, gfx, area, 3)
+                    Call Output.adjacent_disp(doc, page, gfx, disp_y, 3)
                 End If
             End If
 NextLoop:
