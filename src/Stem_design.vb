@@ -96,31 +96,31 @@ Partial Module Stem_design
             factored_V(h) = 0
             factored_M_Neg(h) = 0
             factored_V_Neg(h) = 0
-            Dim temp As Single
-            Dim temp2 As Single
+            Dim M_demand As Single
+            Dim V_demand As Single
 
             ' Ten load combinations from row 1 of the gamma tables.
             For i = 1 To 10
                 'Consider pos case
-                temp = gammaH(1, i) * (backfill_M(h) + passive_M(h)) + gammaF(1, i) * water_M(h) + gammaL(1, i) * (surcharge_M(h) + adjacent_M(h) + axialLL_M(h)) + gammaD(1, i) * axialDL_M(h) + gamma_temp2(1, i) * (topshear_M(h) + topmoment_M(h)) + gamma_temp(1, i) * lateral_M(h) + gammaE(1, i) * seismic_M(h)
+                M_demand = gammaH(1, i) * (backfill_M(h) + passive_M(h)) + gammaF(1, i) * water_M(h) + gammaL(1, i) * (surcharge_M(h) + adjacent_M(h) + axialLL_M(h)) + gammaD(1, i) * axialDL_M(h) + gamma_temp2(1, i) * (topshear_M(h) + topmoment_M(h)) + gamma_temp(1, i) * lateral_M(h) + gammaE(1, i) * seismic_M(h)
                 ' Axial and top-moment loads add moment only, so they have no shear term here.
-                temp2 = gammaH(1, i) * (backfill_V(h) + passive_V(h)) + gammaF(1, i) * water_V(h) + gammaL(1, i) * (surcharge_V(h) + adjacent_V(h)) + gamma_temp2(1, i) * topshear_V(h) + gamma_temp(1, i) * lateral_V(h) + gammaE(1, i) * seismic_V(h)
+                V_demand = gammaH(1, i) * (backfill_V(h) + passive_V(h)) + gammaF(1, i) * water_V(h) + gammaL(1, i) * (surcharge_V(h) + adjacent_V(h)) + gamma_temp2(1, i) * topshear_V(h) + gamma_temp(1, i) * lateral_V(h) + gammaE(1, i) * seismic_V(h)
 
                 ' Restraint columns map to factors as 0 and 2 to H, 1 to F, 3, 4 and 8 to L, 7 to
                 ' D, 9 to gamma_temp2, 5 to gamma_temp and 6 to E. Keep this in step with the
                 ' order in which restraint_M and restraint_V are filled.
-                temp = temp + gammaH(1, i) * (restraint_M(h, 0) + restraint_M(h, 2)) + gammaF(1, i) * restraint_M(h, 1) + gammaL(1, i) * (restraint_M(h, 3) + restraint_M(h, 4) + restraint_M(h, 8)) + gammaD(1, i) * restraint_M(h, 7) + gamma_temp2(1, i) * restraint_M(h, 9) + gamma_temp(1, i) * restraint_M(h, 5) + gammaE(1, i) * restraint_M(h, 6)
-                temp2 = temp2 + gammaH(1, i) * (restraint_V(h, 0) + restraint_V(h, 2)) + gammaF(1, i) * restraint_V(h, 1) + gammaL(1, i) * (restraint_V(h, 3) + restraint_V(h, 4) + restraint_V(h, 8)) + gammaD(1, i) * restraint_V(h, 7) + gamma_temp2(1, i) * restraint_V(h, 9) + gamma_temp(1, i) * restraint_V(h, 5) + gammaE(1, i) * restraint_V(h, 6)
+                M_demand = M_demand + gammaH(1, i) * (restraint_M(h, 0) + restraint_M(h, 2)) + gammaF(1, i) * restraint_M(h, 1) + gammaL(1, i) * (restraint_M(h, 3) + restraint_M(h, 4) + restraint_M(h, 8)) + gammaD(1, i) * restraint_M(h, 7) + gamma_temp2(1, i) * restraint_M(h, 9) + gamma_temp(1, i) * restraint_M(h, 5) + gammaE(1, i) * restraint_M(h, 6)
+                V_demand = V_demand + gammaH(1, i) * (restraint_V(h, 0) + restraint_V(h, 2)) + gammaF(1, i) * restraint_V(h, 1) + gammaL(1, i) * (restraint_V(h, 3) + restraint_V(h, 4) + restraint_V(h, 8)) + gammaD(1, i) * restraint_V(h, 7) + gamma_temp2(1, i) * restraint_V(h, 9) + gamma_temp(1, i) * restraint_V(h, 5) + gammaE(1, i) * restraint_V(h, 6)
 
                 ' Envelopes start at 0, so when every combination is negative at a section,
                 ' factored_M stays 0 and no positive steel is computed there.
-                If temp > factored_M(h) Then factored_M(h) = temp
-                If temp2 > factored_V(h) Then factored_V(h) = temp2
+                If M_demand > factored_M(h) Then factored_M(h) = M_demand
+                If V_demand > factored_V(h) Then factored_V(h) = V_demand
 
                 ' The negative envelope stores magnitudes, so it compares and sizes like the
                 ' positive one.
-                If temp < 0 And Abs(temp) > factored_M_Neg(h) Then factored_M_Neg(h) = Abs(temp)
-                If temp2 < 0 And Abs(temp2) > factored_V_Neg(h) Then factored_V_Neg(h) = Abs(temp2)
+                If M_demand < 0 And Abs(M_demand) > factored_M_Neg(h) Then factored_M_Neg(h) = Abs(M_demand)
+                If V_demand < 0 And Abs(V_demand) > factored_V_Neg(h) Then factored_V_Neg(h) = Abs(V_demand)
             Next
 
             If factored_M(h) > max_M_pos Then max_M_pos = factored_M(h)
@@ -316,8 +316,8 @@ Partial Module Stem_design
             factored_V(h) = 0
             factored_M_Neg(h) = 0
             factored_V_Neg(h) = 0
-            Dim temp As Single 'Demand moment
-            Dim temp2 As Single 'Demand shear
+            Dim M_demand As Single 'Demand moment
+            Dim V_demand As Single 'Demand shear
 
             ' Row 1 of the gamma tables holds the strength factors and row 2 the ASD factors.
             Dim Analysis_Index As Integer = 1 ' default to load factor on LSD
@@ -328,19 +328,19 @@ Partial Module Stem_design
 
             For i = 1 To 10
                 'Consider pos case which is going to generate tension
-                temp = gammaH(Analysis_Index, i) * (backfill_M(h) + passive_M(h)) + gammaF(Analysis_Index, i) * water_M(h) + gammaL(Analysis_Index, i) * (surcharge_M(h) + adjacent_M(h) + axialLL_M(h)) + gammaD(Analysis_Index, i) * axialDL_M(h) + gamma_temp2(Analysis_Index, i) * (topshear_M(h) + topmoment_M(h)) + gamma_temp(Analysis_Index, i) * lateral_M(h) + gammaE(Analysis_Index, i) * seismic_M(h)
-                temp2 = gammaH(Analysis_Index, i) * (backfill_V(h) + passive_V(h)) + gammaF(Analysis_Index, i) * water_V(h) + gammaL(Analysis_Index, i) * (surcharge_V(h) + adjacent_V(h)) + gamma_temp2(Analysis_Index, i) * topshear_V(h) + gamma_temp(Analysis_Index, i) * lateral_V(h) + gammaE(Analysis_Index, i) * seismic_V(h)
+                M_demand = gammaH(Analysis_Index, i) * (backfill_M(h) + passive_M(h)) + gammaF(Analysis_Index, i) * water_M(h) + gammaL(Analysis_Index, i) * (surcharge_M(h) + adjacent_M(h) + axialLL_M(h)) + gammaD(Analysis_Index, i) * axialDL_M(h) + gamma_temp2(Analysis_Index, i) * (topshear_M(h) + topmoment_M(h)) + gamma_temp(Analysis_Index, i) * lateral_M(h) + gammaE(Analysis_Index, i) * seismic_M(h)
+                V_demand = gammaH(Analysis_Index, i) * (backfill_V(h) + passive_V(h)) + gammaF(Analysis_Index, i) * water_V(h) + gammaL(Analysis_Index, i) * (surcharge_V(h) + adjacent_V(h)) + gamma_temp2(Analysis_Index, i) * topshear_V(h) + gamma_temp(Analysis_Index, i) * lateral_V(h) + gammaE(Analysis_Index, i) * seismic_V(h)
 
                 'Includes restraint effects
-                temp = temp + gammaH(Analysis_Index, i) * (restraint_M(h, 0) + restraint_M(h, 2)) + gammaF(Analysis_Index, i) * restraint_M(h, 1) + gammaL(Analysis_Index, i) * (restraint_M(h, 3) + restraint_M(h, 4) + restraint_M(h, 8)) + gammaD(Analysis_Index, i) * restraint_M(h, 7) + gamma_temp2(Analysis_Index, i) * restraint_M(h, 9) + gamma_temp(Analysis_Index, i) * restraint_M(h, 5) + gammaE(Analysis_Index, i) * restraint_M(h, 6)
-                temp2 = temp2 + gammaH(Analysis_Index, i) * (restraint_V(h, 0) + restraint_V(h, 2)) + gammaF(Analysis_Index, i) * restraint_V(h, 1) + gammaL(Analysis_Index, i) * (restraint_V(h, 3) + restraint_V(h, 4) + restraint_V(h, 8)) + gammaD(Analysis_Index, i) * restraint_V(h, 7) + gamma_temp2(Analysis_Index, i) * restraint_V(h, 9) + gamma_temp(Analysis_Index, i) * restraint_V(h, 5) + gammaE(Analysis_Index, i) * restraint_V(h, 6)
+                M_demand = M_demand + gammaH(Analysis_Index, i) * (restraint_M(h, 0) + restraint_M(h, 2)) + gammaF(Analysis_Index, i) * restraint_M(h, 1) + gammaL(Analysis_Index, i) * (restraint_M(h, 3) + restraint_M(h, 4) + restraint_M(h, 8)) + gammaD(Analysis_Index, i) * restraint_M(h, 7) + gamma_temp2(Analysis_Index, i) * restraint_M(h, 9) + gamma_temp(Analysis_Index, i) * restraint_M(h, 5) + gammaE(Analysis_Index, i) * restraint_M(h, 6)
+                V_demand = V_demand + gammaH(Analysis_Index, i) * (restraint_V(h, 0) + restraint_V(h, 2)) + gammaF(Analysis_Index, i) * restraint_V(h, 1) + gammaL(Analysis_Index, i) * (restraint_V(h, 3) + restraint_V(h, 4) + restraint_V(h, 8)) + gammaD(Analysis_Index, i) * restraint_V(h, 7) + gamma_temp2(Analysis_Index, i) * restraint_V(h, 9) + gamma_temp(Analysis_Index, i) * restraint_V(h, 5) + gammaE(Analysis_Index, i) * restraint_V(h, 6)
 
-                If temp > factored_M(h) Then factored_M(h) = temp
-                If temp2 > factored_V(h) Then factored_V(h) = temp2
+                If M_demand > factored_M(h) Then factored_M(h) = M_demand
+                If V_demand > factored_V(h) Then factored_V(h) = V_demand
 
                 'Consider neg case
-                If temp < 0 And Abs(temp) > factored_M_Neg(h) Then factored_M_Neg(h) = Abs(temp)
-                If temp2 < 0 And Abs(temp2) > factored_V_Neg(h) Then factored_V_Neg(h) = Abs(temp2)
+                If M_demand < 0 And Abs(M_demand) > factored_M_Neg(h) Then factored_M_Neg(h) = Abs(M_demand)
+                If V_demand < 0 And Abs(V_demand) > factored_V_Neg(h) Then factored_V_Neg(h) = Abs(V_demand)
             Next
 
             'Select max value
