@@ -10,8 +10,6 @@ Partial Module Stem_design
     ''' prints the table and checks on the next. Lengths in ft, bar data in in., stresses in psf.
     ''' </summary>
     Public Sub stem(ByRef doc As Object)
-        Dim temp As Single
-
         Output.Addpage(doc, page, gfx)
         Output.bold(doc, page, gfx, "STEM STRUCTURAL DESIGN")
         Output.NewLine(doc, page, gfx, 1.25)
@@ -28,8 +26,7 @@ Partial Module Stem_design
         ' The graphs come first: in the symmetric case the print routines overwrite the governing
         ' factored_M and factored_V entries with the negative values. The two frames and the
         ' legend take about 540 pt, so the printout starts on a new page.
-        temp = dispYLOC
-        Output.stem_graphs_disp(doc, page, gfx, temp)
+        Output.stem_graphs_disp(doc, page, gfx, dispYLOC)
 
         Output.Addpage(doc, page, gfx)
         If WallType = "RC_Cant" Then
