@@ -20,7 +20,7 @@ Partial Module Stem_design
         Dim k As Single
 
         Dim c_c As Single, e_t As Single
-        Dim A_s_prov As Single, A_s_prov41 As Single
+        Dim A_s_prov As Single, A_s_prov_neg As Single
         Dim d_double As Single
 
         'display table of required As
@@ -413,7 +413,7 @@ Partial Module Stem_design
         '***************************************************
 
         Dim p As String, v As Integer
-        Dim bg_one As Single
+        Dim s_vert As Single
 
         'find out if the tension reinforcement intersects the neg reinforcement
         Dim check As String = "Yes"
@@ -606,10 +606,10 @@ Partial Module Stem_design
             ' These are the areas provided per foot of wall in in.²: bar area times the number of
             ' bars per 12 in. For example, 0.31 in.² at 12 in. gives 0.31.
             A_s_prov = stemlong_As * (12 / stemlongspcg)
-            If stem2longspcg <> 0 Then A_s_prov41 = stem2long_As * (12 / stem2longspcg)
+            If stem2longspcg <> 0 Then A_s_prov_neg = stem2long_As * (12 / stem2longspcg)
             ' Without a secondary spacing, the negative face is checked with the primary bars, and
             ' there is no division by zero.
-            If stem2longspcg = 0 Then A_s_prov41 = A_s_prov
+            If stem2longspcg = 0 Then A_s_prov_neg = A_s_prov
 
             Output.NewLine(doc, page, gfx, 1.5)
             Output.under(doc, page, gfx, "Minimum Vertical Steel (ACI 318 Section " & p & ":")
@@ -706,16 +706,16 @@ Partial Module Stem_design
             ElseIf code = "2015 IBC" Or code = "2018 IBC" Or code = "2021 IBC" Then
                 p = "7.7.2.3"
             End If
-            bg_one = stemlongspcg
+            s_vert = stemlongspcg
 
             Output.NewLine(doc, page, gfx, 1.25)
             Output.under(doc, page, gfx, "Maximum Spacing of Flexural Reinforcement (ACI 318 Section " & p & "):")
             Output.NewLine(doc, page, gfx, 1.25)
             Output.regsubreg(doc, page, gfx, "s", "v")
-            Output.reg(doc, page, gfx, "= " & bg_one & " in. ")
+            Output.reg(doc, page, gfx, "= " & s_vert & " in. ")
             ' The limit is the lesser of 18 in. and three times the stem thickness in inches. For
             ' stemT = 0.5 ft the limit is 18 in.; for stemT = 0.4 ft it is 14.4 in.
-            If bg_one <= Math.Min(18, 3 * stemT * 12) Then
+            If s_vert <= Math.Min(18, 3 * stemT * 12) Then
                 Output.under(doc, page, gfx, "<")
                 Output.regsubreg(doc, page, gfx, "  s", "v,max")
                 Output.reg(doc, page, gfx, "(= Lesser of 3t and 18 in. = " & Format(Math.Min(18, 3 * stemT * 12), "##0.0") & " in.) ...OK")
@@ -937,16 +937,16 @@ Partial Module Stem_design
 
             ' Compared against the negative-face area, which falls back to the primary bars when
             ' there is no secondary spacing.
-            If A_s_min <= A_s_prov41 Then
+            If A_s_min <= A_s_prov_neg Then
                 Output.under(doc, page, gfx, "<")
                 Output.regsubreg(doc, page, gfx, " A", "s,provided")
-                Output.reg(doc, page, gfx, "(= " & Format(A_s_prov41, "##0.000"))
+                Output.reg(doc, page, gfx, "(= " & Format(A_s_prov_neg, "##0.000"))
                 Output.regsupreg(doc, page, gfx, " in.", "2")
                 Output.reg(doc, page, gfx, "/ft)")
                 Output.reg(doc, page, gfx, " ...OK")
             Else
                 Output.regsubreg(doc, page, gfx, "> A", "s,provided")
-                Output.reg(doc, page, gfx, "(= " & Format(A_s_prov41, "##0.000"))
+                Output.reg(doc, page, gfx, "(= " & Format(A_s_prov_neg, "##0.000"))
                 Output.regsupreg(doc, page, gfx, " in.", "2")
                 Output.reg(doc, page, gfx, "/ft)")
                 Output.bold(doc, page, gfx, " ...NG")
@@ -963,15 +963,15 @@ Partial Module Stem_design
             End If
             ' The negative face uses the secondary spacing only for two curtains. The other
             ' layouts place the same primary bars on both faces.
-            bg_one = stemlongspcg
-            If stemlongpos = "Two curtains" Then bg_one = stem2longspcg
+            s_vert = stemlongspcg
+            If stemlongpos = "Two curtains" Then s_vert = stem2longspcg
 
             Output.NewLine(doc, page, gfx, 1.25)
             Output.under(doc, page, gfx, "Maximum Spacing of Flexural Reinforcement (ACI 318 Section " & p & "):")
             Output.NewLine(doc, page, gfx, 1.25)
             Output.regsubreg(doc, page, gfx, "s", "v")
-            Output.reg(doc, page, gfx, "= " & bg_one & " in. ")
-            If bg_one <= Math.Min(18, 3 * stemT * 12) Then
+            Output.reg(doc, page, gfx, "= " & s_vert & " in. ")
+            If s_vert <= Math.Min(18, 3 * stemT * 12) Then
                 Output.under(doc, page, gfx, "<")
                 Output.regsubreg(doc, page, gfx, "  s", "v,max")
                 Output.reg(doc, page, gfx, "(= Lesser of 3t and 18 in. = " & Format(Math.Min(18, 3 * stemT * 12), "##0.0") & " in.) ...OK")
