@@ -385,7 +385,7 @@ Partial Module Stem_design
             Output.NewLine(doc, page, gfx, 1.0#)
             Output.shift_x(132)
             Output.reg(doc, page, gfx, "= (" & Phi_V & ") (2) (" & lambda & ") (")
-            Output.reg_sqrt(doc, page, gfx, CStr(stemconcfc / 144))
+            Output.reg_sqrt(doc, page, gfx, stemconcfc / 144)
             Output.reg(doc, page, gfx, " psi) (" & Format(d_value, "##0.00") * 12 & " in.) = " & Format(stem_V_points(2, 2) / 1000, "##0.00") & " kip/ft")
 
             Output.NewLine(doc, page, gfx, 1.0#)

@@ -334,7 +334,7 @@ Module passive_calcs
                     ' The table holds Ceiling(stemH·6) rows. stemH=8 uses rows 0 to 47, and
                     ' stemH=8.25 uses rows 0 to 49. two_in_incrmnt must have at least that many
                     ' rows.
-                    For ii = 0 To Math.Ceiling(CDbl(stemH * 6)) - 1
+                    For ii = 0 To Math.Ceiling(stemH * 6) - 1
 
                         ' Column 0 is compared with the same threshold as z_stem, and column 1
                         ' receives the load. Rows above the passive zone are zeroed.

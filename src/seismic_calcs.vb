@@ -272,7 +272,7 @@ Module seismic_calcs
                 Output.regsupreg(doc, PublicVariables.page, PublicVariables.gfx, " / [sin", "2")
                 Output.reg(doc, PublicVariables.page, PublicVariables.gfx, "(" & PublicVariables.thetasoil & ") sin(" & PublicVariables.thetasoil & "-" & PublicVariables.delta & ")")
                 Output.reg(doc, PublicVariables.page, PublicVariables.gfx, " [1 +  ")
-                Output.coulomb_sqrt(doc, PublicVariables.page, PublicVariables.gfx, CStr(PublicVariables.alpha), CStr(phi_e), CStr(PublicVariables.thetasoil), CStr(PublicVariables.delta))
+                Output.coulomb_sqrt(doc, PublicVariables.page, PublicVariables.gfx, PublicVariables.alpha, phi_e, PublicVariables.thetasoil, PublicVariables.delta)
                 Output.regsupreg(doc, PublicVariables.page, PublicVariables.gfx, "]", "2")
                 Output.reg(doc, PublicVariables.page, PublicVariables.gfx, "]")
                 Output.NewLine(doc, PublicVariables.page, PublicVariables.gfx, 1)

@@ -271,7 +271,7 @@ skip:
 
             ' initialise DOF_Q
             For j = 0 To DOF_num - 1
-                DOF_Q(j) = CSng(0)
+                DOF_Q(j) = 0
             Next
 
             'add eccentric axial to moment
