@@ -7,7 +7,7 @@ Imports PdfSharp.Fonts
 Module surcharge_calcs
     Dim doc As New PdfSharp.Pdf.PdfDocument
     Public Sub surcharge(ByRef doc)
-        Dim h, k, Q_surcharge As Single
+        Dim h, h_foot, H_surcharge As Single
 
         ' This is the rise of the sloped backfill across the stem batter plus the heel, with
         ' angles converted from degrees. For example backH = 10, thetastem = 90, heelW = 4 and
@@ -17,15 +17,15 @@ Module surcharge_calcs
         ' The pressure height runs down to the bottom of the key only when the key pressure is not
         ' adjusted.
         If ifkey = True And ifadjustkeypress = False Then
-            k = footT + keyD
+            h_foot = footT + keyD
 
         Else
-            k = footT
+            h_foot = footT
 
         End If
 
         ' Full height over which the uniform lateral surcharge pressure acts.
-        Q_surcharge = backH + h + k
+        H_surcharge = backH + h + h_foot
 
         Dim unisur_loc_y As Single
 
@@ -208,11 +208,11 @@ Module surcharge_calcs
 
             ' Rectangular pressure times height, for example 82.5 psf * 12 = 990 per unit length
             ' of wall.
-            F_surcharge_H = str_sur * Q_surcharge
+            F_surcharge_H = str_sur * H_surcharge
 
             ' A rectangle's resultant acts at mid-height of the pressure diagram. With a key
-            ' included, keyD is taken off, so Q = 12 and keyD = 1.5 give 4.5.
-            dF_surcharge_H = Q_surcharge / 2
+            ' included, keyD is taken off, so H = 12 and keyD = 1.5 give 4.5.
+            dF_surcharge_H = H_surcharge / 2
 
             If ifkey = True And ifadjustkeypress = False Then
                 dF_surcharge_H = dF_surcharge_H - keyD
@@ -226,7 +226,7 @@ Module surcharge_calcs
             ' middle of the loaded strip at the heel end.
             dF_surcharge_V = toeW + stemTtoe + stemT + stemTheel + heelW - (0.5 * (stemTheel + heelW - ((stemTheel / stemH) * (stemH - backH))))
 
-            Dim verptsurch As Single
+            Dim sigma_sur As Single
 
             'surcharged added to the stem
 
@@ -244,17 +244,17 @@ Module surcharge_calcs
 
                     If analysis = "EFP" Then
 
-                        verptsurch = unisurK * unisurP
+                        sigma_sur = unisurK * unisurP
 
                     Else
-                        verptsurch = k_active * unisurP
+                        sigma_sur = k_active * unisurP
 
                     End If
 
                     ' Shear is pressure times depth below the backfill top, and moment is that
                     ' shear times half the depth. For example 82.5 * 4 = 330 and 330 * 4 / 2 =
                     ' 660.
-                    surcharge_V(i) = verptsurch * (z_stem(i) - stemH + backH)
+                    surcharge_V(i) = sigma_sur * (z_stem(i) - stemH + backH)
                     surcharge_M(i) = surcharge_V(i) * (z_stem(i) - stemH + backH) / 2
 
                 End If
