@@ -16,7 +16,7 @@ Module seismic_calcs
     ''' </summary>
     Public Sub seismic(ByRef doc)
 
-        Dim alpha_s As Single 'Reduced boundary slope
+        Dim h_slope As Single 'Rise of the sloped backfill
         Dim K_ae, phi_e, wedge, theta_w As Single 'Component of coulomb eq.
         Dim theta_seismic As Single
         Dim y1, y2, seismicLTH, seismicLBH, seismicLLOC, seismicV, staticV, netV As Single
@@ -51,15 +51,15 @@ Module seismic_calcs
             ' back to the heel end (the stem batter over backH plus heelW) times the backfill
             ' slope tan(alpha). With a vertical stem (thetastem = 90), heelW = 6 and tan(alpha) =
             ' 0.5, it is 3.
-            alpha_s = (PublicVariables.backH * Math.Tan((Math.PI / 2) - PublicVariables.thetastem * Math.PI / 180) + PublicVariables.heelW) * Math.Tan((PublicVariables.alpha * Math.PI) / 180)
+            h_slope = (PublicVariables.backH * Math.Tan((Math.PI / 2) - PublicVariables.thetastem * Math.PI / 180) + PublicVariables.heelW) * Math.Tan((PublicVariables.alpha * Math.PI) / 180)
             ' The wall height H used by both methods is slope rise plus retained height plus
             ' footing thickness, plus key depth only when a key exists and ifadjustkeypress is
             ' False. The same key test recurs for dsum and dF_seismic_H and must stay in step with
             ' this one.
             If PublicVariables.ifkey And PublicVariables.ifadjustkeypress = False Then
-                theta_w = alpha_s + PublicVariables.backH + PublicVariables.footT + PublicVariables.keyD
+                theta_w = h_slope + PublicVariables.backH + PublicVariables.footT + PublicVariables.keyD
             Else
-                theta_w = alpha_s + PublicVariables.backH + PublicVariables.footT
+                theta_w = h_slope + PublicVariables.backH + PublicVariables.footT
             End If
 
             ' Any selection other than this exact text takes the report-value branch.
@@ -84,18 +84,18 @@ Module seismic_calcs
                     dsum = dsum + PublicVariables.keyD
                 End If
 
-                Dim phi As Single
+                Dim r_top As Single
                 ' Ratio of top to bottom pressure that puts the centroid of a trapezoid of height
-                ' theta_w at dsum above its base, from theta_w(1 + 2phi) / (3(1 + phi)) = dsum.
-                ' For theta_w = 12 and dsum = 6, phi = 6 / 6 = 1, which is uniform. For dsum = 4
-                ' (theta_w/3), phi = 0. Both pressures stay non-negative only for dsum between
+                ' theta_w at dsum above its base, from theta_w(1 + 2r_top) / (3(1 + r_top)) = dsum.
+                ' For theta_w = 12 and dsum = 6, r_top = 6 / 6 = 1, which is uniform. For dsum = 4
+                ' (theta_w/3), r_top = 0. Both pressures stay non-negative only for dsum between
                 ' theta_w/3 and 2·theta_w/3. At 2·theta_w/3 the denominator is zero, and Single
                 ' division gives infinity instead of throwing.
-                phi = (3 * dsum - theta_w) / (2 * theta_w - 3 * dsum)
-                ' Comes from the resultant F = theta_w(top + bottom)/2 with top = phi·bottom. For
-                ' F = 1200 plf, theta_w = 12 and phi = 1, both pressures are 100 psf.
-                seismicLBH = 2 * PublicVariables.F_seismic_H / (theta_w * (1 + phi))
-                seismicLTH = phi * seismicLBH
+                r_top = (3 * dsum - theta_w) / (2 * theta_w - 3 * dsum)
+                ' Comes from the resultant F = theta_w(top + bottom)/2 with top = r_top·bottom. For
+                ' F = 1200 plf, theta_w = 12 and r_top = 1, both pressures are 100 psf.
+                seismicLBH = 2 * PublicVariables.F_seismic_H / (theta_w * (1 + r_top))
+                seismicLTH = r_top * seismicLBH
 
                 Output.regsubreg(doc, PublicVariables.page, PublicVariables.gfx, "Strength-level F", "seismic")
                 Output.reg(doc, PublicVariables.page, PublicVariables.gfx, " = " + Format(PublicVariables.F_seismic_H, "##0.00") + " plf applied at " + Format(Val(MainForm.TextBox44.Text), "##0.0") + " ft from the top of the footing.")
