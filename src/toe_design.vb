@@ -12,7 +12,7 @@ Public Module toe_design
     Sub toe(ByRef doc)
         Dim i As Integer
         Dim BRpres_x As Single
-        Dim totalmoment_footingNOdmgcase(8), totalmoment_backfilldmgcase(8), Shear_footingdmgcase(8), M_toe As Single
+        Dim totalmoment_footingNOdmgcase(8), totalmoment_backfilldmgcase(8), Shear_footingdmgcase(8), As_min As Single
         Dim hookedextension As Single
         Dim strtextension As Single
         Dim Mn, a As Single
@@ -337,18 +337,18 @@ Public Module toe_design
         Call Output.under(doc, PublicVariables.page, PublicVariables.gfx, "Minimum Flexural Steel (ACI 318 Section " & bcheck & "):")
         Call Output.NewLine(doc, PublicVariables.page, PublicVariables.gfx, 1.15)
 
-        ' M_toe holds the minimum steel area in in²/ft, not a moment. 0.0216 is 0.0018 over a 12
+        ' As_min is the minimum steel area in in²/ft. 0.0216 is 0.0018 over a 12
         ' in. strip, so a 1.5 ft footing gives 0.0216 × 18 = 0.389 in²/ft. The three branches
-        ' cover every code and fy, so M_toe is always set before the transverse check reads it.
+        ' cover every code and fy, so As_min is always set before the transverse check reads it.
         If PublicVariables.code = "2021 IBC" Then
-            M_toe = 0.0216 * PublicVariables.footT * 12
+            As_min = 0.0216 * PublicVariables.footT * 12
             Call Output.regsubreg(doc, PublicVariables.page, PublicVariables.gfx, "A", "s,min")
             Call Output.reg(doc, PublicVariables.page, PublicVariables.gfx, "= 0.0018")
             Call Output.regsubreg(doc, PublicVariables.page, PublicVariables.gfx, "A", "g")
             Call Output.NewLine(doc, PublicVariables.page, PublicVariables.gfx, 1.15)
             Call Output.shift_x(95)
             Call Output.reg(doc, PublicVariables.page, PublicVariables.gfx, "= (0.0018) (12 in.) (" & Format(PublicVariables.footT * 12, "##0.00") & " in.)")
-            Call Output.reg(doc, PublicVariables.page, PublicVariables.gfx, "= " & Format(M_toe, "##0.000"))
+            Call Output.reg(doc, PublicVariables.page, PublicVariables.gfx, "= " & Format(As_min, "##0.000"))
             Call Output.regsupreg(doc, PublicVariables.page, PublicVariables.gfx, " in.", "2")
             Call Output.reg(doc, PublicVariables.page, PublicVariables.gfx, "/ft")
         End If
@@ -363,16 +363,16 @@ Public Module toe_design
             ' 108 is 0.0018 × 60,000, so this is the 60,000/fy scaled ratio over a 12 in. strip.
             ' The next line floors it at 0.0014 × 12 × h. At 80,000 psi and h = 18 in. the ratio
             ' gives 0.292 against a floor of 0.302 in²/ft, so the floor governs.
-            M_toe = 108 / (PublicVariables.rebarfy / 144) * 12 * PublicVariables.footT * 12
-            M_toe = Math.Max(M_toe, 0.0168 * PublicVariables.footT * 12)
+            As_min = 108 / (PublicVariables.rebarfy / 144) * 12 * PublicVariables.footT * 12
+            As_min = Math.Max(As_min, 0.0168 * PublicVariables.footT * 12)
             Call Output.NewLine(doc, PublicVariables.page, PublicVariables.gfx, 1.15)
             Call Output.shift_x(95)
-            If M_toe = 108 / (PublicVariables.rebarfy / 144) * 12 * PublicVariables.footT * 12 Then
+            If As_min = 108 / (PublicVariables.rebarfy / 144) * 12 * PublicVariables.footT * 12 Then
                 Call Output.reg(doc, PublicVariables.page, PublicVariables.gfx, "= (" & Format(108 / (PublicVariables.rebarfy / 144), "##0.0000") & ") (12 in.) (" & Format(PublicVariables.footT * 12, "##0.00") & " in.)")
             Else
                 Call Output.reg(doc, PublicVariables.page, PublicVariables.gfx, "= (" & 0.0014 & ") (12 in.) (" & Format(PublicVariables.footT * 12, "##0.00") & " in.)")
             End If
-            Call Output.reg(doc, PublicVariables.page, PublicVariables.gfx, "= " & Format(M_toe, "##0.000"))
+            Call Output.reg(doc, PublicVariables.page, PublicVariables.gfx, "= " & Format(As_min, "##0.000"))
             Call Output.regsupreg(doc, PublicVariables.page, PublicVariables.gfx, " in.", "2")
             Call Output.reg(doc, PublicVariables.page, PublicVariables.gfx, "/ft")
         End If
@@ -382,16 +382,16 @@ Public Module toe_design
 
             Call Output.regsubreg(doc, PublicVariables.page, PublicVariables.gfx, "A", "g")
             ' 0.024 is 0.0020 over a 12 in. strip.
-            M_toe = 0.024 * PublicVariables.footT * 12
+            As_min = 0.024 * PublicVariables.footT * 12
             Call Output.NewLine(doc, PublicVariables.page, PublicVariables.gfx, 1.15)
             Call Output.shift_x(95)
             Call Output.reg(doc, PublicVariables.page, PublicVariables.gfx, "= (0.0020 ) (12 in.) (" & Format(PublicVariables.footT * 12, "##0.00") & " in.)")
-            Call Output.reg(doc, PublicVariables.page, PublicVariables.gfx, "= " & Format(M_toe, "##0.000"))
+            Call Output.reg(doc, PublicVariables.page, PublicVariables.gfx, "= " & Format(As_min, "##0.000"))
             Call Output.regsupreg(doc, PublicVariables.page, PublicVariables.gfx, " in.", "2")
             Call Output.reg(doc, PublicVariables.page, PublicVariables.gfx, "/ft")
         End If
         ' Provided steel per foot is the bar area times 12 / spacing.
-        If M_toe <= PublicVariables.toelong_As * (12 / PublicVariables.toelongspcg) Then
+        If As_min <= PublicVariables.toelong_As * (12 / PublicVariables.toelongspcg) Then
             Call Output.under(doc, PublicVariables.page, PublicVariables.gfx, "<")
             Call Output.regsubreg(doc, PublicVariables.page, PublicVariables.gfx, " A", "s,provided")
             Call Output.reg(doc, PublicVariables.page, PublicVariables.gfx, "(= " & Format(PublicVariables.toelong_As * (12 / PublicVariables.toelongspcg), "##0.000"))
@@ -577,10 +577,10 @@ Public Module toe_design
             Call Output.reg(doc, PublicVariables.page, PublicVariables.gfx, "0.0")
             n_b = 0
         End If
-        ' The required ratio divides M_toe, the minimum area per foot from the flexure checks, by
+        ' The required ratio divides As_min, the minimum area per foot from the flexure checks, by
         ' the 12 in. strip × thickness. It reduces to the coefficient used there, e.g.
         ' 0.389 / (12 × 18) = 0.0018.
-        comproductvalue = M_toe / (12 * PublicVariables.footT * 12)
+        comproductvalue = As_min / (12 * PublicVariables.footT * 12)
         If n_b >= comproductvalue Then
             Call Output.reg(doc, PublicVariables.page, PublicVariables.gfx, "  ")
             Call Output.under(doc, PublicVariables.page, PublicVariables.gfx, ">")
