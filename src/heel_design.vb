@@ -17,7 +17,7 @@ Module heel_design
         Dim j As Integer
         Dim d, A, phiMn, phiVn, Vue, Vc_max, beta1 As Single
         Dim psi_S, psi_E, psi_T, psi_R, psi_C, Omega_A, psi_V, Rho_w As Single
-        Dim c_min, Mpd, e_t_min, cover_spacing As Single
+        Dim c_min, As_min, e_t_min, cover_spacing As Single
         Dim L_d, L_dh As Single
         Dim rho_t, rho_t_min As Single
         Dim regio As String
@@ -349,9 +349,9 @@ Module heel_design
         OUTPUT.under(doc, PublicVariables.page, PublicVariables.gfx, "Minimum Flexural Reinforcement (ACI 318 Section " & regio & "):")
         OUTPUT.NewLine(doc, PublicVariables.page, PublicVariables.gfx, 1.25)
 
-        ' Mpd is in in² per foot: 0.0018 × 12 in. × h in inches. h = 12 in. gives 0.259.
+        ' As_min is in in² per foot: 0.0018 × 12 in. × h in inches. h = 12 in. gives 0.259.
         If PublicVariables.code = "2021 IBC" Then
-            Mpd = 0.0216 * PublicVariables.footT * 12
+            As_min = 0.0216 * PublicVariables.footT * 12
             OUTPUT.regsubreg(doc, PublicVariables.page, PublicVariables.gfx, "A", "s,min")
             OUTPUT.shift_x(95)
             OUTPUT.reg(doc, PublicVariables.page, PublicVariables.gfx, "= 0.0018")
@@ -359,7 +359,7 @@ Module heel_design
             OUTPUT.NewLine(doc, PublicVariables.page, PublicVariables.gfx, 1)
             OUTPUT.shift_x(95)
             OUTPUT.reg(doc, PublicVariables.page, PublicVariables.gfx, "= (0.0018) (12 in.) (" & Format(PublicVariables.footT * 12, ("##0.00")) & " in.)")
-            OUTPUT.reg(doc, PublicVariables.page, PublicVariables.gfx, "= " & Format(Mpd, "##0.000"))
+            OUTPUT.reg(doc, PublicVariables.page, PublicVariables.gfx, "= " & Format(As_min, "##0.000"))
             OUTPUT.regsupreg(doc, PublicVariables.page, PublicVariables.gfx, " in.", "2")
             OUTPUT.reg(doc, PublicVariables.page, PublicVariables.gfx, "/ft")
         End If
@@ -374,15 +374,15 @@ Module heel_design
             OUTPUT.regsubreg(doc, PublicVariables.page, PublicVariables.gfx, "A", "g")
             ' 108/fy (psi) equals 0.0018×60,000/fy, with a floor of 0.0014 applied next. fy 75 ksi
             ' and h 12 in. give 0.207 against 0.202, so the fy term governs.
-            Mpd = 108 / (PublicVariables.rebarfy / 144) * 12 * PublicVariables.footT * 12
-            Mpd = System.Math.Max(Mpd, 0.0168 * PublicVariables.footT * 12)
+            As_min = 108 / (PublicVariables.rebarfy / 144) * 12 * PublicVariables.footT * 12
+            As_min = System.Math.Max(As_min, 0.0168 * PublicVariables.footT * 12)
             OUTPUT.NewLine(doc, PublicVariables.page, PublicVariables.gfx, 1.15)
             OUTPUT.shift_x(95)
-            If Mpd = 108 / (PublicVariables.rebarfy / 144) * 12 * PublicVariables.footT * 12 Then
+            If As_min = 108 / (PublicVariables.rebarfy / 144) * 12 * PublicVariables.footT * 12 Then
                 OUTPUT.reg(doc, PublicVariables.page, PublicVariables.gfx, "= (" & Format(108 / (PublicVariables.rebarfy / 144), "##0.0000") & ") (12 in.) (" & Format(PublicVariables.footT * 12, ("##0.00")) & " in.)")
             Else : OUTPUT.reg(doc, PublicVariables.page, PublicVariables.gfx, "= (" & 0.0014 & ") (12 in.) (" & Format(PublicVariables.footT * 12, ("##0.00")) & " in.)")
             End If
-            OUTPUT.reg(doc, PublicVariables.page, PublicVariables.gfx, "= " & Format(Mpd, "##0.000"))
+            OUTPUT.reg(doc, PublicVariables.page, PublicVariables.gfx, "= " & Format(As_min, "##0.000"))
             OUTPUT.regsupreg(doc, PublicVariables.page, PublicVariables.gfx, " in.", "2")
             OUTPUT.reg(doc, PublicVariables.page, PublicVariables.gfx, "/ft")
         End If
@@ -394,17 +394,17 @@ Module heel_design
             OUTPUT.regsubreg(doc, PublicVariables.page, PublicVariables.gfx, "A", "g")
             ' Below 60 ksi the ratio is 0.0020, which is 0.024 in² per foot for each inch of
             ' thickness.
-            Mpd = 0.024 * PublicVariables.footT * 12
+            As_min = 0.024 * PublicVariables.footT * 12
             OUTPUT.NewLine(doc, PublicVariables.page, PublicVariables.gfx, 1.15)
             OUTPUT.shift_x(95)
             OUTPUT.reg(doc, PublicVariables.page, PublicVariables.gfx, "= (0.0020 ) (12 in.) (" & Format(PublicVariables.footT * 12, ("##0.00")) & " in.)")
-            OUTPUT.reg(doc, PublicVariables.page, PublicVariables.gfx, "= " & Format(Mpd, "##0.000"))
+            OUTPUT.reg(doc, PublicVariables.page, PublicVariables.gfx, "= " & Format(As_min, "##0.000"))
             OUTPUT.regsupreg(doc, PublicVariables.page, PublicVariables.gfx, " in.", "2")
             OUTPUT.reg(doc, PublicVariables.page, PublicVariables.gfx, "/ft")
         End If
 
         ' Provided steel per foot is the bar area times 12/spacing.
-        If Mpd <= PublicVariables.heellong_As * (12 / PublicVariables.heellongspcg) Then
+        If As_min <= PublicVariables.heellong_As * (12 / PublicVariables.heellongspcg) Then
             OUTPUT.under(doc, PublicVariables.page, PublicVariables.gfx, "<")
             OUTPUT.regsubreg(doc, PublicVariables.page, PublicVariables.gfx, " A", "s,provided")
             OUTPUT.reg(doc, PublicVariables.page, PublicVariables.gfx, "(= " & Format(PublicVariables.heellong_As * (12 / PublicVariables.heellongspcg), ("##0.000")))
@@ -599,10 +599,10 @@ Module heel_design
             rho_t = 0
         End If
 
-        ' The transverse minimum reuses Mpd from the minimum flexural reinforcement block, so that
-        ' block must run first on every code path. Mpd is per foot, so rho_t_min divides it by the
+        ' The transverse minimum reuses As_min from the minimum flexural reinforcement block, so that
+        ' block must run first on every code path. As_min is per foot, so rho_t_min divides it by the
         ' 12 in. strip and footT, which must be nonzero.
-        rho_t_min = Mpd / (12 * PublicVariables.footT * 12)
+        rho_t_min = As_min / (12 * PublicVariables.footT * 12)
         If rho_t >= rho_t_min Then
             OUTPUT.reg(doc, PublicVariables.page, PublicVariables.gfx, "  ")
             OUTPUT.under(doc, PublicVariables.page, PublicVariables.gfx, ">")
