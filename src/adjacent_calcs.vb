@@ -5,7 +5,7 @@ Module adjacent_calcs
     Dim doc As New PdfDocument() 'document
 
     Public Sub adjacent(ByRef doc)
-        Dim increment As Single, X As Single, a As Single, a_t As Single, b As Single, b_t As Single, M_top As Single, ad_stem As Single, D As Single, H As Single, pressure As Single, last_pressure As Single, disp_y As Single, two_tier_stem(50) As Single, stemH_look_up As Single, stemH_look_up_V_inc As Single, stemH_look_up_M_inc As Single
+        Dim increment As Single, X As Single, a As Single, a_t As Single, b As Single, b_t As Single, M_top As Single, ad_stem As Single, D As Single, H As Single, pressure As Single, last_pressure As Single, disp_y As Single, slice_force(50) As Single, stemH_look_up As Single, last_stem_pressure As Single, stem_pressure As Single
         Dim c As Single, last_calc_load_loc As Integer, last_calc_fordisp As Integer
         ' Every total and peak is cleared first, so a run with no adjacent footings leaves zeros
         ' and nothing from a previous run.
@@ -445,8 +445,8 @@ NextLoop:
         End If
 
         '***** STEM ADJACENT DEAD LOAD *****
-        stemH_look_up_V_inc = 0
-        stemH_look_up_M_inc = 0
+        last_stem_pressure = 0
+        stem_pressure = 0
         adjacent_V(0) = 0
         adjacent_M(0) = 0
         For i = 1 To 50
@@ -461,7 +461,7 @@ NextLoop:
                 'will go through this if there will be an adjacent line load
                 a = Math.Atan((adjcstriploc + adjcstripW / 2) / stemH_look_up)
                 b = Math.Atan((adjcstriploc + adjcstripW) / stemH_look_up) - Math.Atan(adjcstriploc / stemH_look_up)
-                stemH_look_up_M_inc = 2 * adjcstripmag * (b - Math.Sin(b) * Math.Cos(2 * a)) / Math.PI
+                stem_pressure = 2 * adjcstripmag * (b - Math.Sin(b) * Math.Cos(2 * a)) / Math.PI
             End If
 
             If ifadjcline = True And z_stem(i) > stemH - backH + adjclineD Then
@@ -469,43 +469,43 @@ NextLoop:
                 ' The stem pressure uses backH minus the footing depth as its height, without
                 ' footT, so it is not the H used in the base pressure above.
                 If adjclineloc <= 0.4 * (backH - adjclineD) Then
-                    stemH_look_up_M_inc = stemH_look_up_M_inc + 0.203 * adjclinemag / (backH - adjclineD) * ((stemH_look_up / (backH - adjclineD)) / (0.16 + (stemH_look_up / (backH - adjclineD)) ^ 2) ^ 2)
+                    stem_pressure = stem_pressure + 0.203 * adjclinemag / (backH - adjclineD) * ((stemH_look_up / (backH - adjclineD)) / (0.16 + (stemH_look_up / (backH - adjclineD)) ^ 2) ^ 2)
                 Else
-                    stemH_look_up_M_inc = stemH_look_up_M_inc + 4 * adjclinemag / (backH - adjclineD) / Math.PI * ((adjclineloc / (backH - adjclineD)) ^ 2 * (stemH_look_up / (backH - adjclineD))) / ((adjclineloc / (backH - adjclineD)) ^ 2 + (stemH_look_up / (backH - adjclineD)) ^ 2) ^ 2
+                    stem_pressure = stem_pressure + 4 * adjclinemag / (backH - adjclineD) / Math.PI * ((adjclineloc / (backH - adjclineD)) ^ 2 * (stemH_look_up / (backH - adjclineD))) / ((adjclineloc / (backH - adjclineD)) ^ 2 + (stemH_look_up / (backH - adjclineD)) ^ 2) ^ 2
                 End If
             End If
 
             If ifadjcpoint = True And z_stem(i) > stemH - backH + adjcpointD Then
                 stemH_look_up = z_stem(i) - stemH + backH - adjcpointD
                 If adjcpointloc <= 0.4 * (backH - adjcpointD) Then
-                    stemH_look_up_M_inc = stemH_look_up_M_inc + 0.28 * adjcpointmag / (backH - adjcpointD) ^ 2 * ((stemH_look_up / (backH - adjcpointD)) ^ 2 / (0.16 + (stemH_look_up / (backH - adjcpointD)) ^ 2) ^ 2)
+                    stem_pressure = stem_pressure + 0.28 * adjcpointmag / (backH - adjcpointD) ^ 2 * ((stemH_look_up / (backH - adjcpointD)) ^ 2 / (0.16 + (stemH_look_up / (backH - adjcpointD)) ^ 2) ^ 2)
                 Else
-                    stemH_look_up_M_inc = stemH_look_up_M_inc + 177 * adjcpointmag / (backH - adjcpointD) ^ 2 * ((adjcpointloc / (backH - adjcpointD)) ^ 2 * (stemH_look_up / (backH - adjcpointD)) ^ 2) / ((adjcpointloc / (backH - adjcpointD)) ^ 2 + (stemH_look_up / (backH - adjcpointD)) ^ 2) ^ 2
+                    stem_pressure = stem_pressure + 177 * adjcpointmag / (backH - adjcpointD) ^ 2 * ((adjcpointloc / (backH - adjcpointD)) ^ 2 * (stemH_look_up / (backH - adjcpointD)) ^ 2) / ((adjcpointloc / (backH - adjcpointD)) ^ 2 + (stemH_look_up / (backH - adjcpointD)) ^ 2) ^ 2
                 End If
             End If
 
             ' Each stem slice force is the trapezoid of the pressure at the previous node (held in
-            ' stemH_look_up_V_inc) and at this node, times the slice height stemH/50. For example,
+            ' last_stem_pressure) and at this node, times the slice height stemH/50. For example,
             ' stemH = 10 gives 0.2 ft slices.
-            two_tier_stem(i) = (stemH / 50) * (stemH_look_up_M_inc + stemH_look_up_V_inc) / 2
+            slice_force(i) = (stemH / 50) * (stem_pressure + last_stem_pressure) / 2
             For j = 1 To i
-                adjacent_V(i) += two_tier_stem(j)
+                adjacent_V(i) += slice_force(j)
                 ' The lever arm runs from the midpoint of slice j down to node i, which is (i - j
                 ' + 1/2) slices. With stemH = 10, i = 3 and j = 1, that is 2.5 × 0.2 = 0.5 ft. V
                 ' and M are rebuilt from every slice on each pass, so node i never depends on node
                 ' i-1's totals.
-                adjacent_M(i) += (two_tier_stem(j) * ((i - j) + 1 / 2)) * (stemH / 50)
+                adjacent_M(i) += (slice_force(j) * ((i - j) + 1 / 2)) * (stemH / 50)
             Next j
             ' This node's pressure becomes the "previous" value for the next slice. The running
             ' value is then cleared so the next node starts from zero.
-            stemH_look_up_V_inc = stemH_look_up_M_inc
-            stemH_look_up_M_inc = 0
+            last_stem_pressure = stem_pressure
+            stem_pressure = 0
         Next i
 
         ' Call iterations in restrained controlling decision variables.
         If ifrestd = True Then
-            stemH_look_up_V_inc = 0
-            stemH_look_up_M_inc = 0
+            last_stem_pressure = 0
+            stem_pressure = 0
             ' Restrained walls are worked in steps of 6 per foot (2 inches). For example, stemH =
             ' 10.2 gives Ceiling(61.2) = 62 rows, numbered 0 to 61.
             For l = 0 To Math.Ceiling(stemH * 6) - 1
@@ -517,32 +517,32 @@ NextLoop:
                     'will go through this if there will be an adjacent line load
                     a = Math.Atan((adjcstriploc + adjcstripW / 2) / stemH_look_up)
                     b = Math.Atan((adjcstriploc + adjcstripW) / stemH_look_up) - Math.Atan(adjcstriploc / stemH_look_up)
-                    stemH_look_up_M_inc = 2 * adjcstripmag * (b - Math.Sin(b) * Math.Cos(2 * a)) / Math.PI
+                    stem_pressure = 2 * adjcstripmag * (b - Math.Sin(b) * Math.Cos(2 * a)) / Math.PI
                 End If
 
                 If ifadjcline = True And two_in_incrmnt(l, 0) > stemH - backH + adjclineD Then
                     stemH_look_up = two_in_incrmnt(l, 0) - stemH + backH - adjclineD
                     If adjclineloc <= 0.4 * (backH - adjclineD) Then
-                        stemH_look_up_M_inc = stemH_look_up_M_inc + 0.203 * adjclinemag / (backH - adjclineD) * ((stemH_look_up / (backH - adjclineD)) / (0.16 + (stemH_look_up / (backH - adjclineD)) ^ 2) ^ 2)
+                        stem_pressure = stem_pressure + 0.203 * adjclinemag / (backH - adjclineD) * ((stemH_look_up / (backH - adjclineD)) / (0.16 + (stemH_look_up / (backH - adjclineD)) ^ 2) ^ 2)
                     Else
-                        stemH_look_up_M_inc = stemH_look_up_M_inc + 4 * adjclinemag / (backH - adjclineD) / Math.PI * ((adjclineloc / (backH - adjclineD)) ^ 2 * (stemH_look_up / (backH - adjclineD))) / ((adjclineloc / (backH - adjclineD)) ^ 2 + (stemH_look_up / (backH - adjclineD)) ^ 2) ^ 2
+                        stem_pressure = stem_pressure + 4 * adjclinemag / (backH - adjclineD) / Math.PI * ((adjclineloc / (backH - adjclineD)) ^ 2 * (stemH_look_up / (backH - adjclineD))) / ((adjclineloc / (backH - adjclineD)) ^ 2 + (stemH_look_up / (backH - adjclineD)) ^ 2) ^ 2
                     End If
                 End If
 
                 If ifadjcpoint = True And two_in_incrmnt(l, 0) > stemH - backH + adjcpointD Then
                     stemH_look_up = two_in_incrmnt(l, 0) - stemH + backH - adjcpointD
                     If adjcpointloc <= 0.4 * (backH - adjcpointD) Then
-                        stemH_look_up_M_inc = stemH_look_up_M_inc + 0.28 * adjcpointmag / (backH - adjcpointD) ^ 2 * ((stemH_look_up / (backH - adjcpointD)) ^ 2 / (0.16 + (stemH_look_up / (backH - adjcpointD)) ^ 2) ^ 2)
+                        stem_pressure = stem_pressure + 0.28 * adjcpointmag / (backH - adjcpointD) ^ 2 * ((stemH_look_up / (backH - adjcpointD)) ^ 2 / (0.16 + (stemH_look_up / (backH - adjcpointD)) ^ 2) ^ 2)
                     Else
-                        stemH_look_up_M_inc = stemH_look_up_M_inc + 177 * adjcpointmag / (backH - adjcpointD) ^ 2 * ((adjcpointloc / (backH - adjcpointD)) ^ 2 * (stemH_look_up / (backH - adjcpointD)) ^ 2) / ((adjcpointloc / (backH - adjcpointD)) ^ 2 + (stemH_look_up / (backH - adjcpointD)) ^ 2) ^ 2
+                        stem_pressure = stem_pressure + 177 * adjcpointmag / (backH - adjcpointD) ^ 2 * ((adjcpointloc / (backH - adjcpointD)) ^ 2 * (stemH_look_up / (backH - adjcpointD)) ^ 2) / ((adjcpointloc / (backH - adjcpointD)) ^ 2 + (stemH_look_up / (backH - adjcpointD)) ^ 2) ^ 2
                     End If
                 End If
 
                 ' 0.1667 is the 1/6 ft slice height, with the same previous/current trapezoid as
                 ' the 50-slice stem above.
-                two_in_incrmnt(l, 1) = 0.1667 * (stemH_look_up_M_inc + stemH_look_up_V_inc) / 2
-                stemH_look_up_V_inc = stemH_look_up_M_inc
-                stemH_look_up_M_inc = 0
+                two_in_incrmnt(l, 1) = 0.1667 * (stem_pressure + last_stem_pressure) / 2
+                last_stem_pressure = stem_pressure
+                stem_pressure = 0
             Next l
             ' This runs only after every row's force is filled in, because the restrained analysis
             ' reads the whole column.
