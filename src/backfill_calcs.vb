@@ -3,7 +3,7 @@ Imports PdfSharp.Pdf
 Module backfill_calcs
     Dim doc As New PdfDocument
     Public Sub backfill(ByRef doc As Object)
-        Dim h_act, h_w, h_dry, dirs, y, soil_stairs, Tsq_eq, F_dry_shift, tpm, di, EFPgamma_eff, T_triaW, ta As Single
+        Dim h_act, h_w, h_dry, dirs, y, soil_stairs, Tsq_eq, F_dry_shift, h_foot, di, EFPgamma_eff, T_triaW, ta As Single
         Dim angle2, area, tp As Single
         Dim alpha_rad As Single
         Dim block As Boolean = False
@@ -42,18 +42,18 @@ Module backfill_calcs
         ' When the key is counted, its depth is added to the loaded height. The lever arm found
         ' from that height is then reduced by keyD further down.
         If ifkey = True And ifadjustkeypress = False Then 'include the key for equiv.  fluid press. calculations - include key depth and is below water table
-            tpm = footT + keyD
+            h_foot = footT + keyD
         Else
-            tpm = footT
+            h_foot = footT
         End If
 
         If block = False Then
             If ifwater = True Then
                 h_dry = backH - waterD + F_dry_shift
-                h_w = waterD + tpm
+                h_w = waterD + h_foot
                 di = saturgamma - watergamma
             Else
-                h_dry = backH + F_dry_shift + tpm
+                h_dry = backH + F_dry_shift + h_foot
                 h_w = 0
             End If
             h_act = 0
@@ -68,18 +68,18 @@ Module backfill_calcs
                 If k_active * gamma * (backH - waterD + F_dry_shift) >= 2 * c * k_active ^ 0.5 Then
                     h_dry = 2 * c / gamma / k_active ^ 0.5
                     h_w = backH - waterD + F_dry_shift - h_dry
-                    h_act = waterD + tpm
+                    h_act = waterD + h_foot
                 Else
                     h_dry = backH - waterD + F_dry_shift
                     ' Here the crack reaches below the water table. h_w is the cracked, unloaded
                     ' part under water, capped at the submerged height, and h_act is the loaded
                     ' remainder.
-                    h_w = Math.Min(waterD + tpm, 2 * c / di / effk_active ^ 0.5)
-                    h_act = waterD + tpm - h_w
+                    h_w = Math.Min(waterD + h_foot, 2 * c / di / effk_active ^ 0.5)
+                    h_act = waterD + h_foot - h_w
                 End If
             Else
-                h_dry = Math.Min(backH + F_dry_shift + tpm, 2 * c / gamma / k_active ^ 0.5)
-                h_w = backH + F_dry_shift + tpm - h_dry
+                h_dry = Math.Min(backH + F_dry_shift + h_foot, 2 * c / gamma / k_active ^ 0.5)
+                h_w = backH + F_dry_shift + h_foot - h_dry
                 h_act = 0
             End If
 
