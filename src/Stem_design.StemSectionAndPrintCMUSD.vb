@@ -244,9 +244,9 @@ Partial Module Stem_design
     ''' </summary>
     Private Sub print_CMU_SD(ByRef doc As Object, ByRef page As Object, ByRef gfx As XGraphics)
         Dim sym As Boolean = False
-        Dim p As String = "9.3"
+        Dim tms_sec As String = "9.3"
         ' TMS 402-08 and -11 (2009 and 2012 IBC) number strength design as chapter 3.
-        If code = "2009 IBC" Or code = "2012 IBC" Then p = "3.3"
+        If code = "2009 IBC" Or code = "2012 IBC" Then tms_sec = "3.3"
         If stemlongpos = "Centered" Then sym = True
         If stemlongpos = "Two layers" And stemlongsize = stem2longsize And stemlongspcg = stem2longspcg And stemlongcvr = stem2longcvr Then sym = True
 
@@ -255,17 +255,17 @@ Partial Module Stem_design
 
         If sym Then
             If M_ratio_neg > M_ratio Then
-                CMU_SD_flexure(doc, page, gfx, "Check for Flexure", p, M_ratio_neg, M_ratio_neg_i, factored_M_Neg(M_ratio_neg_i), M_ratio_neg_d, As_value_neg, a_value_neg, Ld_neg_factor(M_ratio_neg_i), Ldh_neg_factor(M_ratio_neg_i))
+                CMU_SD_flexure(doc, page, gfx, "Check for Flexure", tms_sec, M_ratio_neg, M_ratio_neg_i, factored_M_Neg(M_ratio_neg_i), M_ratio_neg_d, As_value_neg, a_value_neg, Ld_neg_factor(M_ratio_neg_i), Ldh_neg_factor(M_ratio_neg_i))
             ElseIf M_ratio > 0 Then
-                CMU_SD_flexure(doc, page, gfx, "Check for Flexure", p, M_ratio, M_ratio_i, factored_M(M_ratio_i), M_ratio_d, As_value, a_value, Ld_factor(M_ratio_i), Ldh_factor(M_ratio_i))
+                CMU_SD_flexure(doc, page, gfx, "Check for Flexure", tms_sec, M_ratio, M_ratio_i, factored_M(M_ratio_i), M_ratio_d, As_value, a_value, Ld_factor(M_ratio_i), Ldh_factor(M_ratio_i))
             End If
         Else
             If M_ratio > 0 Then
-                CMU_SD_flexure(doc, page, gfx, "Check for Positive Moment", p, M_ratio, M_ratio_i, factored_M(M_ratio_i), M_ratio_d, As_value, a_value, Ld_factor(M_ratio_i), Ldh_factor(M_ratio_i))
+                CMU_SD_flexure(doc, page, gfx, "Check for Positive Moment", tms_sec, M_ratio, M_ratio_i, factored_M(M_ratio_i), M_ratio_d, As_value, a_value, Ld_factor(M_ratio_i), Ldh_factor(M_ratio_i))
             End If
             If M_ratio_neg > 0 Then
                 If M_ratio > 0 Then Output.NewLine(doc, page, gfx, 2)
-                CMU_SD_flexure(doc, page, gfx, "Check for Negative Moment", p, M_ratio_neg, M_ratio_neg_i, factored_M_Neg(M_ratio_neg_i), M_ratio_neg_d, As_value_neg, a_value_neg, Ld_neg_factor(M_ratio_neg_i), Ldh_neg_factor(M_ratio_neg_i))
+                CMU_SD_flexure(doc, page, gfx, "Check for Negative Moment", tms_sec, M_ratio_neg, M_ratio_neg_i, factored_M_Neg(M_ratio_neg_i), M_ratio_neg_d, As_value_neg, a_value_neg, Ld_neg_factor(M_ratio_neg_i), Ldh_neg_factor(M_ratio_neg_i))
             End If
         End If
 
@@ -298,7 +298,7 @@ Partial Module Stem_design
             Output.reg(doc, page, gfx, " 2.25")
             Output.regsubreg_sqrt(doc, page, gfx, "f'", "m")
             Output.regsubreg(doc, page, gfx, "A", "nv")
-            Output.reg(doc, page, gfx, "   (TMS 402 Section " & p & ".4.1.2, M/Vd > 1)")
+            Output.reg(doc, page, gfx, "   (TMS 402 Section " & tms_sec & ".4.1.2, M/Vd > 1)")
             Output.NewLine(doc, page, gfx, 1.15)
             Output.shift_x(90)
             Output.reg(doc, page, gfx, "= (" & Phi_V & ") (2.25) (")
@@ -328,7 +328,7 @@ Partial Module Stem_design
     ''' One flexure block of print_CMU_SD: a = As fy / 0.8f'm b, φMn = (Ld factor) φ As fy (d - a/2)
     ''' shown as |Mu| / ratio, then the maximum reinforcement check, which sets S_O_Label.
     ''' </summary>
-    Private Sub CMU_SD_flexure(ByRef doc As Object, ByRef page As Object, ByRef gfx As XGraphics, ByVal title As String, ByVal p As String,
+    Private Sub CMU_SD_flexure(ByRef doc As Object, ByRef page As Object, ByRef gfx As XGraphics, ByVal title As String, ByVal tms_sec As String,
                                ByVal ratio As Single, ByVal i As Integer, ByVal Mu As Single, ByVal d As Single, ByVal As_ As Single, ByVal a As Single,
                                ByVal fLd As Single, ByVal fLdh As Single)
         Dim rho As Single
@@ -387,7 +387,7 @@ Partial Module Stem_design
         ' ρ = As / bd with b = 1 ft; Rho_max from CMU_stem (εmu = 0.0025, α = 1.5).
         rho = As_ / d
         Output.NewLine(doc, page, gfx, 1.5)
-        Output.under(doc, page, gfx, "Maximum Flexural Reinforcement (TMS 402 Section " & p & ".3.5):")
+        Output.under(doc, page, gfx, "Maximum Flexural Reinforcement (TMS 402 Section " & tms_sec & ".3.5):")
         Output.NewLine(doc, page, gfx, 1.15)
         Output.symbsubreg(doc, page, gfx, "r", "max")
         Output.reg(doc, page, gfx, "= 0.64f'm [0.0025 / (0.0025 + 1.5 fy / Es)] / fy = " & Format(Rho_max, "##0.0000"))
