@@ -393,7 +393,7 @@ skip:
         Dim w1 As Single = 150
         Dim w2 As Single = 60
         Dim totalwidth As Single = w1
-        Dim paperheight As Single = 25
+        Dim row_height As Single = 25
         Dim textFormat As New PdfSharp.Drawing.XStringFormat()
         Dim text As String
 
@@ -405,7 +405,7 @@ skip:
         Call Output.NewLine(doc, page, gfx, 1)
         XLOC = dispXLOC
         YLOC = dispYLOC
-        Dim rectangle2 As New PdfSharp.Drawing.XRect(XLOC, YLOC, totalwidth, paperheight)
+        Dim rectangle2 As New PdfSharp.Drawing.XRect(XLOC, YLOC, totalwidth, row_height)
         textFormat.Alignment = PdfSharp.Drawing.XStringAlignment.Center
         textFormat.LineAlignment = PdfSharp.Drawing.XLineAlignment.Center
         Call Output.textbox(doc, page, gfx, "", rectangle2, textFormat, "bold")
@@ -416,7 +416,7 @@ skip:
             Call Output.textbox(doc, page, gfx, text, rectangle2, textFormat, "reg")
         Next
         rectangle2.X = dispXLOC
-        rectangle2.Y += paperheight
+        rectangle2.Y += row_height
         rectangle2.Width = w1
 
         ' The row labels must follow the load case index order used in the solution loop.
@@ -464,7 +464,7 @@ skip:
                 Call Output.textbox(doc, page, gfx, Format(restdR(i, j), "##0.00"), rectangle2, textFormat, "reg")
             Next
             rectangle2.X = dispXLOC
-            rectangle2.Y += paperheight
+            rectangle2.Y += row_height
             rectangle2.Width = w1
         Next
     End Sub
