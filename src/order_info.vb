@@ -1,7 +1,7 @@
 ''' <summary>
 ''' Registration: the licence type and its order id, security code or student e-mail are confirmed
 ''' with the server (register.php answers "y"), then written to License.txt beside the executable in
-''' the layout Form1_Shown reads (key in columns 1-4, value from column 40, TYPE first). Cancel leaves
+''' the layout MainForm_Shown reads (key in columns 1-4, value from column 40, TYPE first). Cancel leaves
 ''' Lic_Type as it was.
 ''' </summary>
 Public Class order_info

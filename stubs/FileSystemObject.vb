@@ -1,8 +1,8 @@
 ''' <summary>
 ''' Stand-in for the Windows COM class Scripting.FileSystemObject (scrrun.dll), which MainForm's
-''' Form1_Shown creates with CreateObject("Scripting.FileSystemObject") to read the serial number of
+''' MainForm_Shown creates with CreateObject("Scripting.FileSystemObject") to read the serial number of
 ''' the program's drive for the machine id (CPUid). There is no COM under Mono: Mono's CreateObject
-''' finds this class by its ProgId among the loaded assemblies. Only the members Form1_Shown uses.
+''' finds this class by its ProgId among the loaded assemblies. Only the members MainForm_Shown uses.
 ''' </summary>
 <System.Runtime.InteropServices.ProgId("Scripting.FileSystemObject")>
 Public Class FileSystemObject

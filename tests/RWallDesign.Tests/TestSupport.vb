@@ -73,7 +73,7 @@ Friend Module TestProgram
 
     ''' <summary>
     ''' Starts the program as My.MyApplication does (the thread's default MainForm in Application.Run)
-    ''' on an STA thread; once Form1_Shown has run, steps runs with the window, then it closes
+    ''' on an STA thread; once MainForm_Shown has run, steps runs with the window, then it closes
     ''' (unless closes is False: then the steps must end the program themselves).
     ''' Returns what the modal windows said.
     ''' </summary>
@@ -86,7 +86,7 @@ Friend Module TestProgram
                 Try
                     closer = New DialogCloser()
                     Dim f = Global.RWallDesign.My.MyProject.Forms.MainForm
-                    ' Form1_Shown may have closed the window already (no licence).
+                    ' MainForm_Shown may have closed the window already (no licence).
                     AddHandler f.Shown, Sub() If Not f.IsDisposed Then f.BeginInvoke(
                         Sub()
                             Try
