@@ -1,4 +1,3 @@
-Imports System.Diagnostics.Eventing.Reader
 Imports PdfSharp.Drawing
 Imports PdfSharp.Pdf
 
