@@ -10,7 +10,7 @@ Module stability_calcs
 
         'dimension variables
         Dim gamc, game, gamg, gami, gamlr, gamw, topgam, toplatgam As Single
-        Dim tdl, fdl, vsum, hsum As Single
+        Dim sliding_H, overturning_M, resisting_M, resisting_H As Single
 
         'these are the x-values in the PDF document
         Dim indent1 As Single = PublicVariables.dispLeftMarg + 5 + 6
@@ -50,13 +50,10 @@ Module stability_calcs
             toplatgam = gamlr
         End If
 
-        ' As used below, tdl collects horizontal forces and is printed as F sliding, and fdl
-        ' collects moments and is printed as M overturning. Likewise hsum collects resisting
-        ' horizontal forces and vsum collects resisting moments.
-        tdl = 0         'total destabilizing loading resulting from factored service loads
-        fdl = 0         'total friction force resulting from the net soil bearing load - the factored destabilizing loading
-        vsum = 0        'vertical load values used to find bearing pressures
-        hsum = 0        'horizontal load values used to find bearing pressures
+        sliding_H = 0         'factored horizontal forces, printed as F sliding
+        overturning_M = 0         'their moments about the toe, printed as M overturning
+        resisting_M = 0        'moments about the toe that resist overturning
+        resisting_H = 0        'horizontal forces that resist sliding
         ' P_BR is reset here and then read by the bearing check and by the sliding friction force,
         ' so it must be fully summed before either runs.
         PublicVariables.P_BR = 0        ' Total resisting loading for overturning calculation/bearing
@@ -90,12 +87,12 @@ Module stability_calcs
             ' Every term is added as a magnitude. Whether a load drives or resists is decided by
             ' which block adds it, not by its sign.
             Output.reg(doc, page, gfx, Str(Format(Math.Abs(gamg * PublicVariables.F_backfill_H), "##0.0")))
-            tdl = tdl + Math.Abs(gamg * PublicVariables.F_backfill_H)
+            sliding_H = sliding_H + Math.Abs(gamg * PublicVariables.F_backfill_H)
             Output.shift_x(des_MV)
             Output.reg(doc, page, gfx, Str(Format(Math.Abs(PublicVariables.dF_backfill_H * gamg * PublicVariables.F_backfill_H), "##0.0")))
             ' The moment is arm times factored force. For example, dF 3.0 ft × 1 × 1200 lb/ft =
             ' 3600 ft-lb/ft.
-            fdl = fdl + Math.Abs(PublicVariables.dF_backfill_H * gamg * PublicVariables.F_backfill_H)
+            overturning_M = overturning_M + Math.Abs(PublicVariables.dF_backfill_H * gamg * PublicVariables.F_backfill_H)
 
         End If
         'PL water destabilizing load
@@ -108,10 +105,10 @@ Module stability_calcs
             Output.reg(doc, page, gfx, "---")
             Output.shift_x(des_VV)
             Output.reg(doc, page, gfx, Str(Format(Math.Abs(gami * PublicVariables.F_water_H), "##0.0")))
-            tdl = tdl + Math.Abs(gami * PublicVariables.F_water_H)
+            sliding_H = sliding_H + Math.Abs(gami * PublicVariables.F_water_H)
             Output.shift_x(des_MV)
             Output.reg(doc, page, gfx, Str(Format(Math.Abs(PublicVariables.dF_water_H * gami * PublicVariables.F_water_H), "##0.0")))
-            fdl = fdl + Math.Abs(PublicVariables.dF_water_H * gami * PublicVariables.F_water_H)
+            overturning_M = overturning_M + Math.Abs(PublicVariables.dF_water_H * gami * PublicVariables.F_water_H)
 
         End If
         'SUR uniform surcharge destabilizing load
@@ -124,10 +121,10 @@ Module stability_calcs
             Output.reg(doc, page, gfx, "---")
             Output.shift_x(des_VV)
             Output.reg(doc, page, gfx, Str(Format(Math.Abs(game * PublicVariables.F_surcharge_H), "##0.0")))
-            tdl = tdl + Math.Abs(game * PublicVariables.F_surcharge_H)
+            sliding_H = sliding_H + Math.Abs(game * PublicVariables.F_surcharge_H)
             Output.shift_x(des_MV)
             Output.reg(doc, page, gfx, Str(Format(Math.Abs(PublicVariables.dF_surcharge_H * game * PublicVariables.F_surcharge_H), "##0.0")))
-            fdl = fdl + Math.Abs(PublicVariables.dF_surcharge_H * game * PublicVariables.F_surcharge_H)
+            overturning_M = overturning_M + Math.Abs(PublicVariables.dF_surcharge_H * game * PublicVariables.F_surcharge_H)
 
         End If
         'LAT uniform lateral destabilizing load
@@ -140,10 +137,10 @@ Module stability_calcs
             Output.shift_x(Lx)
             Output.reg(doc, page, gfx, "---")
             Output.shift_x(des_VV)
-            tdl = tdl + Math.Abs(topgam * PublicVariables.F_lateral_H)
+            sliding_H = sliding_H + Math.Abs(topgam * PublicVariables.F_lateral_H)
             Output.reg(doc, page, gfx, Str(Format(Math.Abs(topgam * PublicVariables.F_lateral_H), "##0.0")))
             Output.shift_x(des_MV)
-            fdl = fdl + Math.Abs(PublicVariables.dF_lateral_H * topgam * PublicVariables.F_lateral_H)
+            overturning_M = overturning_M + Math.Abs(PublicVariables.dF_lateral_H * topgam * PublicVariables.F_lateral_H)
             Output.reg(doc, page, gfx, Str(Format(Math.Abs(PublicVariables.dF_lateral_H * topgam * PublicVariables.F_lateral_H), "##0.0")))
 
         End If
@@ -156,12 +153,12 @@ Module stability_calcs
             Output.shift_x(Lx)
             Output.reg(doc, page, gfx, "---")
             Output.shift_x(des_VV)
-            tdl = tdl + Math.Abs(toplatgam * PublicVariables.topshear)
+            sliding_H = sliding_H + Math.Abs(toplatgam * PublicVariables.topshear)
             Output.reg(doc, page, gfx, Str(Format(Math.Abs(toplatgam * PublicVariables.topshear), "##0.0")))
             Output.shift_x(des_MV)
             ' The arm of the top shear is stemH + footT, measured from the base of the footing.
             ' For example, 0.7 × 200 × (8 + 1.5) = 1330 ft-lb/ft.
-            fdl = fdl + Math.Abs((PublicVariables.stemH + PublicVariables.footT) * toplatgam * PublicVariables.topshear)
+            overturning_M = overturning_M + Math.Abs((PublicVariables.stemH + PublicVariables.footT) * toplatgam * PublicVariables.topshear)
             Output.reg(doc, page, gfx, Str(Format(Math.Abs((PublicVariables.stemH + PublicVariables.footT) * toplatgam * PublicVariables.topshear), "##0.0")))
 
         End If
@@ -178,7 +175,7 @@ Module stability_calcs
             Output.shift_x(des_MV)
             ' An applied moment adds directly to the overturning moment without an arm, and it
             ' adds no sliding force.
-            fdl = fdl + Math.Abs(toplatgam * PublicVariables.topmoment)
+            overturning_M = overturning_M + Math.Abs(toplatgam * PublicVariables.topmoment)
             Output.reg(doc, page, gfx, Str(Format(Math.Abs(toplatgam * PublicVariables.topmoment), "##0.0")))
 
         End If
@@ -192,10 +189,10 @@ Module stability_calcs
             Output.reg(doc, page, gfx, "---")
             Output.shift_x(des_VV)
             Output.reg(doc, page, gfx, Str(Format(Math.Abs(game * PublicVariables.F_adjacent_H), "##0.0")))
-            tdl = tdl + Math.Abs(game * PublicVariables.F_adjacent_H)
+            sliding_H = sliding_H + Math.Abs(game * PublicVariables.F_adjacent_H)
             Output.shift_x(des_MV)
             Output.reg(doc, page, gfx, Str(Format(Math.Abs(PublicVariables.dF_adjacent_H * game * PublicVariables.F_adjacent_H), "##0.0")))
-            fdl = fdl + Math.Abs(PublicVariables.dF_adjacent_H * game * PublicVariables.F_adjacent_H)
+            overturning_M = overturning_M + Math.Abs(PublicVariables.dF_adjacent_H * game * PublicVariables.F_adjacent_H)
 
 
         End If
@@ -210,10 +207,10 @@ Module stability_calcs
             Output.reg(doc, page, gfx, "---")
             Output.shift_x(des_VV)
             Output.reg(doc, page, gfx, Str(Format(Math.Abs(gamlr * PublicVariables.F_seismic_H), "##0.0")))
-            tdl = tdl + Math.Abs(gamlr * PublicVariables.F_seismic_H)
+            sliding_H = sliding_H + Math.Abs(gamlr * PublicVariables.F_seismic_H)
             Output.shift_x(des_MV)
             Output.reg(doc, page, gfx, Str(Format(Math.Abs(PublicVariables.dF_seismic_H * gamlr * PublicVariables.F_seismic_H), "##0.0")))
-            fdl = fdl + Math.Abs(PublicVariables.dF_seismic_H * gamlr * PublicVariables.F_seismic_H)
+            overturning_M = overturning_M + Math.Abs(PublicVariables.dF_seismic_H * gamlr * PublicVariables.F_seismic_H)
 
         End If
         'Key pressure 
@@ -230,8 +227,8 @@ Module stability_calcs
             Output.shift_x(des_VV)
             Output.reg(doc, page, gfx, Str(Format(Math.Abs(PublicVariables.F_adjustedkeypress_H), "##0.0")))
             ' The key pressure adds to the sliding force only. Its moment column is left as dashes
-            ' and fdl is unchanged.
-            tdl = tdl + Math.Abs(PublicVariables.F_adjustedkeypress_H)
+            ' and overturning_M is unchanged.
+            sliding_H = sliding_H + Math.Abs(PublicVariables.F_adjustedkeypress_H)
             Output.shift_x(des_MV)
             Output.reg(doc, page, gfx, "---")
         End If
@@ -239,11 +236,11 @@ Module stability_calcs
         Output.NewLine(doc, page, gfx, 1)
         Output.shift_x(des_VV)
         Output.regsubreg(doc, page, gfx, "F", "sliding")
-        Output.reg(doc, page, gfx, "= " + Str(Format(tdl, "##0.0")))
+        Output.reg(doc, page, gfx, "= " + Str(Format(sliding_H, "##0.0")))
 
         Output.shift_x(des_MV)
         Output.regsubreg(doc, page, gfx, "M", "overturning")
-        Output.reg(doc, page, gfx, "= " + Str(Format(fdl, "##0.0")))
+        Output.reg(doc, page, gfx, "= " + Str(Format(overturning_M, "##0.0")))
 
         'Resisting loads
         Output.NewLine(doc, page, gfx, 2)
@@ -275,7 +272,7 @@ Module stability_calcs
                 Output.shift_x(des_MV)
                 If PublicVariables.ifbackV Then
                     Output.reg(doc, page, gfx, Str(Format(Math.Abs(PublicVariables.dF_backfill_V * gamg * PublicVariables.F_backfill_V), "##0.0")))
-                    vsum = vsum + Math.Abs(PublicVariables.dF_backfill_V * gamg * PublicVariables.F_backfill_V)
+                    resisting_M = resisting_M + Math.Abs(PublicVariables.dF_backfill_V * gamg * PublicVariables.F_backfill_V)
                 Else
                     Output.reg(doc, page, gfx, "N.A.")
                 End If
@@ -291,16 +288,17 @@ Module stability_calcs
                 Output.reg(doc, page, gfx, "---")
                 Output.shift_x(des_VV)
                 Output.reg(doc, page, gfx, Str(Format(Math.Abs(gamg * PublicVariables.F_passive_H), "##0.0")))
-                hsum = hsum + Math.Abs(gamg * PublicVariables.F_passive_H)
+                resisting_H = resisting_H + Math.Abs(gamg * PublicVariables.F_passive_H)
                 Output.shift_x(des_MV)
                 ' A negative dF_passive_H places the passive resultant on the overturning side.
-                ' Its moment is then shown with a minus sign and added to fdl instead of vsum.
+                ' Its moment is then shown with a minus sign and added to overturning_M instead of
+                ' resisting_M.
                 If PublicVariables.dF_passive_H < 0 Then
                     Output.reg(doc, page, gfx, "-" + Str(Format(Math.Abs(PublicVariables.dF_passive_H * gamg * PublicVariables.F_passive_H), "##0.0")))
-                    fdl = fdl + Math.Abs(PublicVariables.dF_passive_H * gamg * PublicVariables.F_passive_H)
+                    overturning_M = overturning_M + Math.Abs(PublicVariables.dF_passive_H * gamg * PublicVariables.F_passive_H)
                 Else
                     Output.reg(doc, page, gfx, Str(Format(Math.Abs(PublicVariables.dF_passive_H * gamg * PublicVariables.F_passive_H), "##0.0")))
-                    vsum = vsum + Math.Abs(PublicVariables.dF_passive_H * gamg * PublicVariables.F_passive_H)
+                    resisting_M = resisting_M + Math.Abs(PublicVariables.dF_passive_H * gamg * PublicVariables.F_passive_H)
                 End If
 
             End If
@@ -322,8 +320,8 @@ Module stability_calcs
                 MV = MV + R * (PublicVariables.restdH(i) + PublicVariables.footT)
             Next
 
-            hsum = hsum + Math.Abs(VV)
-            vsum = vsum + Math.Abs(MV)
+            resisting_H = resisting_H + Math.Abs(VV)
+            resisting_M = resisting_M + Math.Abs(MV)
 
             Output.NewLine(doc, page, gfx, 1)
             Output.shift_x(indent1)
@@ -356,7 +354,7 @@ Module stability_calcs
             Output.shift_x(des_MV)
             If PublicVariables.ifsurchV Then
                 Output.reg(doc, page, gfx, Str(Format(Math.Abs(PublicVariables.dF_surcharge_V * game * PublicVariables.F_surcharge_V), "##0.0")))
-                vsum = vsum + Math.Abs(PublicVariables.dF_surcharge_V * game * PublicVariables.F_surcharge_V)
+                resisting_M = resisting_M + Math.Abs(PublicVariables.dF_surcharge_V * game * PublicVariables.F_surcharge_V)
 
             Else
                 Output.reg(doc, page, gfx, "N.A.")
@@ -376,7 +374,7 @@ Module stability_calcs
             Output.reg(doc, page, gfx, "---")
             Output.shift_x(des_MV)
             Output.reg(doc, page, gfx, Str(Format(Math.Abs(PublicVariables.dF_axial_V * gamc * PublicVariables.F_axialDL_V), "##0.0")))
-            vsum = vsum + Math.Abs(PublicVariables.dF_axial_V * gamc * PublicVariables.F_axialDL_V)
+            resisting_M = resisting_M + Math.Abs(PublicVariables.dF_axial_V * gamc * PublicVariables.F_axialDL_V)
         End If
 
         'LLF live load resisting load
@@ -392,7 +390,7 @@ Module stability_calcs
             Output.reg(doc, page, gfx, "---")
             Output.shift_x(des_MV)
             Output.reg(doc, page, gfx, Str(Format(Math.Abs(PublicVariables.dF_axial_V * game * PublicVariables.F_axialLL_V), "##0.0")))
-            vsum = vsum + Math.Abs(PublicVariables.dF_axial_V * game * PublicVariables.F_axialLL_V)
+            resisting_M = resisting_M + Math.Abs(PublicVariables.dF_axial_V * game * PublicVariables.F_axialLL_V)
 
         End If
         ' topgam is reused: here for lateral pressure, then for top loads and then for backfill
@@ -416,10 +414,10 @@ Module stability_calcs
             Output.shift_x(Lx)
             Output.reg(doc, page, gfx, "---")
             Output.shift_x(des_VV)
-            hsum = hsum + Math.Abs(topgam * PublicVariables.F_lateral_H)
+            resisting_H = resisting_H + Math.Abs(topgam * PublicVariables.F_lateral_H)
             Output.reg(doc, page, gfx, Str(Format(Math.Abs(topgam * PublicVariables.F_lateral_H), "##0.0")))
             Output.shift_x(des_MV)
-            vsum = vsum + Math.Abs(PublicVariables.dF_lateral_H * topgam * PublicVariables.F_lateral_H)
+            resisting_M = resisting_M + Math.Abs(PublicVariables.dF_lateral_H * topgam * PublicVariables.F_lateral_H)
             Output.reg(doc, page, gfx, Str(Format(Math.Abs(PublicVariables.dF_lateral_H * topgam * PublicVariables.F_lateral_H), "##0.0")))
 
         End If
@@ -439,10 +437,10 @@ Module stability_calcs
             Output.shift_x(Lx)
             Output.reg(doc, page, gfx, "---")
             Output.shift_x(des_VV)
-            hsum = hsum + Math.Abs(topgam * PublicVariables.topshear)
+            resisting_H = resisting_H + Math.Abs(topgam * PublicVariables.topshear)
             Output.reg(doc, page, gfx, Str(Format(Math.Abs(topgam * PublicVariables.topshear), "##0.0")))
             Output.shift_x(des_MV)
-            vsum = vsum + Math.Abs((PublicVariables.stemH + PublicVariables.footT) * topgam * PublicVariables.topshear)
+            resisting_M = resisting_M + Math.Abs((PublicVariables.stemH + PublicVariables.footT) * topgam * PublicVariables.topshear)
             Output.reg(doc, page, gfx, Str(Format(Math.Abs((PublicVariables.stemH + PublicVariables.footT) * topgam * PublicVariables.topshear), "##0.0")))
 
         End If
@@ -457,7 +455,7 @@ Module stability_calcs
             Output.shift_x(des_VV)
             Output.reg(doc, page, gfx, "---")
             Output.shift_x(des_MV)
-            vsum = vsum + Math.Abs(topgam * PublicVariables.topmoment)
+            resisting_M = resisting_M + Math.Abs(topgam * PublicVariables.topmoment)
             Output.reg(doc, page, gfx, Str(Format(Math.Abs(topgam * PublicVariables.topmoment), "##0.0")))
 
         End If
@@ -479,7 +477,7 @@ Module stability_calcs
             Output.shift_x(des_MV)
             If PublicVariables.ifsurchV Then
                 Output.reg(doc, page, gfx, Str(Format(Math.Abs(PublicVariables.dF_adjacent_V * game * PublicVariables.F_adjacent_V), "##0.0")))
-                vsum = vsum + Math.Abs(PublicVariables.dF_adjacent_V * game * PublicVariables.F_adjacent_V)
+                resisting_M = resisting_M + Math.Abs(PublicVariables.dF_adjacent_V * game * PublicVariables.F_adjacent_V)
             Else
                 Output.reg(doc, page, gfx, "N.A.")
             End If
@@ -499,7 +497,7 @@ Module stability_calcs
             Output.reg(doc, page, gfx, "---")
             Output.shift_x(des_MV)
             Output.reg(doc, page, gfx, Str(Format(Math.Abs(PublicVariables.dF_seismic_V * gamlr * PublicVariables.F_seismic_V), "##0.0")))
-            vsum = vsum + Math.Abs(PublicVariables.dF_seismic_V * gamlr * PublicVariables.F_seismic_V)
+            resisting_M = resisting_M + Math.Abs(PublicVariables.dF_seismic_V * gamlr * PublicVariables.F_seismic_V)
 
         End If
 
@@ -519,7 +517,7 @@ Module stability_calcs
             Output.reg(doc, page, gfx, "---")
             Output.shift_x(des_MV)
             Output.reg(doc, page, gfx, Str(Format(Math.Abs(PublicVariables.dW_stem * gamc * PublicVariables.W_stem), "##0.0")))
-            vsum = vsum + Math.Abs(PublicVariables.dW_stem * gamc * PublicVariables.W_stem)
+            resisting_M = resisting_M + Math.Abs(PublicVariables.dW_stem * gamc * PublicVariables.W_stem)
 
             'CEC footing weight
             Output.NewLine(doc, page, gfx, 1)
@@ -532,7 +530,7 @@ Module stability_calcs
             Output.reg(doc, page, gfx, "---")
             Output.shift_x(des_MV)
             Output.reg(doc, page, gfx, Str(Format(Math.Abs(PublicVariables.dW_footing * gamc * PublicVariables.W_footing), "##0.0")))
-            vsum = vsum + Math.Abs(PublicVariables.dW_footing * gamc * PublicVariables.W_footing)
+            resisting_M = resisting_M + Math.Abs(PublicVariables.dW_footing * gamc * PublicVariables.W_footing)
 
             'CEC footing key weight
             If PublicVariables.ifkey Then
@@ -547,7 +545,7 @@ Module stability_calcs
                 Output.reg(doc, page, gfx, "---")
                 Output.shift_x(des_MV)
                 Output.reg(doc, page, gfx, Str(Format(Math.Abs(PublicVariables.dW_key * gamc * PublicVariables.W_key), "##0.0")))
-                vsum = vsum + Math.Abs(PublicVariables.dW_key * gamc * PublicVariables.W_key)
+                resisting_M = resisting_M + Math.Abs(PublicVariables.dW_key * gamc * PublicVariables.W_key)
             End If
         End If
 
@@ -571,7 +569,7 @@ Module stability_calcs
             Output.reg(doc, page, gfx, "---")
             Output.shift_x(des_MV)
             Output.reg(doc, page, gfx, Str(Format(Math.Abs(PublicVariables.dW_backfill * topgam * PublicVariables.W_backfill), "##0.0")))
-            vsum = vsum + Math.Abs(PublicVariables.dW_backfill * topgam * PublicVariables.W_backfill)
+            resisting_M = resisting_M + Math.Abs(PublicVariables.dW_backfill * topgam * PublicVariables.W_backfill)
 
             'BL passive soil weight
             If Not PublicVariables.W_passive = 0 Then
@@ -587,7 +585,7 @@ Module stability_calcs
                 Output.reg(doc, page, gfx, "---")
                 Output.shift_x(des_MV)
                 Output.reg(doc, page, gfx, Str(Format(Math.Abs(PublicVariables.dW_passive * topgam * PublicVariables.W_passive), "##0.0")))
-                vsum = vsum + Math.Abs(PublicVariables.dW_passive * topgam * PublicVariables.W_passive)
+                resisting_M = resisting_M + Math.Abs(PublicVariables.dW_passive * topgam * PublicVariables.W_passive)
             End If
         End If
 
@@ -600,12 +598,12 @@ Module stability_calcs
         'Sum the total horz. loads
         Output.shift_x(des_VV)
         Output.regsubreg(doc, page, gfx, "F", "resisting")
-        Output.reg(doc, page, gfx, "= " + Str(Format(hsum, "##0.0")))
+        Output.reg(doc, page, gfx, "= " + Str(Format(resisting_H, "##0.0")))
 
         'Sum the resisting moments
         Output.shift_x(des_MV)
         Output.regsubreg(doc, page, gfx, "M", "resisting")
-        Output.reg(doc, page, gfx, "= " + Str(Format(vsum, "##0.0")))
+        Output.reg(doc, page, gfx, "= " + Str(Format(resisting_M, "##0.0")))
 
         Output.NewLine(doc, page, gfx, 2)
         Output.under(doc, page, gfx, "Overturning:")
@@ -615,16 +613,16 @@ Module stability_calcs
         Output.NewLine(doc, page, gfx, 1)
         Output.regsubreg(doc, page, gfx, "M", "resisting")
         Output.regsubreg(doc, page, gfx, "/ M", "overturning")
-        ' The overturning factor of safety is vsum / fdl. With fdl = 0, the Single division yields
-        ' a non-finite value and throws no exception.
-        Output.reg(doc, page, gfx, " = " + Str(Format(vsum, "##0.0")) + "/" + Str(Format(fdl, "##0.0")) + " = " + Format(vsum / fdl, "##0.0"))
+        ' The overturning factor of safety is resisting_M / overturning_M. With overturning_M = 0,
+        ' the Single division yields a non-finite value and throws no exception.
+        Output.reg(doc, page, gfx, " = " + Str(Format(resisting_M, "##0.0")) + "/" + Str(Format(overturning_M, "##0.0")) + " = " + Format(resisting_M / overturning_M, "##0.0"))
 
         'show the overturning factor of safety on the main form
-        MainForm.OT_Label.Text = Format(vsum / fdl, "##0.00")
+        MainForm.OT_Label.Text = Format(resisting_M / overturning_M, "##0.00")
         ' The seismic and non-seismic cases use separate required factors of safety. A ratio equal
         ' to the limit passes.
         If PublicVariables.ifseis Then
-            If vsum / fdl >= PublicVariables.FS_Seis Then
+            If resisting_M / overturning_M >= PublicVariables.FS_Seis Then
                 MainForm.OT_Label.ForeColor = Color.Green
                 Output.under(doc, page, gfx, ">")
                 Output.reg(doc, page, gfx, " F.S. (seismic) = " + Str(PublicVariables.FS_Seis) + "   ...OK")
@@ -634,7 +632,7 @@ Module stability_calcs
                 Output.bold(doc, page, gfx, "NG")
             End If
         Else
-            If vsum / fdl >= PublicVariables.FS_NoSeis Then
+            If resisting_M / overturning_M >= PublicVariables.FS_NoSeis Then
                 MainForm.OT_Label.ForeColor = Color.Green
                 Output.under(doc, page, gfx, ">")
                 Output.reg(doc, page, gfx, " F.S. (w/o seismic) = " + Str(PublicVariables.FS_NoSeis) + "   ...OK")
@@ -663,11 +661,11 @@ Module stability_calcs
         ' B_foot must be summed before e_BR, because both the eccentricity and the middle-third
         ' test use it.
         PublicVariables.B_foot = PublicVariables.stemT + PublicVariables.stemTheel + PublicVariables.stemTtoe + PublicVariables.heelW + PublicVariables.toeW
-        ' For example, with B = 8, vsum = 20000, fdl = 8000 and R = 4000: 8/2 − 12000/4000 = 1.0
-        ' ft. Abs means e is a distance from the footing centre, and the side it falls on is not
+        ' For example, with B = 8, resisting_M = 20000, overturning_M = 8000 and R = 4000:
+        ' 8/2 − 12000/4000 = 1.0 ft. Abs means e is a distance from the footing centre, and the side it falls on is not
         ' kept.
-        PublicVariables.e_BR = Math.Abs(PublicVariables.B_foot / 2 - (vsum - fdl) / PublicVariables.P_BR)
-        Output.reg(doc, page, gfx, "= (" + Str(Format(PublicVariables.B_foot, "##0.0")) + " / 2) - [(" + Str(Format(vsum, "##0.0")) + " - " + Str(Format(fdl, "##0.0")) + ") / " + Str(Format(PublicVariables.P_BR, "##0.0")) + "] = " + Str(Format(PublicVariables.e_BR, "##0.00")) + " ft")
+        PublicVariables.e_BR = Math.Abs(PublicVariables.B_foot / 2 - (resisting_M - overturning_M) / PublicVariables.P_BR)
+        Output.reg(doc, page, gfx, "= (" + Str(Format(PublicVariables.B_foot, "##0.0")) + " / 2) - [(" + Str(Format(resisting_M, "##0.0")) + " - " + Str(Format(overturning_M, "##0.0")) + ") / " + Str(Format(PublicVariables.P_BR, "##0.0")) + "] = " + Str(Format(PublicVariables.e_BR, "##0.00")) + " ft")
         ' With B = 8, the middle-third limit is B/6 = 1.33 ft, so e = 1.0 lies inside it.
         If PublicVariables.e_BR <= PublicVariables.B_foot / 6 Then
             Output.regsubreg(doc, page, gfx, " < (B", "footing")
@@ -758,26 +756,26 @@ Module stability_calcs
         ' horizontal forces and friction are added.
         If PublicVariables.combineSLresF = False And Not PublicVariables.passanalysis = "Neglect" Then
             Output.regsubreg(doc, page, gfx, "F", "resisting")
-            Output.reg(doc, page, gfx, " = max(" + Str(Format(hsum, "##0.0")) + " , " + Str(Format(PublicVariables.footsoilfric * PublicVariables.P_BR, "##0.0")) + ")")
-            hsum = Math.Max(PublicVariables.footsoilfric * PublicVariables.P_BR, hsum)
+            Output.reg(doc, page, gfx, " = max(" + Str(Format(resisting_H, "##0.0")) + " , " + Str(Format(PublicVariables.footsoilfric * PublicVariables.P_BR, "##0.0")) + ")")
+            resisting_H = Math.Max(PublicVariables.footsoilfric * PublicVariables.P_BR, resisting_H)
         Else
             Output.regsubreg(doc, page, gfx, "F", "resisting")
-            Output.reg(doc, page, gfx, " = " + Str(Format(hsum, "##0.0")) + " + " + Str(Format(PublicVariables.footsoilfric * PublicVariables.P_BR, "##0.0")))
+            Output.reg(doc, page, gfx, " = " + Str(Format(resisting_H, "##0.0")) + " + " + Str(Format(PublicVariables.footsoilfric * PublicVariables.P_BR, "##0.0")))
 
-            hsum = hsum + PublicVariables.footsoilfric * PublicVariables.P_BR
+            resisting_H = resisting_H + PublicVariables.footsoilfric * PublicVariables.P_BR
         End If
 
-        Output.reg(doc, page, gfx, " = " + Str(Format(hsum, "##0.0")) + " lbs")
+        Output.reg(doc, page, gfx, " = " + Str(Format(resisting_H, "##0.0")) + " lbs")
 
         Output.NewLine(doc, page, gfx, 1)
         Output.regsubreg(doc, page, gfx, "F", "resisting")
         Output.regsubreg(doc, page, gfx, "/ F", "sliding")
-        Output.reg(doc, page, gfx, " = " + Str(Format(hsum, "##0.0")) + "/" + Str(Format(tdl, "##0.0")) + " = " + Format(hsum / tdl, "##0.0"))
+        Output.reg(doc, page, gfx, " = " + Str(Format(resisting_H, "##0.0")) + "/" + Str(Format(sliding_H, "##0.0")) + " = " + Format(resisting_H / sliding_H, "##0.0"))
         ' The sliding factor of safety is F resisting / F sliding. As for overturning, the seismic
         ' flag selects the required factor, and a ratio equal to it passes.
-        MainForm.SL_Label.Text = Format(hsum / tdl, "##0.00")
+        MainForm.SL_Label.Text = Format(resisting_H / sliding_H, "##0.00")
         If PublicVariables.ifseis Then
-            If hsum / tdl >= PublicVariables.FS_Seis Then
+            If resisting_H / sliding_H >= PublicVariables.FS_Seis Then
                 MainForm.SL_Label.ForeColor = Color.Green
                 Output.under(doc, page, gfx, ">")
                 Output.reg(doc, page, gfx, " F.S. (seismic) = " + Str(PublicVariables.FS_Seis) + "   ...OK")
@@ -787,7 +785,7 @@ Module stability_calcs
                 Output.bold(doc, page, gfx, "NG")
             End If
         Else
-            If hsum / tdl >= PublicVariables.FS_NoSeis Then
+            If resisting_H / sliding_H >= PublicVariables.FS_NoSeis Then
                 MainForm.SL_Label.ForeColor = Color.Green
                 Output.under(doc, page, gfx, ">")
                 Output.reg(doc, page, gfx, " F.S. (w/o seismic) = " + Str(PublicVariables.FS_NoSeis) + "   ...OK")
