@@ -17,7 +17,7 @@ Module seismic_calcs
     Public Sub seismic(ByRef doc)
 
         Dim h_slope As Single 'Rise of the sloped backfill
-        Dim K_ae, phi_e, wedge, theta_w As Single 'Component of coulomb eq.
+        Dim K_ae, phi_e, wedge, H_seismic As Single 'Component of coulomb eq.
         Dim theta_seismic As Single
         Dim y1, y2, seismicLTH, seismicLBH, seismicLLOC, seismicV, staticV, netV As Single
         Dim xSTH, xSBH, ySTH, ySBH As Single
@@ -57,9 +57,9 @@ Module seismic_calcs
             ' False. The same key test recurs for dsum and dF_seismic_H and must stay in step with
             ' this one.
             If PublicVariables.ifkey And PublicVariables.ifadjustkeypress = False Then
-                theta_w = h_slope + PublicVariables.backH + PublicVariables.footT + PublicVariables.keyD
+                H_seismic = h_slope + PublicVariables.backH + PublicVariables.footT + PublicVariables.keyD
             Else
-                theta_w = h_slope + PublicVariables.backH + PublicVariables.footT
+                H_seismic = h_slope + PublicVariables.backH + PublicVariables.footT
             End If
 
             ' Any selection other than this exact text takes the report-value branch.
@@ -78,7 +78,7 @@ Module seismic_calcs
                 Dim dsum As Single
                 dsum = PublicVariables.dF_seismic_H
 
-                ' dsum is measured from the same base as theta_w, which includes keyD under the
+                ' dsum is measured from the same base as H_seismic, which includes keyD under the
                 ' same condition. dF_seismic_H itself stays referred to the footing bottom.
                 If PublicVariables.ifkey And PublicVariables.ifadjustkeypress = False Then
                     dsum = dsum + PublicVariables.keyD
@@ -86,15 +86,15 @@ Module seismic_calcs
 
                 Dim r_top As Single
                 ' Ratio of top to bottom pressure that puts the centroid of a trapezoid of height
-                ' theta_w at dsum above its base, from theta_w(1 + 2r_top) / (3(1 + r_top)) = dsum.
-                ' For theta_w = 12 and dsum = 6, r_top = 6 / 6 = 1, which is uniform. For dsum = 4
-                ' (theta_w/3), r_top = 0. Both pressures stay non-negative only for dsum between
-                ' theta_w/3 and 2·theta_w/3. At 2·theta_w/3 the denominator is zero, and Single
+                ' H_seismic at dsum above its base, from H_seismic(1 + 2r_top) / (3(1 + r_top)) = dsum.
+                ' For H_seismic = 12 and dsum = 6, r_top = 6 / 6 = 1, which is uniform. For dsum = 4
+                ' (H_seismic/3), r_top = 0. Both pressures stay non-negative only for dsum between
+                ' H_seismic/3 and 2·H_seismic/3. At 2·H_seismic/3 the denominator is zero, and Single
                 ' division gives infinity instead of throwing.
-                r_top = (3 * dsum - theta_w) / (2 * theta_w - 3 * dsum)
-                ' Comes from the resultant F = theta_w(top + bottom)/2 with top = r_top·bottom. For
-                ' F = 1200 plf, theta_w = 12 and r_top = 1, both pressures are 100 psf.
-                seismicLBH = 2 * PublicVariables.F_seismic_H / (theta_w * (1 + r_top))
+                r_top = (3 * dsum - H_seismic) / (2 * H_seismic - 3 * dsum)
+                ' Comes from the resultant F = H_seismic(top + bottom)/2 with top = r_top·bottom. For
+                ' F = 1200 plf, H_seismic = 12 and r_top = 1, both pressures are 100 psf.
+                seismicLBH = 2 * PublicVariables.F_seismic_H / (H_seismic * (1 + r_top))
                 seismicLTH = r_top * seismicLBH
 
                 Output.regsubreg(doc, PublicVariables.page, PublicVariables.gfx, "Strength-level F", "seismic")
@@ -110,7 +110,7 @@ Module seismic_calcs
                 Output.symbsubreg(doc, PublicVariables.page, PublicVariables.gfx, "s", "bottom")
                 Output.reg(doc, PublicVariables.page, PublicVariables.gfx, " = " + Format(seismicLBH, "##0.00") + " psf")
                 ' Angle 0 because the report force is horizontal in this branch.
-                Output.seismic_disp(doc, PublicVariables.page, PublicVariables.gfx, dispYStart, theta_w, seismicLTH, seismicLBH, 0)
+                Output.seismic_disp(doc, PublicVariables.page, PublicVariables.gfx, dispYStart, H_seismic, seismicLTH, seismicLBH, 0)
 
                 'Loop through stem and find V and M based on trapezoidal loading
                 For i = 0 To 50
@@ -121,8 +121,8 @@ Module seismic_calcs
                         PublicVariables.seismic_M(i) = 0
                     Else
                         ' Linear pressure at the station, equal to top at zero depth and to bottom
-                        ' at depth theta_w.
-                        seismicLLOC = seismicLBH + (seismicLTH - seismicLBH) * (theta_w - PublicVariables.z_stem(i) + PublicVariables.stemH - PublicVariables.backH) / theta_w
+                        ' at depth H_seismic.
+                        seismicLLOC = seismicLBH + (seismicLTH - seismicLBH) * (H_seismic - PublicVariables.z_stem(i) + PublicVariables.stemH - PublicVariables.backH) / H_seismic
                         PublicVariables.seismic_V(i) = 0.5 * (PublicVariables.z_stem(i) - PublicVariables.stemH + PublicVariables.backH) * (seismicLTH + seismicLLOC)
                         ' V times the lever arm from the station to the centroid of the loaded
                         ' trapezoid, s(2·top + local)/(3(top + local)), where s is the depth below
@@ -156,9 +156,9 @@ Module seismic_calcs
                 ' instead of the root of a negative number (NaN).
                 K_ae = (Math.Sin((PublicVariables.thetasoil + phi_e - wedge) * Math.PI / 180) ^ 2) / (Math.Cos(wedge * Math.PI / 180) * (Math.Sin(PublicVariables.thetasoil * Math.PI / 180) ^ 2) * Math.Sin((PublicVariables.thetasoil - PublicVariables.delta - wedge) * Math.PI / 180) * (1 + (Math.Max(0, y2)) ^ 0.5) ^ 2)
 
-                ' Dynamic plus static thrust over the full height theta_w. For K_ae = 0.5, gamma =
-                ' 120 pcf, theta_w = 12 ft and kv = 0, it is 0.5 × 0.5 × 120 × 144 = 4320 plf.
-                seismicV = 0.5 * K_ae * PublicVariables.gamma * theta_w ^ 2 * (1 - PublicVariables.seisKv)
+                ' Dynamic plus static thrust over the full height H_seismic. For K_ae = 0.5, gamma =
+                ' 120 pcf, H_seismic = 12 ft and kv = 0, it is 0.5 × 0.5 × 120 × 144 = 4320 plf.
+                seismicV = 0.5 * K_ae * PublicVariables.gamma * H_seismic ^ 2 * (1 - PublicVariables.seisKv)
 
                 Output.NewLine(doc, PublicVariables.page, PublicVariables.gfx, 2)
                 Output.regsubreg(doc, PublicVariables.page, PublicVariables.gfx, "K", "ae")
@@ -234,7 +234,7 @@ Module seismic_calcs
                 Output.symb(doc, PublicVariables.page, PublicVariables.gfx, "g")
                 Output.regsupreg(doc, PublicVariables.page, PublicVariables.gfx, " H", "2")
                 Output.regsubreg(doc, PublicVariables.page, PublicVariables.gfx, "(1 - K", "v")
-                Output.regsupreg(doc, PublicVariables.page, PublicVariables.gfx, ") = 0.5(" + Format(K_ae, "##0.00") & ") (" & PublicVariables.gamma & ") (" & Format(theta_w, "##0.00") & ")", "2")
+                Output.regsupreg(doc, PublicVariables.page, PublicVariables.gfx, ") = 0.5(" + Format(K_ae, "##0.00") & ") (" & PublicVariables.gamma & ") (" & Format(H_seismic, "##0.00") & ")", "2")
                 Output.reg(doc, PublicVariables.page, PublicVariables.gfx, "(1 - " & PublicVariables.seisKv & ") = " + Format(seismicV, "##0.00") & " plf")
                 Output.NewLine(doc, PublicVariables.page, PublicVariables.gfx, 2)
 
@@ -246,7 +246,7 @@ Module seismic_calcs
                 y2 = ((Math.Sin((PublicVariables.thetasoil + phi_e) * Math.PI / 180)) ^ 2) / (y1 * (Math.Sin(PublicVariables.thetasoil * Math.PI / 180)) ^ 2 * Math.Sin((PublicVariables.thetasoil - PublicVariables.delta) * Math.PI / 180))
                 ' No (1 - kv) factor here, so netV carries the whole difference between the two
                 ' thrusts.
-                staticV = 0.5 * y2 * PublicVariables.gamma * theta_w ^ 2
+                staticV = 0.5 * y2 * PublicVariables.gamma * H_seismic ^ 2
 
                 Output.under(doc, PublicVariables.page, PublicVariables.gfx, "Coulomb Equation:")
                 Output.NewLine(doc, PublicVariables.page, PublicVariables.gfx, 1)
@@ -285,7 +285,7 @@ Module seismic_calcs
                 Output.regsubreg(doc, PublicVariables.page, PublicVariables.gfx, "= 0.5K", "a")
                 Output.symb(doc, PublicVariables.page, PublicVariables.gfx, "g")
                 Output.regsupreg(doc, PublicVariables.page, PublicVariables.gfx, " H", "2")
-                Output.regsupreg(doc, PublicVariables.page, PublicVariables.gfx, " = 0.5(" + Format(y2, "##0.00") & ") (" & PublicVariables.gamma & ") (" & Format(theta_w, "##0.00") & ")", "2")
+                Output.regsupreg(doc, PublicVariables.page, PublicVariables.gfx, " = 0.5(" + Format(y2, "##0.00") & ") (" & PublicVariables.gamma & ") (" & Format(H_seismic, "##0.00") & ")", "2")
                 Output.reg(doc, PublicVariables.page, PublicVariables.gfx, " = " + Format(staticV, "##0.00") & " plf")
                 Output.NewLine(doc, PublicVariables.page, PublicVariables.gfx, 2)
 
@@ -300,7 +300,7 @@ Module seismic_calcs
                 Output.regsubreg(doc, PublicVariables.page, PublicVariables.gfx, "P", "ae")
                 Output.regsubreg(doc, PublicVariables.page, PublicVariables.gfx, "= P", "ae")
                 Output.regsubreg(doc, PublicVariables.page, PublicVariables.gfx, "- P", "a")
-                Output.reg(doc, PublicVariables.page, PublicVariables.gfx, " = " + Format(seismicV, "##0.00") + " - " + Format(staticV, "##0.00") + " = " & Format(netV, "##0.00") & " plf @ 0.6H = 0.6(" & Format(theta_w, "##0.00") & ") = " & Format(0.6 * theta_w, "##0.00") & " ft")
+                Output.reg(doc, PublicVariables.page, PublicVariables.gfx, " = " + Format(seismicV, "##0.00") + " - " + Format(staticV, "##0.00") + " = " & Format(netV, "##0.00") & " plf @ 0.6H = 0.6(" & Format(H_seismic, "##0.00") & ") = " & Format(0.6 * H_seismic, "##0.00") & " ft")
                 Output.NewLine(doc, PublicVariables.page, PublicVariables.gfx, 1)
                 Output.symbsubreg(doc, PublicVariables.page, PublicVariables.gfx, "a", "result.")
                 Output.reg(doc, PublicVariables.page, PublicVariables.gfx, " = 90° - ")
@@ -310,12 +310,12 @@ Module seismic_calcs
 
                 Output.reg(doc, PublicVariables.page, PublicVariables.gfx, " = 90-" & PublicVariables.thetasoil & "+" & PublicVariables.delta & " = " & theta_seismic & "°")
 
-                ' Inverted trapezoid whose area equals netV and whose centroid sits at 0.6·theta_w
-                ' above its base, matching dF_seismic_H below. For netV = 1000 plf and theta_w =
+                ' Inverted trapezoid whose area equals netV and whose centroid sits at 0.6·H_seismic
+                ' above its base, matching dF_seismic_H below. For netV = 1000 plf and H_seismic =
                 ' 12 ft, top = 133.33 psf and bottom = 33.33 psf, and 12 × (133.33 + 33.33) / 2 =
                 ' 1000.
-                seismicLTH = (8 * netV) / 5 / theta_w
-                seismicLBH = (2 * netV) / 5 / theta_w
+                seismicLTH = (8 * netV) / 5 / H_seismic
+                seismicLBH = (2 * netV) / 5 / H_seismic
 
                 Output.NewLine(doc, PublicVariables.page, PublicVariables.gfx, 2)
                 Output.symbsubreg(doc, PublicVariables.page, PublicVariables.gfx, "s", "top")
@@ -323,21 +323,21 @@ Module seismic_calcs
                 Output.symb(doc, PublicVariables.page, PublicVariables.gfx, "D")
                 Output.regsubreg(doc, PublicVariables.page, PublicVariables.gfx, "P", "ae")
                 Output.reg(doc, PublicVariables.page, PublicVariables.gfx, "/5H")
-                Output.reg(doc, PublicVariables.page, PublicVariables.gfx, " = ( 8 × " + Format(netV, "##0.00") + ") / ( 5 × " + Format(theta_w, "##0.00") + ") = " + Format(seismicLTH, "##0.00") + " psf")
+                Output.reg(doc, PublicVariables.page, PublicVariables.gfx, " = ( 8 × " + Format(netV, "##0.00") + ") / ( 5 × " + Format(H_seismic, "##0.00") + ") = " + Format(seismicLTH, "##0.00") + " psf")
                 Output.NewLine(doc, PublicVariables.page, PublicVariables.gfx, 1)
                 Output.symbsubreg(doc, PublicVariables.page, PublicVariables.gfx, "s", "bottom")
                 Output.reg(doc, PublicVariables.page, PublicVariables.gfx, "= 2")
                 Output.symb(doc, PublicVariables.page, PublicVariables.gfx, "D")
                 Output.regsubreg(doc, PublicVariables.page, PublicVariables.gfx, "P", "ae")
                 Output.reg(doc, PublicVariables.page, PublicVariables.gfx, "/5H")
-                Output.reg(doc, PublicVariables.page, PublicVariables.gfx, " = ( 2 × " + Format(netV, "##0.00") + ") / ( 5 × " + Format(theta_w, "##0.00") + ") = " + Format(seismicLBH, "##0.00") + " psf")
+                Output.reg(doc, PublicVariables.page, PublicVariables.gfx, " = ( 2 × " + Format(netV, "##0.00") + ") / ( 5 × " + Format(H_seismic, "##0.00") + ") = " + Format(seismicLBH, "##0.00") + " psf")
 
                 ' For netV = 1000 plf at 20°, the horizontal component is 939.69 plf.
                 PublicVariables.F_seismic_H = netV * Math.Cos((theta_seismic * Math.PI) / 180)
-                ' The 0.6H centroid is measured from the bottom of theta_w. Removing keyD when the
+                ' The 0.6H centroid is measured from the bottom of H_seismic. Removing keyD when the
                 ' key was included refers it to the footing bottom, the same datum as footT +
                 ' TextBox44 in the other branch.
-                PublicVariables.dF_seismic_H = 0.6 * theta_w
+                PublicVariables.dF_seismic_H = 0.6 * H_seismic
                 If PublicVariables.ifkey And PublicVariables.ifadjustkeypress = False Then
                     PublicVariables.dF_seismic_H = PublicVariables.dF_seismic_H - PublicVariables.keyD
                 End If
@@ -349,7 +349,7 @@ Module seismic_calcs
                 ' at the heel edge.
                 PublicVariables.dF_seismic_V = PublicVariables.toeW + PublicVariables.stemTtoe + PublicVariables.stemT + PublicVariables.stemTheel + PublicVariables.heelW
 
-                Output.seismic_disp(doc, PublicVariables.page, PublicVariables.gfx, dispYStart, theta_w, seismicLTH, seismicLBH, theta_seismic)
+                Output.seismic_disp(doc, PublicVariables.page, PublicVariables.gfx, dispYStart, H_seismic, seismicLTH, seismicLBH, theta_seismic)
 
                 'Loop through stem and find V and M based on trapezoidal loading
                 For i = 0 To 50
@@ -357,7 +357,7 @@ Module seismic_calcs
                         PublicVariables.seismic_V(i) = 0
                         PublicVariables.seismic_M(i) = 0
                     Else
-                        seismicLLOC = seismicLBH + (seismicLTH - seismicLBH) * (theta_w - PublicVariables.z_stem(i) + PublicVariables.stemH - PublicVariables.backH) / theta_w
+                        seismicLLOC = seismicLBH + (seismicLTH - seismicLBH) * (H_seismic - PublicVariables.z_stem(i) + PublicVariables.stemH - PublicVariables.backH) / H_seismic
                         ' Only the horizontal component cos(theta_seismic) loads the stem. The
                         ' moment below reuses this V, so it carries the same factor.
                         PublicVariables.seismic_V(i) = 0.5 * (PublicVariables.z_stem(i) - PublicVariables.stemH + PublicVariables.backH) * (Math.Cos(theta_seismic * Math.PI / 180)) * (seismicLTH + seismicLLOC)
@@ -378,12 +378,12 @@ Module seismic_calcs
                     If PublicVariables.two_in_incrmnt(j, 0) <= (PublicVariables.stemH - PublicVariables.backH) Then
                         PublicVariables.two_in_incrmnt(j, 1) = 0
                     Else
-                        ySTH = theta_w - PublicVariables.two_in_incrmnt(j, 0) + PublicVariables.stemH - PublicVariables.backH
-                        xSTH = seismicLBH + (seismicLTH - seismicLBH) * ySTH / theta_w
+                        ySTH = H_seismic - PublicVariables.two_in_incrmnt(j, 0) + PublicVariables.stemH - PublicVariables.backH
+                        xSTH = seismicLBH + (seismicLTH - seismicLBH) * ySTH / H_seismic
                         ' Same position 0.1667 ft (2 in) lower, which is the bottom edge of the
                         ' strip whose top is two_in_incrmnt(j, 0).
-                        ySBH = theta_w - PublicVariables.two_in_incrmnt(j, 0) + PublicVariables.stemH - PublicVariables.backH - 0.1667
-                        xSBH = seismicLBH + (seismicLTH - seismicLBH) * ySBH / theta_w
+                        ySBH = H_seismic - PublicVariables.two_in_incrmnt(j, 0) + PublicVariables.stemH - PublicVariables.backH - 0.1667
+                        xSBH = seismicLBH + (seismicLTH - seismicLBH) * ySBH / H_seismic
                         ' Trapezoid area of the strip, where 0.08335 is half of the 0.1667 ft
                         ' strip height. For edge pressures of 100 and 98 psf, load = 0.08335 × 198
                         ' = 16.50 plf. As on the stem above, only the horizontal component
@@ -392,7 +392,7 @@ Module seismic_calcs
                     End If
                 Next
                 ' Runs only after every strip load is written. The strip loads use seismicLTH,
-                ' seismicLBH and theta_w from whichever branch ran above.
+                ' seismicLBH and H_seismic from whichever branch ran above.
                 stiffness_method.FEM_calc("seismic")
             End If
 
