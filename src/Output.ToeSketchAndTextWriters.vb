@@ -124,7 +124,7 @@ Partial Public Class Output
 
 
 
-        Dim sql As XSize = gfx.MeasureString(prnttext, regFont)
+        Dim prnthght As XSize = gfx.MeasureString(prnttext, regFont)
 
 
         ' These clamps keep the cursor at or below the top margin plus 15 and at or right of the
@@ -140,7 +140,7 @@ Partial Public Class Output
         End If
         ' If the whole text fits, words are drawn in turn and a "ϕ" word is drawn with the symbol
         ' font. Otherwise the text wraps word by word.
-        If dispXLOC + sql.Width < dispallowedL + dispLeftMarg Then
+        If dispXLOC + prnthght.Width < dispallowedL + dispLeftMarg Then
             Dim sps As XSize
 
             Dim brszArr As String() = prnttext.Split(New Char() {" "c})
@@ -166,12 +166,12 @@ Partial Public Class Output
             Dim szArr As String() = prnttext.Split(New Char() {" "c})
 
             For i As Integer = 0 To szArr.Count - 1
-                sql = gfx.MeasureString(szArr(i), regFont)
+                prnthght = gfx.MeasureString(szArr(i), regFont)
                 ' A word that does not fit starts a new line. A word wider than the whole line is
                 ' still drawn there and runs past the margin.
-                If dispXLOC + sql.Width < dispallowedL + dispLeftMarg Then
+                If dispXLOC + prnthght.Width < dispallowedL + dispLeftMarg Then
                     gfx.DrawString(szArr(i), regFont, XBrushes.Black, dispXLOC, dispYLOC)
-                    dispXLOC = dispXLOC + (dX + sql.Width)
+                    dispXLOC = dispXLOC + (dX + prnthght.Width)
                 Else
                     dispYLOC = dispYLOC + dY
                     If dispYLOC > dispallowedH + dispTopMarg - 15 Then
@@ -181,7 +181,7 @@ Partial Public Class Output
                     End If
                     dispXLOC = dispLeftMarg + 0.062 * inch
                     gfx.DrawString(szArr(i), regFont, XBrushes.Black, dispXLOC, dispYLOC)
-                    dispXLOC = dispXLOC + (dX + sql.Width)
+                    dispXLOC = dispXLOC + (dX + prnthght.Width)
                 End If
             Next
 
@@ -194,7 +194,7 @@ Partial Public Class Output
     ''' </summary>
     Public Sub reg_sqrt(ByRef doc As Object, ByRef page As Object, ByRef gfx As XGraphics, prnttext As String)
 
-        Dim sql As XSize = gfx.MeasureString(prnttext, regFont)
+        Dim prnthght As XSize = gfx.MeasureString(prnttext, regFont)
         Dim spspsize As XSize = gfx.MeasureString(".", regFont)
 
         If dispYLOC > dispallowedH + dispTopMarg - 15 Then
@@ -204,7 +204,7 @@ Partial Public Class Output
 
         ' The term is never split. The whole term moves to the next line, starting at
         ' dispLeftMarg.
-        If dispXLOC + sq_offset + sql.Width > dispallowedL + dispLeftMarg Then
+        If dispXLOC + sq_offset + prnthght.Width > dispallowedL + dispLeftMarg Then
             dispXLOC = dispLeftMarg
             dispYLOC = dispYLOC + dY
             If dispYLOC > dispallowedH + dispTopMarg - 15 Then
@@ -217,18 +217,18 @@ Partial Public Class Output
 
         Dim x As Single = dispXLOC
         Dim y As Single = dispYLOC
-        Dim w As Single = sql.Width
-        Dim h As Single = sql.Height
+        Dim w As Single = prnthght.Width
+        Dim h As Single = prnthght.Height
         Call draw_sqrt(gfx, x, y, w, h)
 
         ' The cursor advances by the offset, the text width and two period widths: one before the
         ' text and one after as a gap.
-        dispXLOC = dispXLOC + sq_offset + sql.Width + 2 * spspsize.Width
+        dispXLOC = dispXLOC + sq_offset + prnthght.Width + 2 * spspsize.Width
 
     End Sub
     Public Sub bold(ByRef doc As Object, ByRef page As Object, ByRef gfx As XGraphics, prnttext As String)
 
-        Dim sql As XSize = gfx.MeasureString(prnttext, regFont_BL)
+        Dim prnthght As XSize = gfx.MeasureString(prnttext, regFont_BL)
 
 
         dispYLOC = Math.Max(dispYLOC, dispTopMarg + 15)
@@ -238,7 +238,7 @@ Partial Public Class Output
             dispYLOC = dispTopMarg + 5
             Addpage(doc, page, gfx)
         End If
-        If dispXLOC + sql.Width < dispallowedL + dispLeftMarg Then
+        If dispXLOC + prnthght.Width < dispallowedL + dispLeftMarg Then
             Dim sps As XSize
 
             Dim brszArr As String() = prnttext.Split(New Char() {" "c})
@@ -262,10 +262,10 @@ Partial Public Class Output
             Dim szArr As String() = prnttext.Split(New Char() {" "c})
 
             For i As Integer = 0 To szArr.Count - 1
-                sql = gfx.MeasureString(szArr(i), regFont_BL)
-                If dispXLOC + sql.Width < dispallowedL + dispLeftMarg Then
+                prnthght = gfx.MeasureString(szArr(i), regFont_BL)
+                If dispXLOC + prnthght.Width < dispallowedL + dispLeftMarg Then
                     gfx.DrawString(szArr(i), regFont_BL, XBrushes.Black, dispXLOC, dispYLOC)
-                    dispXLOC = dispXLOC + (dX + sql.Width)
+                    dispXLOC = dispXLOC + (dX + prnthght.Width)
                 Else
                     dispYLOC = dispYLOC + dY
                     If dispYLOC > dispallowedH + dispTopMarg - 15 Then
@@ -275,7 +275,7 @@ Partial Public Class Output
                     End If
                     dispXLOC = dispLeftMarg + 0.062 * inch
                     gfx.DrawString(szArr(i), regFont_BL, XBrushes.Black, dispXLOC, dispYLOC)
-                    dispXLOC = dispXLOC + (dX + sql.Width)
+                    dispXLOC = dispXLOC + (dX + prnthght.Width)
                 End If
             Next
 
@@ -283,7 +283,7 @@ Partial Public Class Output
     End Sub
     Public Sub italic(ByRef doc As Object, ByRef page As Object, ByRef gfx As XGraphics, prnttext As String)
 
-        Dim sql As XSize = gfx.MeasureString(prnttext, Litalics)
+        Dim prnthght As XSize = gfx.MeasureString(prnttext, Litalics)
 
 
         dispYLOC = Math.Max(dispYLOC, dispTopMarg + 15)
@@ -293,7 +293,7 @@ Partial Public Class Output
             dispYLOC = dispTopMarg + 5
             Addpage(doc, page, gfx)
         End If
-        If dispXLOC + sql.Width < dispallowedL + dispLeftMarg Then
+        If dispXLOC + prnthght.Width < dispallowedL + dispLeftMarg Then
             Dim sps As XSize
 
             Dim brszArr As String() = prnttext.Split(New Char() {" "c})
@@ -316,10 +316,10 @@ Partial Public Class Output
             Dim szArr As String() = prnttext.Split(New Char() {" "c})
 
             For i As Integer = 0 To szArr.Count - 1
-                sql = gfx.MeasureString(szArr(i), Litalics)
-                If dispXLOC + sql.Width < dispallowedL + dispLeftMarg Then
+                prnthght = gfx.MeasureString(szArr(i), Litalics)
+                If dispXLOC + prnthght.Width < dispallowedL + dispLeftMarg Then
                     gfx.DrawString(szArr(i), Litalics, XBrushes.Black, dispXLOC, dispYLOC)
-                    dispXLOC = dispXLOC + (dX + sql.Width)
+                    dispXLOC = dispXLOC + (dX + prnthght.Width)
                 Else
                     dispYLOC = dispYLOC + dY
                     If dispYLOC > dispallowedH + dispTopMarg - 15 Then
@@ -329,7 +329,7 @@ Partial Public Class Output
                     End If
                     dispXLOC = dispLeftMarg + 0.062 * inch
                     gfx.DrawString(szArr(i), Litalics, XBrushes.Black, dispXLOC, dispYLOC)
-                    dispXLOC = dispXLOC + (dX + sql.Width)
+                    dispXLOC = dispXLOC + (dX + prnthght.Width)
                 End If
             Next
 
@@ -341,7 +341,7 @@ Partial Public Class Output
     ''' </summary>
     Public Sub under(ByRef doc As Object, ByRef page As Object, ByRef gfx As XGraphics, prnttext As String)
 
-        Dim sql As XSize = gfx.MeasureString(prnttext, regFont_UL)
+        Dim prnthght As XSize = gfx.MeasureString(prnttext, regFont_UL)
 
 
         dispYLOC = Math.Max(dispYLOC, dispTopMarg + 15)
@@ -352,12 +352,12 @@ Partial Public Class Output
             Addpage(doc, page, gfx)
         End If
         gfx.DrawString(prnttext, regFont_UL, XBrushes.Black, dispXLOC, dispYLOC)
-        dispXLOC = dispXLOC + sql.Width
+        dispXLOC = dispXLOC + prnthght.Width
 
     End Sub
     Public Sub symb(ByRef doc As Object, ByRef page As Object, ByRef gfx As XGraphics, prntSLtext As String)
 
-        Dim sql As XSize = gfx.MeasureString(prntSLtext, regSLFont)
+        Dim prnthght As XSize = gfx.MeasureString(prntSLtext, regSLFont)
 
         dispYLOC = Math.Max(dispYLOC, dispTopMarg + 15)
         dispXLOC = Math.Max(dispXLOC, dispLeftMarg + 0.062 * inch)
@@ -367,16 +367,16 @@ Partial Public Class Output
             Addpage(doc, page, gfx)
         End If
         ' The fit test also reserves stringSPsize.Width past the symbol text.
-        If dispXLOC + sql.Width + stringSPsize.Width < dispallowedL + dispLeftMarg Then
+        If dispXLOC + prnthght.Width + stringSPsize.Width < dispallowedL + dispLeftMarg Then
             gfx.DrawString(prntSLtext, regSLFont, XBrushes.Black, dispXLOC, dispYLOC)
-            dispXLOC = dispXLOC + sql.Width
+            dispXLOC = dispXLOC + prnthght.Width
         Else
             Dim szArr As String() = prntSLtext.Split(New Char() {" "c})
             For i As Integer = 0 To szArr.Count - 1
-                sql = gfx.MeasureString(szArr(i), regSLFont)
-                If dispXLOC + sql.Width < dispallowedL + dispLeftMarg Then
+                prnthght = gfx.MeasureString(szArr(i), regSLFont)
+                If dispXLOC + prnthght.Width < dispallowedL + dispLeftMarg Then
                     gfx.DrawString(szArr(i), regSLFont, XBrushes.Black, dispXLOC, dispYLOC)
-                    dispXLOC = dispXLOC + (dX + sql.Width)
+                    dispXLOC = dispXLOC + (dX + prnthght.Width)
                 Else
                     dispYLOC = dispYLOC + dY
                     If dispYLOC > dispallowedH + dispTopMarg - 15 Then
@@ -386,7 +386,7 @@ Partial Public Class Output
                     End If
                     dispXLOC = dispLeftMarg + 0.062 * inch
                     gfx.DrawString(szArr(i), regSLFont, XBrushes.Black, dispXLOC, dispYLOC)
-                    dispXLOC = dispXLOC + (dX + sql.Width)
+                    dispXLOC = dispXLOC + (dX + prnthght.Width)
                 End If
             Next
         End If
@@ -395,9 +395,9 @@ Partial Public Class Output
     Public Sub symbsubreg(ByRef doc As Object, ByRef page As Object, ByRef gfx As XGraphics, prntSLtext As String, _
                       prntSBtext As String)
 
-        Dim sqlS As XSize = gfx.MeasureString(prntSLtext, regSLFont)
-        Dim sqlsp As XSize = gfx.MeasureString(prntSBtext, regSPFont)
-        Dim sql As XSize = gfx.MeasureString(".", regFont)
+        Dim prnthght As XSize = gfx.MeasureString(prntSLtext, regSLFont)
+        Dim prntSBhght As XSize = gfx.MeasureString(prntSBtext, regSPFont)
+        Dim prntdot As XSize = gfx.MeasureString(".", regFont)
 
         dispYLOC = Math.Max(dispYLOC, dispTopMarg + 15)
         dispXLOC = Math.Max(dispXLOC, dispLeftMarg + 0.062 * inch)
@@ -410,34 +410,34 @@ Partial Public Class Output
         ' Spaces become "@" so the character loop can turn each one into a period-width gap.
         Dim prntstr = Replace(prntSLtext, " ", "@")
 
-        If dispXLOC + sqlS.Width + sqlsp.Width < dispallowedL + dispLeftMarg Then
+        If dispXLOC + prnthght.Width + prntSBhght.Width < dispallowedL + dispLeftMarg Then
             Dim psArr As Char() = prntstr.ToCharArray()
 
 
             For i As Integer = 0 To psArr.Length - 1
                 If psArr(i) = "@" Then
-                    dispXLOC = dispXLOC + sql.Width
+                    dispXLOC = dispXLOC + prntdot.Width
                 ElseIf psArr(i) = "ϕ" Then
                     symb(doc, page, gfx, "f")
                     ' The width of an empty string adds nothing, because symb has already advanced
                     ' the cursor.
-                    Dim sqltem As XSize = gfx.MeasureString("", regSLFont)
-                    dispXLOC = dispXLOC + sqltem.Width
+                    Dim prnlen As XSize = gfx.MeasureString("", regSLFont)
+                    dispXLOC = dispXLOC + prnlen.Width
                 ElseIf psArr(i) = "Ψ" Then
                     symb(doc, page, gfx, "Y")
-                    Dim sqltem As XSize = gfx.MeasureString("", regSLFont)
-                    dispXLOC = dispXLOC + sqltem.Width
+                    Dim prnlen As XSize = gfx.MeasureString("", regSLFont)
+                    dispXLOC = dispXLOC + prnlen.Width
                 Else
                     gfx.DrawString(psArr(i), regSLFont, XBrushes.Black, dispXLOC, dispYLOC)
-                    Dim sqltem As XSize = gfx.MeasureString(psArr(i), regSLFont)
-                    dispXLOC = dispXLOC + sqltem.Width
+                    Dim prnlen As XSize = gfx.MeasureString(psArr(i), regSLFont)
+                    dispXLOC = dispXLOC + prnlen.Width
                 End If
 
             Next
             ' The subscript drops by a fifth of the symbol height, rounded. For example, a height
             ' of 15 gives 3.
-            gfx.DrawString(prntSBtext, regSPFont, XBrushes.Black, dispXLOC, dispYLOC + CInt(sqlS.Height / 5))
-            dispXLOC = dispXLOC + (sqlsp.Width + sql.Width)
+            gfx.DrawString(prntSBtext, regSPFont, XBrushes.Black, dispXLOC, dispYLOC + CInt(prnthght.Height / 5))
+            dispXLOC = dispXLOC + (prntSBhght.Width + prntdot.Width)
         Else
 
             ' When the symbol and subscript do not fit, both move to a new line. The symbol text
@@ -450,9 +450,9 @@ Partial Public Class Output
             End If
             dispXLOC = dispLeftMarg + 0.062 * inch
             gfx.DrawString(prntSLtext, regSLFont, XBrushes.Black, dispXLOC, dispYLOC)
-            dispXLOC = dispXLOC + sqlS.Width
-            gfx.DrawString(prntSBtext, regSPFont, XBrushes.Black, dispXLOC, dispYLOC + CInt(sqlS.Height / 5))
-            dispXLOC = dispXLOC + sqlsp.Width
+            dispXLOC = dispXLOC + prnthght.Width
+            gfx.DrawString(prntSBtext, regSPFont, XBrushes.Black, dispXLOC, dispYLOC + CInt(prnthght.Height / 5))
+            dispXLOC = dispXLOC + prntSBhght.Width
 
         End If
 
